@@ -1,0 +1,70 @@
+Namespace SwrAnalyzer
+Partial Class frmSetUp
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnElapsedTime As System.Windows.Forms.Button
+    Friend WithEvents gbColorMultiscan As System.Windows.Forms.GroupBox
+    Friend WithEvents btnColMulti3 As System.Windows.Forms.Button
+    Friend WithEvents btnColMulti2 As System.Windows.Forms.Button
+    Friend WithEvents btnColMulti1 As System.Windows.Forms.Button
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents gbColorSWR As System.Windows.Forms.GroupBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents nudVrefPlus As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnClearCalib As System.Windows.Forms.Button
+    Friend WithEvents tbpCommPort As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents chbForceConnectio As System.Windows.Forms.CheckBox
+    Friend WithEvents nudCmdDelay As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents nudSwrC3Max As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudSwrC3Min As System.Windows.Forms.NumericUpDown
+    Friend WithEvents tbSwrC3 As System.Windows.Forms.TextBox
+    Friend WithEvents nudSwrC2Max As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudSwrC2Min As System.Windows.Forms.NumericUpDown
+    Friend WithEvents tbSwrC2 As System.Windows.Forms.TextBox
+    Friend WithEvents nudSwrC1Max As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudSwrC1Min As System.Windows.Forms.NumericUpDown
+    Friend WithEvents tbSwrC1 As System.Windows.Forms.TextBox
+    Friend WithEvents btnScaleDefault As System.Windows.Forms.Button
+    Friend WithEvents lblEvaluate As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents nudStepTimeMin As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cbPowerDown As System.Windows.Forms.CheckBox
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents tblColorPrint As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnColSwrFigurePrint As System.Windows.Forms.Button
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnColMulti3Print As System.Windows.Forms.Button
+    Friend WithEvents btnColMulti2Print As System.Windows.Forms.Button
+    Friend WithEvents btnColMulti1Print As System.Windows.Forms.Button
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents btnColSwrDefaultPrint As System.Windows.Forms.Button
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnColSwrMarkerPrint As System.Windows.Forms.Button
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents btnColSWRbgPrint As System.Windows.Forms.Button
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnColSwrV2Print As System.Windows.Forms.Button
+    Friend WithEvents btnColSwrVCenterPrint As System.Windows.Forms.Button
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox10 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnColSwrH3Print As System.Windows.Forms.Button
+    Friend WithEvents btnColSwrH1Print As System.Windows.Forms.Button
+    Friend WithEvents btnColSwrH2Print As System.Windows.Forms.Button
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+End Class
+End Namespace

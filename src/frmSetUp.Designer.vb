@@ -1,0 +1,74 @@
+Namespace SwrAnalyzer
+Partial Class frmSetUp
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tcSetUp As System.Windows.Forms.TabControl
+    Friend WithEvents tbpGraphic As System.Windows.Forms.TabPage
+    Friend WithEvents ckbCursorPosition As System.Windows.Forms.CheckBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents nudSwrScaleDBMax As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudScaleVoltMax As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents nudSwrScaleDBOffset As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents tbpDDS As System.Windows.Forms.TabPage
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents nudFrequencyMax As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents nudFrequencyMin As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ckbScaleName As System.Windows.Forms.CheckBox
+    Friend WithEvents tbpRLB As System.Windows.Forms.TabPage
+    Friend WithEvents ckbShowMarker As System.Windows.Forms.CheckBox
+    Friend WithEvents tbpDebug As System.Windows.Forms.TabPage
+    Friend WithEvents ckbDebug As System.Windows.Forms.CheckBox
+    Friend WithEvents ckb0dBlevel As System.Windows.Forms.CheckBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents nudStepNumber As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ckbAdvancedCalib As System.Windows.Forms.CheckBox
+    Friend WithEvents gbCable As System.Windows.Forms.GroupBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents nudCableScale2Offset As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents nudCableScale2Max As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents nudCableScale1Offset As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents nudCableScale1Max As System.Windows.Forms.NumericUpDown
+    Friend WithEvents gbSwr As System.Windows.Forms.GroupBox
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txtLogPath As System.Windows.Forms.TextBox
+    Friend WithEvents btnLogPath As System.Windows.Forms.Button
+    Friend WithEvents ckbGrid As System.Windows.Forms.CheckBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents nudCalibStep As System.Windows.Forms.NumericUpDown
+    Friend WithEvents tblColorScreen As System.Windows.Forms.TabPage
+    Friend WithEvents gbColorBase As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents btnColSWRbg As System.Windows.Forms.Button
+    Friend WithEvents btnColSwrV2 As System.Windows.Forms.Button
+    Friend WithEvents btnColSwrVCenter As System.Windows.Forms.Button
+    Friend WithEvents btnColSwrH3 As System.Windows.Forms.Button
+    Friend WithEvents btnColSwrH1 As System.Windows.Forms.Button
+    Friend WithEvents btnColSwrH2 As System.Windows.Forms.Button
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents btnColSwrDefault As System.Windows.Forms.Button
+    Friend WithEvents dlgColor As System.Windows.Forms.ColorDialog
+    Friend WithEvents btnColSwrMarker As System.Windows.Forms.Button
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents btnColSwrFigure As System.Windows.Forms.Button
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents nudBridgeImpedance As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents cbGrid As System.Windows.Forms.ComboBox
+    Friend WithEvents cbEnableLog As System.Windows.Forms.CheckBox
+End Class
+End Namespace
