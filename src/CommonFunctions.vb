@@ -347,15 +347,15 @@ Module CommonFunctions
     Public Sub initGlobal()
 
         Log.logTitle("ADC type")
-        Log.logMsg(Log.VERB_LEVEL_0, "ADC: board type [" & CommonAnalyzer.descrFW & "].")
+        Log.logMsg(Log.MessageType.Normal, "ADC: board type [" & CommonAnalyzer.descrFW & "].")
 
         ADCstepVOLT = leggiADCstep()
-        Log.logMsg(Log.VERB_LEVEL_0, "ADC: step Volt: [" & ADCstepVOLT.ToString & "].")
+        Log.logMsg(Log.MessageType.Normal, "ADC: step Volt: [" & ADCstepVOLT.ToString & "].")
 
         ' Example: 2.5 / (2.5 / 1023) = 1023 counts. With the 4095 divisor it gives 4095. Option
         ' Strict Off rounds the Double into Int16 here.
         maxCampioniVolt = fondoScalaVolt / leggiADCstep()
-        Log.logMsg(Log.VERB_LEVEL_0, "ADC: sample nr: [" & maxCampioniVolt.ToString & "].")
+        Log.logMsg(Log.MessageType.Normal, "ADC: sample nr: [" & maxCampioniVolt.ToString & "].")
 
     End Sub
 
@@ -417,9 +417,9 @@ Module CommonFunctions
                 risposta = CType(MsgBox("Overflow reading the RL Bridge voltage." & vbCr & _
                                                                              "Voltage is equal to VRef+ " & " [" & Format(vPlus, format_mV) & "V]." & vbCr & vbCr & _
                                                                              "Do you want to ignore this error and continue ?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo, "DEBUG: ADC Reading Error"), DialogResult)
-                Log.logMsg(Log.VERB_LEVEL_3, "Updating data, sample OVERFLOW, Vref+ [" & vPlus.ToString & "].")
+                Log.logMsg(Log.MessageType.Warning, "Updating data, sample OVERFLOW, Vref+ [" & vPlus.ToString & "].")
                 If risposta = DialogResult.Yes Then
-                    Log.logMsg(Log.VERB_LEVEL_3, "Updating data, IGNORE overflow.")
+                    Log.logMsg(Log.MessageType.Warning, "Updating data, IGNORE overflow.")
                     sampleError = True
                 End If
             End If
@@ -428,9 +428,9 @@ Module CommonFunctions
                 risposta = CType(MsgBox("Underflow reading the RL Bridge voltage." & vbCr & _
                               "Voltage is equal to VRef- [0V]." & vbCr & vbCr & _
                               "Do you want to ignore this error and continue ?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo, "DEBUG: ADC Reading Error"), DialogResult)
-                Log.logMsg(Log.VERB_LEVEL_3, "Updating data, sample UNDERFLOW, Vref- [0].")
+                Log.logMsg(Log.MessageType.Warning, "Updating data, sample UNDERFLOW, Vref- [0].")
                 If risposta = DialogResult.Yes Then
-                    Log.logMsg(Log.VERB_LEVEL_3, "Updating data, IGNORE underflow.")
+                    Log.logMsg(Log.MessageType.Warning, "Updating data, IGNORE underflow.")
                     sampleError = True
                 End If
             End If

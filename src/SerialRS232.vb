@@ -106,7 +106,7 @@ Public Class SerialRS232
         End Set
     End Property
 
-    Public Overrides WriteOnly Property NewLine() As String
+    Public WriteOnly Property NewLine() As String
         Set(ByVal value As String)
             _newLine = value
         End Set
@@ -257,7 +257,7 @@ Public Class SerialRS232
         Return False
     End Function
 
-    Public Overrides Function comOpenPort(ByRef portName As String) As Boolean
+    Public Function comOpenPort(ByRef portName As String) As Boolean
         _portName = portName
         Try
             If comPort.IsOpen Then comPort.Close()

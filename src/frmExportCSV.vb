@@ -38,7 +38,7 @@ Public Class frmExportCSV
         ' spaces.
         reg.registryWrite("Export", "ExportFile", txtFile.Text.Trim)
 
-        Log.logMsg(LogLevels.Information, "EXP: completed.")
+        Log.logMsg(Log.MessageType.Normal, "EXP: completed.")
     End Sub
 
     Private Sub frmExportCSV_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -98,13 +98,13 @@ Public Class frmExportCSV
             Dim result As DialogResult = MsgBox("The file [" & txtFile.Text & "] already exist." & Chr(13) & "Do you want to overwrite it ?",  _
                                                 MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Export to CSV file")
             If result = DialogResult.Yes Then
-                Call Log.logMsg(LogLevels.Warning, "EXP: file [" & txtFile.Text & "] already exists, overwrite.")
+                Call Log.logMsg(Log.MessageType.Warning, "EXP: file [" & txtFile.Text & "] already exists, overwrite.")
                 ' The file is deleted here because the export writers open in append mode. Without
                 ' this, new rows would be added after the old contents.
                 File.Delete(txtFile.Text)
 
             Else
-                Call Log.logMsg(LogLevels.Warning, "EXP: CSV export closed by the user.")
+                Call Log.logMsg(Log.MessageType.Warning, "EXP: CSV export closed by the user.")
                 ' On "No" nothing is written and the dialog stays open.
                 Exit Sub
             End If
@@ -166,7 +166,7 @@ Public Class frmExportCSV
         End With
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             txtFile.Text = SaveFileDialog1.FileName
-            Call Log.logMsg(LogLevels.Warning, "EXP: cvs file [" & txtFile.Text & "]")
+            Call Log.logMsg(Log.MessageType.Warning, "EXP: cvs file [" & txtFile.Text & "]")
         End If
     End Sub
 
@@ -177,31 +177,31 @@ Public Class frmExportCSV
         Dim rl_Value As Single
         Dim csvFile As System.IO.StreamWriter
         Dim occur As Short
-        Call Log.logMsg(LogLevels.Information, "EXP: start exporting [" & txtFile.Text & "]")
+        Call Log.logMsg(Log.MessageType.Normal, "EXP: start exporting [" & txtFile.Text & "]")
         Try
             'Create the file
             csvFile = New System.IO.StreamWriter(filename, True)
-            Call Log.logMsg(LogLevels.Information, "EXP: Open file: " & filename & ".")
+            Call Log.logMsg(Log.MessageType.Normal, "EXP: Open file: " & filename & ".")
 
             ' Write the header.
             If rbSWR.Checked Then
-                Call Log.logMsg(LogLevels.Information, "EXP: Export SWR Table")
+                Call Log.logMsg(Log.MessageType.Normal, "EXP: Export SWR Table")
                 csvFile.Write("ROW" & separator & "FREQ" & separator & "RL0" & separator & "SWR0" & Chr(13) & Chr(10))
                 occur = 0
 
             ElseIf rbMultiScan1.Checked Then
-                Call Log.logMsg(LogLevels.Information, "EXP: Export MultiScan Table #1")
+                Call Log.logMsg(Log.MessageType.Normal, "EXP: Export MultiScan Table #1")
                 csvFile.Write("ROW" & separator & "FREQ" & separator & "RL1" & separator & "SWR1" & Chr(13) & Chr(10))
                 ' occur selects the dataTable index. It stays 0 only for SWR, since this routine
                 ' is called only when "All" is not checked.
                 occur = 1
 
             ElseIf rbMultiScan2.Checked Then
-                Call Log.logMsg(LogLevels.Information, "EXP: Export MultiScan Table #2")
+                Call Log.logMsg(Log.MessageType.Normal, "EXP: Export MultiScan Table #2")
                 csvFile.Write("ROW" & separator & "FREQ" & separator & "RL2" & separator & "SWR2" & Chr(13) & Chr(10))
                 occur = 2
             ElseIf rbMultiScan3.Checked Then
-                Call Log.logMsg(LogLevels.Information, "EXP: Export MultiScan Table #3")
+                Call Log.logMsg(Log.MessageType.Normal, "EXP: Export MultiScan Table #3")
                 csvFile.Write("ROW" & separator & "FREQ" & separator & "RL3" & separator & "SWR3" & Chr(13) & Chr(10))
                 occur = 3
             End If
@@ -228,13 +228,13 @@ Public Class frmExportCSV
 
 
         Catch ex As Exception
-            Call Log.logMsg(LogLevels.Errore, "EXP: file [" & filename & "] error: [" & ex.Message & ".]")
+            Call Log.logMsg(Log.MessageType.Error, "EXP: file [" & filename & "] error: [" & ex.Message & ".]")
             MsgBox("Error exporting the data table." & Chr(13) & ex.Message, MsgBoxStyle.Critical, "Export Data Table")
             Exit Sub
         End Try
         csvFile.Close()
-        Call Log.logMsg(LogLevels.Information, "EXP: [" & maxCampioniFreq.ToString & "] records written.")
-        Call Log.logMsg(LogLevels.Information, "EXP: Close file: " & filename & ".")
+        Call Log.logMsg(Log.MessageType.Normal, "EXP: [" & maxCampioniFreq.ToString & "] records written.")
+        Call Log.logMsg(Log.MessageType.Normal, "EXP: Close file: " & filename & ".")
         MsgBox("Data Table #" & occur.ToString & " succesfully exported to: " & filename, MsgBoxStyle.Information, "Export Data Table")
 
     End Sub
@@ -244,11 +244,11 @@ Public Class frmExportCSV
         Dim swr_Value As Single
         Dim rl_Value As Single
         Dim csvFile As System.IO.StreamWriter
-        Call Log.logMsg(LogLevels.Information, "EXP: start exporting [" & txtFile.Text & "]")
+        Call Log.logMsg(Log.MessageType.Normal, "EXP: start exporting [" & txtFile.Text & "]")
         Try
             'Create the file
             csvFile = New System.IO.StreamWriter(fileName, True)
-            Call Log.logMsg(LogLevels.Information, "EXP: open file [" & fileName & "].")
+            Call Log.logMsg(Log.MessageType.Normal, "EXP: open file [" & fileName & "].")
 
             ' Write the header.
             csvFile.Write("ROW" & separator & "FREQ" & separator & "RL0" & separator & "SWR0" & separator & _
@@ -276,13 +276,13 @@ Public Class frmExportCSV
                 csvFile.Write(Chr(13) & Chr(10))
             Next
         Catch ex As Exception
-            Call Log.logMsg(LogLevels.Errore, "EXP: file [" & fileName & "] error: [" & ex.Message & ".]")
+            Call Log.logMsg(Log.MessageType.Error, "EXP: file [" & fileName & "] error: [" & ex.Message & ".]")
             MsgBox("Error exporting the data table." & Chr(13) & ex.Message, MsgBoxStyle.Critical, "Export Data Table")
             Exit Sub
         End Try
         csvFile.Close()
-        Call Log.logMsg(LogLevels.Information, "EXP: [" & maxCampioniFreq.ToString & "] records written.")
-        Call Log.logMsg(LogLevels.Information, "EXP: close file [" & fileName & "].")
+        Call Log.logMsg(Log.MessageType.Normal, "EXP: [" & maxCampioniFreq.ToString & "] records written.")
+        Call Log.logMsg(Log.MessageType.Normal, "EXP: close file [" & fileName & "].")
         MsgBox("Data Table succesfully exported to: " & fileName, MsgBoxStyle.Information, "Export Data Table")
     End Sub
 End Class

@@ -620,7 +620,7 @@ Public Sub btnSwrAnalyze_Click(ByVal sender As Object, ByVal e As System.EventAr
         frmSwrAnalyze.Visible = False
         ' The rest of newMarker keeps its default values. Only the type is set, which clears the
         ' extended marker.
-        newMarker.type = scaleScreen.enExMarkerType.markerNONE
+        newMarker.type = 0
         activePanel.extendedMarker = newMarker
     Else
         btnSwrAnalyze.FlatStyle = FlatStyle.Flat

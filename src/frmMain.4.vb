@@ -194,7 +194,7 @@ Partial Public Class frmMain
         End Select
 
         ' This runs after the view setup, so the offline state is applied last.
-        If frmConnectAnalyzer.status = frmMain.runningStatus.isOffline Then
+        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.offLine Then
             setOnLine(False)
         End If
     End Sub
@@ -349,7 +349,7 @@ Partial Public Class frmMain
     Private Sub tsmSetUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmSetUp.Click
         ' A running sweep is stopped before setup opens, except in the generator view. Only
         ' isRunning is checked here, while calibrate also stops on isSweeping.
-        If frmConnectAnalyzer.status = frmMain.runningStatus.isOnline AndAlso myFlagView <> 1 AndAlso runStatus = frmMain.runningStatus.isRunning Then
+        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine AndAlso myFlagView <> 1 AndAlso runStatus = frmMain.runningStatus.Sweeping Then
             btnStartStop_Click(Me, Nothing)
         End If
         ' Holding Ctrl while opening setup turns debug on and stores it, so it stays on in later
@@ -364,7 +364,7 @@ Partial Public Class frmMain
         frmSetUp.Dispose()
     End Sub
     Private Sub tsmCalibrate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmCalibrate.Click
-        If frmConnectAnalyzer.status = frmMain.runningStatus.isOnline AndAlso myFlagView <> 1 AndAlso (runStatus = frmMain.runningStatus.isRunning Or runStatus = frmMain.runningStatus.isSweeping) Then btnStartStop_Click(Me, Nothing)
+        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine AndAlso myFlagView <> 1 AndAlso (runStatus = frmMain.runningStatus.Sweeping Or runStatus = frmMain.runningStatus.SweepingOneShot) Then btnStartStop_Click(Me, Nothing)
         frmCalibrate.ShowDialog()
     End Sub
 

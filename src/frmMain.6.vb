@@ -111,7 +111,7 @@ Partial Public Class frmMain
         Dim sw As Stopwatch = New Stopwatch
 
         ' force tab 1
-        If myFlagView <> myViews.frmIdle Then
+        If myFlagView <> viewMode.Swr Then
             ' The Stopwatch measures wall-clock time, so the figures include GUI and USB overhead
             ' as well as the unit's own stepping.
             tcSweep.SelectedIndex = 0
@@ -290,7 +290,7 @@ Partial Public Class frmMain
         frmConnectAnalyzer.sendCMD(":11000000000" & vbCr)
         ' switch-off rf generator / restore frequency 
         Select Case myFlagView
-            Case myViews.frmSignalGenerator
+            Case viewMode.GenCw
                 enableRfGenerator()
             Case Else
                 If Not CBool(reg.registryRead("DDS", "PowerDown", True)) Then

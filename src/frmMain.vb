@@ -42,7 +42,7 @@ Partial Public Class frmMain
     Friend WithEvents rbMultiScan3 As System.Windows.Forms.RadioButton
     Friend WithEvents rbMultiScan2 As System.Windows.Forms.RadioButton
     Friend WithEvents rbMultiScan1 As System.Windows.Forms.RadioButton
-    Friend WithEvents PanelSWR2 As SwrAnalyzer.panelSWR
+    Friend WithEvents PanelSWR2 As SwrAnalyzer.panelSweep
     Friend WithEvents tpSwr As System.Windows.Forms.TabPage
     Friend WithEvents PanelSWRFreq As System.Windows.Forms.Panel
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
@@ -73,7 +73,7 @@ Partial Public Class frmMain
     Friend WithEvents rbSwr3 As System.Windows.Forms.Button
     Friend WithEvents rbSwr2 As System.Windows.Forms.Button
     Friend WithEvents rbSwr1 As System.Windows.Forms.Button
-    Friend WithEvents PanelSWR1 As SwrAnalyzer.panelSWR
+    Friend WithEvents PanelSWR1 As SwrAnalyzer.panelSweep
     Friend WithEvents tcSweep As System.Windows.Forms.TabControl
     Friend WithEvents twsGenerator As SwrAnalyzer.thumbWheelSwitch
 

@@ -53,9 +53,9 @@ Public Class frmPrintGraph
         rtbTitle.Text = reg.registryRead("Notes", "UserTitle", " ")
 
         Select Case frmMain.activeView
-            Case CommonFunctions.GraphView.multiScan
+            Case CommonFunctions.viewMode.MultiSwr
                 rbMultiScan.Checked = True
-            Case CommonFunctions.GraphView.swrSweep
+            Case CommonFunctions.viewMode.Swr
                 rbSwr.Checked = True
                 frmMain.tcSweep.SelectedIndex = 0
             Case Else
@@ -108,7 +108,7 @@ Public Class frmPrintGraph
             pagePoint.Y = printTitolo(e, pagePoint).Y
             pagePoint.X = 0
             pagePoint.Y = activePanel.printGraph(e, pagePoint).Y + 10
-            If frmMain.activeView = CommonFunctions.GraphView.multiScan Then
+            If frmMain.activeView = CommonFunctions.viewMode.MultiSwr Then
                 pagePoint.Y = printLegenda(e, pagePoint).Y + 10
             End If
         End If

@@ -40,13 +40,13 @@ Public Class frmPrintTable
     End Sub
     Private Sub frmPrintTable_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Location = frmPos
-        If frmMain.activeView = AnalyzerView.swr Then
+        If frmMain.activeView = CommonFunctions.viewMode.Swr Then
             rbSwr.Checked = True
             tableNr = 0
             rtbTitle.Text = "SWR Data Table #0"
         Else
             ' The sweep view always prints the SWR table and switches the main tab to match.
-            If frmMain.activeView = AnalyzerView.sweep Then
+            If frmMain.activeView = CommonFunctions.viewMode.GenCw Then
                 frmMain.tcSweep.SelectedIndex = 0
                 rbSwr.Checked = True
                 tableNr = 0

@@ -57,7 +57,7 @@ Partial Public Class frmSetUp
         '
         '   Save ADC section.
         '
-        reg.registryWrite("ADC", "VrefPlus", nudVrefPlus.Value)
+        reg.registryWrite("ADC", "VRefPlus", nudVrefPlus.Value)
         Log.logMsg(0, "SET: Vref Plus [" & nudVrefPlus.Value.ToString & "] mV.")
         ' vRefPlus and calibStep are compared as the dialog's baseline, so they must hold the
         ' values that were in effect before editing. Any difference in either one counts as a

@@ -1,4 +1,4 @@
-Imports scaleScreen
+Imports SwrAnalyzer.scaleScreen
 
 Namespace SwrAnalyzer
 Public Class frmSwrAnalyze

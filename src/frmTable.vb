@@ -53,10 +53,10 @@ Public Class frmTable
         ' One marker position, at index 0.
         ReDim marker.position(0)
         If flagDebug Then
-            marker.type = scaleScreen.eMarkerType.Line
+            marker.type = 1
         Else
             ' In debug mode a Line marker replaces the cleared one instead of None.
-            marker.type = scaleScreen.eMarkerType.None
+            marker.type = 0
         End If
         activePanel.extendedMarker = marker
 
@@ -120,7 +120,7 @@ Public Class frmTable
                 ' rename columns header
                 .Columns(1).HeaderText = "RL dB"
                 ' check for SWR scale
-                If tipoScala = scaleScreen.eScaleType.SWR Then
+                If tipoScala = CommonFunctions.ScaleMode.Swr Then
                     .Columns(3).Visible = False
                 Else
                     .Columns(3).Visible = True

@@ -24,6 +24,10 @@ Public Class panelSweep
         frmMarker.refreshMarker(Me)
     End Sub
 
+    Sub refreshScale()
+        scaleScreen1.refreshScale()
+    End Sub
+
     Overrides Function printGraph(ByVal e As PrintPageEventArgs, ByVal p As PointF) As PointF
 
     End Function

@@ -43,7 +43,7 @@ Module reg
             'and return the default value to us programmatically
             K.SetValue(Key, DefaultValue)
             My.Computer.Registry.CurrentUser.Close()
-            Log.logMsg(Log.VERB_LEVEL_0, "REG: new key [" & Section & "] [" & Key & "] [" & DefaultValue.ToString & "].")
+            Log.logMsg(Log.MessageType.Normal, "REG: new key [" & Section & "] [" & Key & "] [" & DefaultValue.ToString & "].")
             ' Returns the DefaultValue object passed in, not a value read back from the registry.
             Return DefaultValue
         Else
@@ -53,7 +53,7 @@ Module reg
                 K.SetValue(Key, DefaultValue)
                 ' Forces the new value to disk at once.
                 My.Computer.Registry.CurrentUser.Flush()
-                Log.logMsg(Log.VERB_LEVEL_0, "REG: new key [" & Section & "] [" & Key & "] [" & DefaultValue.ToString & "].")
+                Log.logMsg(Log.MessageType.Normal, "REG: new key [" & Section & "] [" & Key & "] [" & DefaultValue.ToString & "].")
             End If
 
             'else returned the value requested
@@ -79,7 +79,7 @@ Module reg
             'write sub-key right away
             K.SetValue(Key, Value)
             My.Computer.Registry.CurrentUser.Close()
-            Log.logMsg(Log.VERB_LEVEL_0, "REG: new key [" & Section & "] [" & Key & "] [" & Value.ToString & "].")
+            Log.logMsg(Log.MessageType.Normal, "REG: new key [" & Section & "] [" & Key & "] [" & Value.ToString & "].")
         Else
             K.SetValue(Key, Value)
             My.Computer.Registry.CurrentUser.Close()
@@ -116,14 +116,14 @@ Module reg
                 If Key IsNot Nothing Then
                     ' False means a missing value raises no error.
                     K.DeleteValue(Key, False)
-                    Log.logMsg(Log.VERB_LEVEL_3, "REG: deleted key: [" & Section & "] [" & Key & "].")
+                    Log.logMsg(Log.MessageType.Warning, "REG: deleted key: [" & Section & "] [" & Key & "].")
                 Else
                     My.Computer.Registry.CurrentUser.DeleteSubKey(subkey)
-                    Log.logMsg(Log.VERB_LEVEL_3, "REG: deleted key: [" & Section & "].")
+                    Log.logMsg(Log.MessageType.Warning, "REG: deleted key: [" & Section & "].")
                 End If
             Else
                 My.Computer.Registry.CurrentUser.DeleteSubKeyTree(subkey)
-                Log.logMsg(Log.VERB_LEVEL_3, "REG: deleted all keys: [" & subkey & "].")
+                Log.logMsg(Log.MessageType.Warning, "REG: deleted all keys: [" & subkey & "].")
             End If
 
             My.Computer.Registry.CurrentUser.Close()
@@ -151,7 +151,7 @@ Module reg
             My.Computer.Registry.CurrentUser.CreateSubKey(subkey)
             My.Computer.Registry.CurrentUser.Close()
             K = My.Computer.Registry.CurrentUser.OpenSubKey(subkey, True)
-            Log.logMsg(Log.VERB_LEVEL_0, "REG: new key [" & Section & "] [" & Key & "] [" & Value.ToString & "].")
+            Log.logMsg(Log.MessageType.Normal, "REG: new key [" & Section & "] [" & Key & "] [" & Value.ToString & "].")
         End If
 
         K.SetValue(Key, Value)
@@ -175,7 +175,7 @@ Module reg
             My.Computer.Registry.CurrentUser.CreateSubKey(subkey)
             My.Computer.Registry.CurrentUser.Close()
             K = My.Computer.Registry.CurrentUser.OpenSubKey(subkey, True)
-            Log.logMsg(Log.VERB_LEVEL_0, "REG: new key [" & Section & "] [" & Key & "] [" & Value.ToString & "].")
+            Log.logMsg(Log.MessageType.Normal, "REG: new key [" & Section & "] [" & Key & "] [" & Value.ToString & "].")
         End If
 
         ' An Integer is stored as a DWORD; WriteString stores text.

@@ -209,7 +209,7 @@ Public Class scanData
         If rowNumber = 0 And frmTable.autoClear Then
             'startandover for a new scan: cleanup previous scan
             If ((test1 > 0) And (test1 <> CommonFunctions.maxCampioniFreq)) Then
-                Log.logMsg(Log.classe.WARN, System.Reflection.MethodBase.GetCurrentMethod().Name & " unaspected clear table [" & test1.ToString & "].")
+                Log.logMsg(Log.MessageType.Warning, System.Reflection.MethodBase.GetCurrentMethod().Name & " unaspected clear table [" & test1.ToString & "].")
             End If
             clearTable()
         End If
@@ -620,7 +620,7 @@ Public Class scanData
                     myQ = (m_myFreq2 * m_myCalib1 - m_myFreq1 * m_myCalib2) / (m_myFreq2 - m_myFreq1)
                 Else
                     'Error...divide by zero!
-                    Log.logMsg(Log.classe.ERR, "scanData.findCalib: calibration table error [duplicate freq].")
+                    Log.logMsg(Log.MessageType.Error, "scanData.findCalib: calibration table error [duplicate freq].")
                     Return calibPoint(calibIndex)
                 End If
 

@@ -1,0 +1,16 @@
+#!/usr/bin/env bash
+# Builds the program, the board stand-in and the tests, then runs the tests under Mono and Xvfb.
+set -uo pipefail
+cd "$(dirname "$0")/.."
+dotnet build tests/SwrAnalyzer.Tests.vbproj -c Release -nologo -v q || exit 1
+if [ -f stubs/build.sh ]; then bash stubs/build.sh || exit 1; fi
+runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
+export HOME=$(mktemp -d) MONO_IOMAP=all SWR_STUBS="$PWD/stubs/bin"
+xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Release/net48/SwrAnalyzer.Tests.dll -noshadow -parallel none -xml "$HOME/results.xml"
+rc=$?
+python3 - "$HOME/results.xml" <<'PY' || rc=1
+import sys, xml.etree.ElementTree as ET
+a = ET.parse(sys.argv[1]).getroot().find('assembly')
+print(f"{a.get('passed')} passed, {a.get('failed')} failed, {a.get('skipped')} skipped")
+PY
+exit $rc
