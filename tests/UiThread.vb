@@ -23,14 +23,19 @@ Public Class UiThread
         ready.WaitOne()
     End Sub
 
-    Public Function Run(Of T)(ByVal f As Func(Of T)) As T
+    ''' <summary>Runs f on the UI thread; fails instead of hanging when the thread does not answer.</summary>
+    Public Function Run(Of T)(ByVal f As Func(Of T), Optional ByVal seconds As Integer = 60) As T
         Start()
-        Return CType(invoker.Invoke(f), T)
+        Dim r = invoker.BeginInvoke(f)
+        If Not r.AsyncWaitHandle.WaitOne(seconds * 1000) Then Throw New TimeoutException("UI thread busy")
+        Return CType(invoker.EndInvoke(r), T)
     End Function
 
-    Public Sub Run(ByVal a As Action)
-        Start()
-        invoker.Invoke(a)
+    Public Sub Run(ByVal a As Action, Optional ByVal seconds As Integer = 60)
+        Run(Function()
+                a()
+                Return True
+            End Function, seconds)
     End Sub
 
     ''' <summary>Queues work that opens a modal dialog, without waiting for it.</summary>

@@ -1,0 +1,133 @@
+Imports System.IO
+Imports System.Text
+
+''' <summary>
+''' The program started as a user starts it, on its own UI thread: the main window opens the
+''' connection dialog with the driver named by the registry.
+''' </summary>
+Public MustInherit Class AppFixture
+    Implements IDisposable
+    Public ReadOnly Ui As New UiThread()
+
+    Protected Sub Setting(ByVal section As String, ByVal key As String, ByVal value As Object)
+        Ui.Run(Sub()
+                   reg.registryKeyValue = "Software\BrareVik\SWR Analyzer\"
+                   reg.registryWrite(section, key, value)
+               End Sub)
+    End Sub
+
+    Protected Sub ShowMain()
+        Ui.Post(Sub() F.frmMain.Show())
+    End Sub
+
+    ''' <summary>Waits for a message box that the program opens, closes it as a user would, and
+    ''' returns its caption; Nothing when none opens.</summary>
+    Public Function CloseMessageBox(Optional ByVal seconds As Integer = 10) As String
+        Dim caption As String = Nothing
+        Ui.WaitFor(Function()
+                       For Each frm As Form In Application.OpenForms
+                           If frm.GetType().Name = "MessageBoxForm" Then
+                               caption = frm.Text
+                               frm.Close()
+                               Return True
+                           End If
+                       Next
+                       Return False
+                   End Function, seconds)
+        Return caption
+    End Function
+
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        Ui.Run(Sub() F.frmMain.Close())
+    End Sub
+End Class
+
+''' <summary>The default HID driver finds no unit here; Continue runs the program offline.</summary>
+Public Class OfflineApp
+    Inherits AppFixture
+    Public ReadOnly NotFoundMessage As String
+    Public ReadOnly StatusBeforeContinue As Integer
+
+    Public Sub New()
+        Setting("ComPort", "ComDrive", "HID")
+        ShowMain()
+        Ui.WaitFor(Function() F.frmConnectAnalyzer.btnContinue.Visible)
+        NotFoundMessage = Ui.Run(Function() F.frmConnectAnalyzer.lblMessage.Text)
+        StatusBeforeContinue = Ui.Run(Function() F.frmConnectAnalyzer.status)
+        Ui.Run(Sub() F.frmConnectAnalyzer.btnContinue.PerformClick())
+        Ui.WaitFor(Function() F.frmMain.Visible)
+        CloseMessageBox()
+    End Sub
+End Class
+
+''' <summary>
+''' The board stand-in (stubs/) on a pseudo-terminal, and the program pointed at it with the BT0
+''' driver, as Setup's Comm tab sets it; Board holds the commands the stand-in received.
+''' </summary>
+Public Class OnlineApp
+    Inherits AppFixture
+    Public ReadOnly Port As String = Path.Combine(Path.GetTempPath(), "swr-board-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly received As New StringBuilder()
+    Private boardProcess As Process
+
+    Public Sub New()
+        StartBoard()
+        Setting("ComPort", "ComDrive", "BT0")
+        Setting("ComPort", "ForceSelection", True)
+        Setting("ComPort", "ForcedPort", Port)
+        ShowMain()
+        Ui.WaitFor(Function() F.frmMain.Visible, 30)
+        CloseMessageBox()
+    End Sub
+
+    Public Sub StartBoard()
+        Dim exe = Path.Combine(Environment.GetEnvironmentVariable("SWR_STUBS"), "Release", "net48", "BoardStandIn.exe")
+        boardProcess = Process.Start(New ProcessStartInfo("mono", """" & exe & """ --port " & Port) With {.UseShellExecute = False, .RedirectStandardError = True})
+        AddHandler boardProcess.ErrorDataReceived, Sub(s, e)
+                                                SyncLock received
+                                                    received.AppendLine(e.Data)
+                                                End SyncLock
+                                            End Sub
+        boardProcess.BeginErrorReadLine()
+        Dim until = DateTime.Now.AddSeconds(20)
+        Do Until File.Exists(Port) OrElse DateTime.Now > until
+            Threading.Thread.Sleep(100)
+        Loop
+    End Sub
+
+    Public Sub StopBoard()
+        If Not boardProcess.HasExited Then boardProcess.Kill()
+        boardProcess.WaitForExit()
+    End Sub
+
+    ''' <summary>What the stand-in printed: each command it received and its reply.</summary>
+    Public ReadOnly Property Board As String
+        Get
+            SyncLock received
+                Return received.ToString()
+            End SyncLock
+        End Get
+    End Property
+
+    Public Sub ClearBoard()
+        SyncLock received
+            received.Clear()
+        End SyncLock
+    End Sub
+
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
+        StopBoard()
+        File.Delete(Port)
+    End Sub
+End Class
+
+<CollectionDefinition("offline")>
+Public Class OfflineCollection
+    Implements ICollectionFixture(Of OfflineApp)
+End Class
+
+<CollectionDefinition("online")>
+Public Class OnlineCollection
+    Implements ICollectionFixture(Of OnlineApp)
+End Class
