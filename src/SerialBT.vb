@@ -483,11 +483,8 @@ Public Class SerialBT
                         Log.logMsg(4, "BT0: scan timer, wrong rxMsg [" & Bytes_To_String2(StrToByteArray(rxMsg)) & "].")
                     End Try
                     If scanMode = 0 Then
-                        ' Uses sampleNr before it is incremented. With start 1000000 and step
-                        ' 1000, samples 0 and 1 both request 1000000 and sample 2 requests
-                        ' 1001000.
-                        freq = freqStart + freqStep * sampleNr
                         sampleNr = sampleNr + 1
+                        freq = freqStart + freqStep * sampleNr
                     Else
                         freq = freqStart
                     End If

@@ -54,7 +54,7 @@ Public Class frmExportCSV
         Log.logTitle("Start Export CSV file")
         ' txtFile and separator must be set before rbAll_Click, because its summary text reads
         ' both.
-        txtFile.Text = reg.registryRead("Export", "ExportFile", getdataDir() & "SwrTable.csv")
+        txtFile.Text = reg.registryRead("Export", "ExportFile", getdataDir() & "\SwrTable.csv")
 
         ' rbAll is checked by default, so this syncs the main form to table 0 and fills the
         ' summary before any user click.

@@ -43,7 +43,7 @@ Public Class frmImportCSV
         scanNumber = 0
         separator = registryRead("Main", "CsvSeparator", ";")
         logTitle("Start Import CSV file")
-        txtFile.Text = registryRead("Import", "ImportFile", getdataDir() & "SwrTable.csv")
+        txtFile.Text = registryRead("Import", "ImportFile", getdataDir() & "\SwrTable.csv")
         ' The chooser is offered only when the remembered file is missing. If it is cancelled, the
         ' missing name stays and the test below fails and closes the form.
         If System.IO.File.Exists(txtFile.Text) = False Then

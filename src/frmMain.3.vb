@@ -42,6 +42,8 @@ Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventA
     Call logTitle("Communication Port")
     ' The dialog is modal, so initGlobal and everything below run only after it closes.
     frmConnectAnalyzer.ShowDialog()
+    ' Mono leaves the owner disabled when a modal dialog ends by hiding itself.
+    Me.Enabled = True
 
     initGlobal()
     Call logMsg(0, "MAIN: frequency steps: [" + maxCampioniFreq.ToString + "].")

@@ -316,10 +316,11 @@ Partial Public Class frmMain
         Dim strPDFName As String
         ' The manual must carry exactly this name and sit in the program folder. It opens in the
         ' viewer associated with PDF files.
-        strPDFName = Application.StartupPath & "\SWR Analyzer Guide.pdf"
+        strPDFName = Path.Combine(Application.StartupPath, "SWR Analyzer Guide.pdf")
 
         If File.Exists(strPDFName) Then
-            System.Diagnostics.Process.Start(strPDFName)
+            ' Mono starts a file only when it is executable; the desktop's opener shows the PDF.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & strPDFName & """") Else Process.Start(strPDFName)
         Else
             logMsg(3, "User Manual not found." & vbNewLine & "[" & strPDFName & "]")
             MsgBox("User Manual not found." & vbNewLine & "Please rename the User Manual to [SWR Analyzer Guide.pdf] and" & vbCr & "copy the file to [" & Application.StartupPath & "\].", MsgBoxStyle.Exclamation, "SWR Analyzer")
@@ -328,10 +329,11 @@ Partial Public Class frmMain
 
     Private Sub tsmWhatIsNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmWhatIsNew.Click
         Dim strPDFName As String
-        strPDFName = Application.StartupPath & "\SWR Analyzer What Is New.pdf"
+        strPDFName = Path.Combine(Application.StartupPath, "SWR Analyzer What Is New.pdf")
 
         If File.Exists(strPDFName) Then
-            System.Diagnostics.Process.Start(strPDFName)
+            ' Mono starts a file only when it is executable; the desktop's opener shows the PDF.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & strPDFName & """") Else Process.Start(strPDFName)
         Else
             logMsg(3, "What Is New not found." & vbNewLine & "[" & strPDFName & "]")
             MsgBox("'What Is New' not found." & vbNewLine & "[" & strPDFName & "]", MsgBoxStyle.Exclamation, "SWR Analyzer")

@@ -30,7 +30,8 @@ Public Class frmMarker
     End Sub
 
     Private Sub frmMarker_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        Me.Size = New Point(198, 407)
+        ' Fitted to the Close button, so the window holds its controls when fonts scale them.
+        Me.ClientSize = New Size(btnClose.Right + 12, btnClose.Bottom + 8)
         ' This is set again here because Form.OnLoad applies the designer's CenterParent placement
         ' before raising Load, overriding the constructor's Location.
         Me.Location = New Point(Me.frmX, Me.frmY)

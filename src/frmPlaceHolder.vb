@@ -32,11 +32,11 @@ Public Class frmPlaceHolder
 
     Public Sub refreshPlaceHolederList()
 
-        ' With an empty list the grid keeps its previous binding and rows.
+        ' An empty list empties the grid.
+        Me.DataGridView1.DataSource = Nothing
         If placeHolderList.Count > 0 Then
-            ' Clearing first forces a rebind; assigning the same list again would not refresh the
-            ' grid.
-            Me.DataGridView1.DataSource = Nothing
+            ' Clearing first (above) forces a rebind; assigning the same list again would not
+            ' refresh the grid.
             Me.DataGridView1.DataSource = placeHolderList
             Me.DataGridView1.Columns(0).Width = 30
             Me.DataGridView1.Columns(1).Width = 30

@@ -68,7 +68,7 @@ Public Class frmSwrAnalyze
                 '************ LOG *************
                 Log.logMsg(0, ssss)
                 '*********** END LOG **********
-                AppendBoldText(ssss & vbCr)
+                AppendBoldText(ssss & vbCrLf)
                 AppendRegularText("SWR: " + currentLine(3).ToString & " ReturnLoss: " & currentLine("RL dB").ToString & "dB" & vbCrLf)
 
 
@@ -82,10 +82,10 @@ Public Class frmSwrAnalyze
 
                 If cbFilter.Checked = True Then
                     dbBandWidth = findDbBandwidth(CInt(currentLine("Row#")), 3)
-                    AppendBoldText("PassBand filter Fc: " + currentLine("Freq") + " Hz" + vbCr)
+                    AppendBoldText("PassBand filter Fc: " + currentLine("Freq") + " Hz" + vbCrLf)
                     AppendRegularText("BandWidth @3dB : ")
                     AppendRegularText(Format(Math.Abs(dbBandWidth.X - dbBandWidth.Y) / 1000, "###,###,##0") & " KHz")
-                    AppendRegularText(" [F1:" & Format(dbBandWidth.Y, "###,###,##0") & "Hz, F2:" & Format(dbBandWidth.X, "###,###,##0") & "Hz]" & vbCr)
+                    AppendRegularText(" [F1:" & Format(dbBandWidth.Y, "###,###,##0") & "Hz, F2:" & Format(dbBandWidth.X, "###,###,##0") & "Hz]" & vbCrLf)
                     Dim qResonance As Single
                     ' Example: Freq 7,100,000 Hz with F1 7,050,000 and F2 7,150,000 gives a
                     ' 100,000 Hz bandwidth and Q 71.0.

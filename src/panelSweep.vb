@@ -28,12 +28,34 @@ Public Class panelSweep
         scaleScreen1.refreshScale()
     End Sub
 
+    ''' <summary>
+    ''' Draws the graph at p (relative to the margins) scaled to the margin width, and returns the
+    ''' point below it.
+    ''' </summary>
     Overrides Function printGraph(ByVal e As PrintPageEventArgs, ByVal p As PointF) As PointF
+        Dim img As Image = exportGraph()
+        Dim w As Single = e.MarginBounds.Width - p.X
+        Dim h As Single = img.Height * w / img.Width
 
+        e.Graphics.DrawImage(img, e.MarginBounds.Left + p.X, e.MarginBounds.Top + p.Y, w, h)
+        p.Y = p.Y + h
+        Return p
     End Function
 
+    ''' <summary>
+    ''' The level scale, the screen and the frequency scale joined as they stand on screen.
+    ''' </summary>
     Overrides Function exportGraph() As Bitmap
-        Return Nothing
+        Dim img As Image = mergeImgUpDown(mergeImgSideBySide(scaleUnitY1.drawToPrinter(), scaleScreen1.drawToPrinter()), scaleFrequency1.drawToPrinter())
+        Dim bmp As New Bitmap(img.Width, img.Height)
+        Dim g As Graphics = Graphics.FromImage(bmp)
+
+        ' The corner right of the screen, which no part covers, keeps the panel's colour (a JPEG
+        ' would turn it black).
+        g.Clear(Me.BackColor)
+        g.DrawImage(img, 0, 0)
+        g.Dispose()
+        Return bmp
     End Function
     Overrides Sub exportTable(ByVal fileName As String)
 

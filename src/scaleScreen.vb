@@ -77,6 +77,18 @@ Public Class scaleScreen
     Dim gridKey As Integer
 
     '-------------------------------------------------------------------------------
+    Public Sub New()
+        InitializeComponent()
+        ReDim penS(1, 3)
+        myFont = New Font("Tahoma", 8, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
+        ' Setup's "cursor position" box (Scale/ShowCursor) is the cursor-places-placeholder flag.
+        flagCursorPos = CBool(registryRead("Scale", "ShowCursor", True))
+        flagShowMarker = CBool(registryRead("Scale", "ShowMarker", False))
+        Call inizializeGridType()
+        Call inizializeBandArray()
+    End Sub
+
+    '-------------------------------------------------------------------------------
     Protected Overloads Overrides Sub OnPaintBackground(ByVal e As System.Windows.Forms.PaintEventArgs)
         ' do nothing
     End Sub
@@ -102,8 +114,7 @@ Public Class scaleScreen
         gridKey = 0
         bmpOut = New Bitmap(Me.Width, Me.Height, Me.CreateGraphics)
         ' Dividing by maxCampioniFreq - 1 puts the last sample exactly on the right edge. The
-        ' screen uses Width / maxCampioniFreq (Resize), so stepX keeps this value until the next
-        ' resize or refreshScale.
+        ' screen uses Width / maxCampioniFreq (Resize), set back at the end.
         stepX = Me.Width / (maxCampioniFreq - 1)
         stepY = Me.Height / maxCampioniVolt
 
@@ -119,7 +130,7 @@ Public Class scaleScreen
         Call Me.drawMarker(formDrawToPrinter)
         formDrawToPrinter.DrawRectangle(System.Drawing.Pens.Black, 0, 0, Me.Width - 1, Me.Height - 1)
 
-        stepX = Me.Width / (maxCampioniFreq - 1)
+        stepX = Me.Width / maxCampioniFreq
         stepY = Me.Height / maxCampioniVolt
 
         Return bmpOut
@@ -1002,7 +1013,7 @@ Public Class scaleScreen
                 Else
                     ' Only lower frequnecy in band
                     rect.X = frequencyToX(bandArrayTemp(n, 0))
-                    rect.Width = maxCampioniFreq - rect.X
+                    rect.Width = maxCampioniFreq * stepX - rect.X
                     If rect.Width > 0 Then
                         gMG.FillRectangle(gridType(gridKey).semiTransBrush, rect)
                         gMG.DrawString(bandArrayTemp(n, 2), myFont, gridType(gridKey).penCursor.Brush, rect.X, 0)
@@ -1021,7 +1032,7 @@ Public Class scaleScreen
                 Else
                     ' Lower and upper frequency out of band 
                     rect.X = 0
-                    rect.Width = maxCampioniFreq
+                    rect.Width = maxCampioniFreq * stepX
                     If rect.Width > 0 Then
                         gMG.FillRectangle(gridType(gridKey).semiTransBrush, rect)
                         gMG.DrawString(bandArrayTemp(n, 2), myFont, gridType(gridKey).penCursor.Brush, rect.X, 0)

@@ -423,12 +423,12 @@ Public Class scanData
     ''' A dip is recorded after 5 non-falling steps in a row, at the row 5 steps back. Another dip
     ''' is armed only after 5 non-rising steps. Equal samples count toward both runs. Example:
     ''' samples 10, 8, 9, 10, 11, 12, 13 give a dip at row 1. The last row is not visited. With no
-    ''' dip found, the single PointF(0, 0) is returned.
+    ''' dip found, an empty array is returned.
     ''' </summary>
     Public Function findDips() As System.Array
 #Region "Local variables"
         Dim newDip As Boolean = True
-        Dim dips() As PointF = New PointF(0) {}
+        Dim dips() As PointF = New PointF(-1) {}
         Dim indexDip As Integer = 0
         Dim stepDec As Integer
         Dim stepUp As Integer
@@ -454,8 +454,7 @@ Public Class scanData
                 stepDec = 0
                 stepUp += 1
                 If (newDip And stepUp >= 5) Then
-                    ' The first dip fills the preallocated element; later ones grow the array by
-                    ' one.
+                    ' Each dip grows the array by one.
                     ReDim Preserve dips(indexDip)
                     dips(indexDip).X = rowCount - 5
                     dips(indexDip).Y = CType(sweepTable.Rows(rowCount - 5)("Freq"), Single)

@@ -1,0 +1,78 @@
+Imports System.Drawing.Printing
+
+''' <summary>The graph: exported as one image, and printed below the title.</summary>
+<Collection("offline")>
+Public Class GraphTests
+    Private ReadOnly app As OfflineApp
+
+    Public Sub New(ByVal app As OfflineApp)
+        Me.app = app
+    End Sub
+
+    ''' <summary>The SWR table gets a flat -15 dB line with a dip to -25 dB, through scanData's own
+    ''' row update.</summary>
+    Private Sub FillSwrTable()
+        F.frmMain.tcSweep.SelectedIndex = 0
+        Dim rows = CommonFunctions.dataTable(0).sweepTable.Rows
+        For i As Integer = 0 To rows.Count - 1
+            Dim row = rows(i).ItemArray
+            row(1) = If(Math.Abs(i - rows.Count \ 2) < 20, -25.0!, -15.0!)
+            CommonFunctions.dataTable(0).updateCsv(i, row)
+        Next
+    End Sub
+
+    Private Shared Function Count(ByVal img As Bitmap, ByVal test As Func(Of Color, Boolean), Optional ByVal fromY As Integer = 0) As Integer
+        Dim n = 0
+        For y As Integer = fromY To img.Height - 1
+            For x As Integer = 0 To img.Width - 1
+                If test(img.GetPixel(x, y)) Then n += 1
+            Next
+        Next
+        Return n
+    End Function
+
+    Private Shared Sub Raise(ByVal doc As PrintDocument, ByVal name As String, ByVal e As Object)
+        GetType(PrintDocument).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(doc, {e})
+    End Sub
+
+    <Fact>
+    Public Sub ExportedImageJoinsTheScalesAndHoldsTheTrace()
+        Dim result = app.Ui.Run(Function()
+                                    FillSwrTable()
+                                    Dim p = F.frmMain.PanelSWR1
+                                    Dim u = p.Controls("ScaleUnitY1"), s = p.Controls("ScaleScreen1"), fq = p.Controls("Scalefrequency1")
+                                    Dim img = p.exportGraph()
+                                    Dim trace = Color.FromArgb(reg.registryRead("Color", "Graph1Print", Color.DarkBlue.ToArgb)).ToArgb
+                                    Return Tuple.Create(img.Size, New Size(Math.Max(u.Width + s.Width, fq.Width), Math.Max(u.Height, s.Height) + fq.Height),
+                                                        Count(img, Function(c) c.ToArgb = trace), s.Width)
+                                End Function)
+        Assert.Equal(result.Item2, result.Item1)
+        Assert.True(result.Item3 >= result.Item4 \ 2, "trace pixels: " & result.Item3)
+    End Sub
+
+    <Fact>
+    Public Sub PrintedPageHoldsTheGraphBelowTheTitle()
+        ' Mono's print controllers need an installed printer, so frmPrintGraph's document prints
+        ' its page straight onto a Letter-sized bitmap (1/100 inch, 1 inch margins).
+        Dim page = app.Ui.Run(Function()
+                                  FillSwrTable()
+                                  Dim doc = F.frmPrintGraph.PrintDocument1
+                                  Dim bmp As New Bitmap(850, 1100)
+                                  Using g = Graphics.FromImage(bmp)
+                                      g.Clear(Color.White)
+                                      Raise(doc, "OnBeginPrint", New PrintEventArgs())
+                                      Raise(doc, "OnPrintPage", New PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing))
+                                  End Using
+                                  Return bmp
+                              End Function)
+        ' The title is the first inked row; the graph's top edge is the first row inked across over
+        ' half the page, and the blue trace lies below it.
+        Dim ink = Function(c As Color) c.R < 200 OrElse c.G < 200 OrElse c.B < 200
+        Dim rows = Enumerable.Range(0, page.Height).Select(Function(y) Enumerable.Range(0, page.Width).Count(Function(x) ink(page.GetPixel(x, y)))).ToList()
+        Dim titleY = rows.FindIndex(Function(n) n > 0)
+        Dim frameY = rows.FindIndex(Function(n) n > page.Width \ 2)
+        Assert.InRange(titleY, 1, page.Height \ 4)
+        Assert.True(frameY > titleY + 5, "title " & titleY & ", graph top " & frameY)
+        Assert.True(Count(page, Function(c) c.B > c.R + 60 AndAlso c.B > c.G + 60, frameY) > 50)
+    End Sub
+End Class
