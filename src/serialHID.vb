@@ -193,7 +193,7 @@ Namespace SwrAnalyzer
 
             Catch ex As Exception
                 Log.logMsg(4, "SerialHID.SendOutputReport exception 2 [" + ex.Message + "].")
-                RaiseEvent ThreadConnectionLost(Me, "HID: writing device removed")
+                OnProcessingConnectionLost(Me, "HID: writing device removed")
                 'report to GUI tread comunicaton is LOST
                 success = False
             End Try
@@ -280,7 +280,7 @@ Namespace SwrAnalyzer
 
             Catch ex As Exception
                 '## handle here the board is unplugged
-                RaiseEvent ThreadConnectionLost(Me, "HID: reading device removed")
+                OnProcessingConnectionLost(Me, "HID: reading device removed")
                 'report to GUI tread comunicaton is LOST
                 success = False
             End Try

@@ -37,8 +37,16 @@ Public MustInherit Class AppFixture
         Return caption
     End Function
 
+    ''' <summary>Closes the main window as the user does, then drops every window, so that the next
+    ''' start makes them anew.</summary>
     Public Overridable Sub Dispose() Implements IDisposable.Dispose
-        Ui.Run(Sub() F.frmMain.Close())
+        Ui.Run(Sub()
+                   F.frmMain.Close()
+                   F.frmConnectAnalyzer.comm?.comCloseCommunications()
+                   For Each form In GetType(Global.My.MyProject.MyForms).GetProperties()
+                       form.SetValue(F, Nothing)
+                   Next
+               End Sub)
     End Sub
 End Class
 
@@ -71,8 +79,12 @@ Public Class OnlineApp
     Private boardProcess As Process
 
     Public Sub New()
+        Me.New("BT0")
+    End Sub
+
+    Protected Sub New(ByVal driver As String)
         StartBoard()
-        Setting("ComPort", "ComDrive", "BT0")
+        Setting("ComPort", "ComDrive", driver)
         Setting("ComPort", "ForceSelection", True)
         Setting("ComPort", "ForcedPort", Port)
         ShowMain()

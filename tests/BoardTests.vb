@@ -255,31 +255,18 @@ Public Class BoardApartTests
     Public Sub VcpAndCdcConnect(ByVal driver As String)
         Using app As New DriverApp(driver)
             Assert.True(app.Ui.WaitFor(Function() F.frmConnectAnalyzer.status = 2))
-            Assert.Contains("[:99] -> [", app.Board.Board)
+            Assert.Contains("[:99] -> [", app.Board)
             Assert.Equal(driver, app.Ui.Run(Function() F.frmConnectAnalyzer.portInUse))
             Assert.True(app.Ui.Run(Function() F.frmMain.btnStartStop.Enabled))
         End Using
     End Sub
 End Class
 
-''' <summary>The program started with the given serial driver against a board stand-in of its own
-''' (OnlineApp sets BT0).</summary>
+''' <summary>The program started against the board stand-in with another serial driver.</summary>
 Public Class DriverApp
-    Inherits AppFixture
-    Public ReadOnly Board As OnlineApp
+    Inherits OnlineApp
 
     Public Sub New(ByVal driver As String)
-        Board = New OnlineApp()
-        Board.Ui.Run(Sub() F.frmConnectAnalyzer.comm.comCloseCommunications())
-        Setting("ComPort", "ComDrive", driver)
-        Setting("ComPort", "ForcedPort", Board.Port)
-        ShowMain()
-        Ui.WaitFor(Function() F.frmMain.Visible, 30)
-        CloseMessageBox()
-    End Sub
-
-    Public Overrides Sub Dispose()
-        MyBase.Dispose()
-        Board.Dispose()
+        MyBase.New(driver)
     End Sub
 End Class

@@ -2,11 +2,12 @@ Imports System.Threading
 
 ''' <summary>
 ''' Runs the program's forms on one UI thread with its own message loop, as the program does; My.Forms
-''' default instances belong to that thread, so every test reaches them through Run.
+''' default instances belong to that thread, so every test reaches them through Run. All instances
+''' share the one thread: Mono's Windows Forms keeps one message queue for the process.
 ''' </summary>
 Public Class UiThread
-    Private invoker As Control
-    Private ready As New ManualResetEvent(False)
+    Private Shared invoker As Control
+    Private Shared ready As New ManualResetEvent(False)
 
     Private Sub Start()
         If invoker IsNot Nothing Then Exit Sub

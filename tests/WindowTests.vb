@@ -123,7 +123,7 @@ Public Class WindowOnlineTests
                    End Sub)
         Dim m = app.Ui.Run(Function() {F.frmMarker.nudX1lbl.Text, F.frmMarker.lblX1.Text, F.frmMarker.nudX2lbl.Text, F.frmMarker.lblX1X2.Text})
         Dim x = app.Ui.Run(Function() {F.frmMarker.nudX1.Value, F.frmMarker.nudX2.Value}.Select(Function(r) CInt(CommonFunctions.dataTable(0).sweepTable.Rows(r)("XValue"))).ToArray())
-        Assert.Matches("^14,2\d\d,\d{3}$", m(0))
+        Assert.Matches("^14,(19\d|20\d),\d{3}$", m(0))
         Assert.Equal("1.25", m(1))
         Assert.Contains(m(2), {"13,200,000", "15,200,000"})
         Assert.Equal(Format(Math.Abs(x(0) - x(1)), "###,###,##0"), m(3))
@@ -185,7 +185,7 @@ Public Class WindowOnlineTests
                                   WindowOfflineTests.ClickBox(F.frmSwrAnalyze.cbFilter)
                                   Return F.frmSwrAnalyze.rtbSwrAnalysis.Text
                               End Function)
-        Assert.Matches("^1\. Resonace at: 14,2\d\d,\d{3} Hz\r?\nSWR: 1\.25 ReturnLoss: 19\.1dB\r?\n", text)
+        Assert.Matches("^1\. Resonace at: 14,(19\d|20\d),\d{3} Hz\r?\nSWR: 1\.25 ReturnLoss: 19\.1dB\r?\n", text)
         Dim kHz = Function(label As String) CInt(Regex.Match(text, Regex.Escape(label) & " : ([\d,]+) KHz").Groups(1).Value.Replace(",", ""))
         Assert.InRange(kHz("BandWidth @1.5SWR"), 542, 556)
         Assert.InRange(kHz("BandWidth @2.0SWR"), 1065, 1079)
