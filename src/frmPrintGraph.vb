@@ -294,7 +294,11 @@ Public Class frmPrintGraph
 
         Try
             Me.PrintPreviewDialog1.Document = Me.PrintDocument1
+            ' Mono keeps the small preview's controller on the document, which leaves the dialog's
+            ' page empty and the small preview failing afterwards.
+            Me.PrintDocument1.PrintController = Nothing
             Me.PrintPreviewDialog1.ShowDialog()
+            Me.PrintDocument1.PrintController = Nothing
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Print Graphic", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try

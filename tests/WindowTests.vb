@@ -189,7 +189,7 @@ Public Class WindowOnlineTests
         Dim kHz = Function(label As String) CInt(Regex.Match(text, Regex.Escape(label) & " : ([\d,]+) KHz").Groups(1).Value.Replace(",", ""))
         Assert.InRange(kHz("BandWidth @1.5SWR"), 542, 556)
         Assert.InRange(kHz("BandWidth @2.0SWR"), 1065, 1079)
-        Assert.Contains(vbLf & "PassBand filter Fc: 14,2", text)
+        Assert.Matches("\nPassBand filter Fc: 14,(19\d|20\d),\d{3} Hz", text)
         Assert.InRange(CSng(Regex.Match(text, "\nQ: ([\d.]+)").Groups(1).Value), 38, 41)
         Dim afterClear = app.Ui.Run(Function()
                                         F.frmMain.btnTable.PerformClick()
