@@ -37,6 +37,12 @@ Public MustInherit Class AppFixture
         Return caption
     End Function
 
+    ''' <summary>Waits until the main window takes clicks: under Mono a modal dialog that has just
+    ''' closed holds its owner disabled for a moment, and a click on it then is lost.</summary>
+    Public Sub WaitForMain()
+        Ui.WaitFor(Function() F.frmMain.Enabled)
+    End Sub
+
     ''' <summary>Closes the main window as the user does, then drops every window, so that the next
     ''' start makes them anew.</summary>
     Public Overridable Sub Dispose() Implements IDisposable.Dispose
@@ -120,6 +126,13 @@ Public Class OnlineApp
             End SyncLock
         End Get
     End Property
+
+    ''' <summary>One Shot clicked as the user clicks it; True when the sweep has ended.</summary>
+    Public Function OneShot() As Boolean
+        WaitForMain()
+        Ui.Post(Sub() F.frmMain.btnOneShot.PerformClick())
+        Return Ui.WaitFor(Function() F.frmMain.status = frmMain.runningStatus.DoNothing AndAlso F.frmMain.btnOneShot.Enabled, 120)
+    End Function
 
     Public Sub ClearBoard()
         SyncLock received

@@ -7,6 +7,7 @@ Public Class BoardTests
 
     Public Sub New(ByVal app As OnlineApp)
         Me.app = app
+        app.WaitForMain()
         app.Ui.Run(Sub() F.frmMain.tcSweep.SelectedIndex = 0)
     End Sub
 
@@ -53,8 +54,7 @@ Public Class BoardTests
                        F.frmMain.twsStart.value = 15200000
                        F.frmMain.twsStop.value = 13200000
                    End Sub)
-        app.Ui.Post(Sub() F.frmMain.btnOneShot.PerformClick())
-        Assert.True(Idle())
+        Assert.True(app.OneShot())
         Assert.Contains("[:11013200000]", app.Board)
         Assert.Contains("[:03]", app.Board)
         Assert.Equal("14,199,900", app.Ui.Run(Function() CommonFunctions.dataTable(0).sweepTable.Rows(300)("Freq")))
@@ -125,8 +125,7 @@ Public Class BoardTests
                    End Sub)
         Assert.Equal("Trace two", app.Ui.Run(Function() F.frmMain.tbMultiScan2.Text))
         Assert.False(app.Ui.Run(Function() F.frmMain.btnStartStop.Visible))
-        app.Ui.Post(Sub() F.frmMain.btnOneShot.PerformClick())
-        Assert.True(Idle())
+        Assert.True(app.OneShot())
         Assert.InRange(CInt(DipFrequency(2)), 14150000, 14250000)
         app.Ui.Run(Sub() F.frmMain.btnMultiscanClear.PerformClick())
         Assert.Equal(0, app.Ui.Run(Function() CInt(CommonFunctions.dataTable(2).sweepTable.Rows(300)("SampleADC"))))
@@ -159,8 +158,7 @@ Public Class BoardTests
                        F.frmMain.twsStart.value = 13200000
                        F.frmMain.twsStop.value = 15200000
                    End Sub)
-        app.Ui.Post(Sub() F.frmMain.btnOneShot.PerformClick())
-        Assert.True(Idle())
+        Assert.True(app.OneShot())
         app.Ui.Post(Sub() F.frmMain.tsmImportSWRA.PerformClick())
         Assert.Equal("Import from SWRA Board", app.CloseMessageBox())
         Assert.Contains("[:27] -> [:27013200000000003333", app.Board)

@@ -92,6 +92,7 @@ Public Class FileTests
         OpenDialog(Function() F.frmMain.tsmImportCSV, Function() F.frmImportCSV)
         app.Ui.Post(Sub() F.frmImportCSV.btnImport.PerformClick())
         Assert.Equal("Import Data Table", app.CloseMessageBox())
+        app.WaitForMain()
         app.Ui.Run(Sub() F.frmMain.btnTable.PerformClick())
         Assert.Equal(2000000, app.Ui.Run(Function() CInt(F.frmMain.twsStart.value)))
         Assert.Equal(32000000, app.Ui.Run(Function() CInt(F.frmMain.twsStop.value)))

@@ -9,6 +9,7 @@ Public Class WindowOfflineTests
 
     Public Sub New(ByVal app As OfflineApp)
         Me.app = app
+        app.WaitForMain()
     End Sub
 
     ''' <summary>A mouse button released on the graph at x, y, as the user's click raises it.</summary>
@@ -97,6 +98,7 @@ Public Class WindowOnlineTests
 
     Public Sub New(ByVal app As OnlineApp)
         Me.app = app
+        app.WaitForMain()
         app.Ui.Run(Sub() F.frmMain.tcSweep.SelectedIndex = 0)
     End Sub
 
@@ -106,8 +108,7 @@ Public Class WindowOnlineTests
                        F.frmMain.twsStart.value = 13200000
                        F.frmMain.twsStop.value = 15200000
                    End Sub)
-        app.Ui.Post(Sub() F.frmMain.btnOneShot.PerformClick())
-        Assert.True(app.Ui.WaitFor(Function() F.frmMain.status = frmMain.runningStatus.DoNothing AndAlso F.frmMain.btnOneShot.Enabled, 120))
+        Assert.True(app.OneShot())
     End Sub
 
     ''' <summary>Job 15: Min and Max put M1 on the dip and M2 on the worst row, with their SWR and
