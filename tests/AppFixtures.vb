@@ -1,3 +1,4 @@
+Imports System.Drawing.Printing
 Imports System.IO
 Imports System.Text
 
@@ -127,11 +128,16 @@ Public Class OnlineApp
         End Get
     End Property
 
+    ''' <summary>Waits until no sweep runs and One Shot can be clicked again.</summary>
+    Public Function Idle() As Boolean
+        Return Ui.WaitFor(Function() F.frmMain.status = frmMain.runningStatus.DoNothing AndAlso F.frmMain.btnOneShot.Enabled, 120)
+    End Function
+
     ''' <summary>One Shot clicked as the user clicks it; True when the sweep has ended.</summary>
     Public Function OneShot() As Boolean
         WaitForMain()
         Ui.Post(Sub() F.frmMain.btnOneShot.PerformClick())
-        Return Ui.WaitFor(Function() F.frmMain.status = frmMain.runningStatus.DoNothing AndAlso F.frmMain.btnOneShot.Enabled, 120)
+        Return Idle()
     End Function
 
     Public Sub ClearBoard()
@@ -146,6 +152,27 @@ Public Class OnlineApp
         File.Delete(Port)
     End Sub
 End Class
+
+''' <summary>
+''' A document's page as its print draws it, on a white Letter-sized bitmap (1/100 inch, 1 inch
+''' margins): Mono's print controllers need an installed printer, so the document's own BeginPrint
+''' and PrintPage are raised onto the bitmap.
+''' </summary>
+Friend Module PrintedPage
+    Public Function PrintOnBitmap(ByVal doc As PrintDocument) As Bitmap
+        Dim page As New Bitmap(850, 1100)
+        Using g = Graphics.FromImage(page)
+            g.Clear(Color.White)
+            Raise(doc, "OnBeginPrint", New PrintEventArgs())
+            Raise(doc, "OnPrintPage", New PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing))
+        End Using
+        Return page
+    End Function
+
+    Private Sub Raise(ByVal doc As PrintDocument, ByVal name As String, ByVal e As Object)
+        GetType(PrintDocument).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(doc, {e})
+    End Sub
+End Module
 
 <CollectionDefinition("offline")>
 Public Class OfflineCollection

@@ -11,10 +11,6 @@ Public Class BoardTests
         app.Ui.Run(Sub() F.frmMain.tcSweep.SelectedIndex = 0)
     End Sub
 
-    Private Function Idle() As Boolean
-        Return app.Ui.WaitFor(Function() F.frmMain.status = frmMain.runningStatus.DoNothing AndAlso F.frmMain.btnOneShot.Enabled, 120)
-    End Function
-
     ''' <summary>Row with the lowest SWR of a table.</summary>
     Private Function DipFrequency(ByVal table As Integer) As String
         Return app.Ui.Run(Function()
@@ -37,7 +33,7 @@ Public Class BoardTests
         app.Ui.WaitFor(Function() CommonFunctions.dataTable(0).lastRow > 30, 60)
         Assert.True(app.Ui.Run(Function() CommonFunctions.dataTable(0).lastRow) > 30)
         app.Ui.Run(Sub() F.frmMain.btnStartStop.PerformClick())
-        Assert.True(Idle())
+        Assert.True(app.Idle())
         Assert.Contains("[:11013200000]", app.Board)
         Assert.Contains("[:14000000600]", app.Board)
         Assert.Contains("[:01]", app.Board)
@@ -77,7 +73,7 @@ Public Class BoardTests
         Assert.Contains("[:11013000000]", app.Board)
         Assert.Equal("Stop", app.Ui.Run(Function() F.frmMain.btnStartStop.Text))
         app.Ui.Run(Sub() F.frmMain.btnStartStop.PerformClick())
-        Assert.True(Idle())
+        Assert.True(app.Idle())
     End Sub
 
     ''' <summary>Job 10: band buttons of the setup's region (plus the 250 kHz edge), Full and C1.</summary>
@@ -147,7 +143,7 @@ Public Class BoardTests
         Assert.Equal("SWR 1.25", app.Ui.Run(Function() F.frmMain.pbSwr1.Text))
         Assert.Equal(12, app.Ui.Run(Function() F.frmMain.pbSwr1.Position))
         app.Ui.Run(Sub() F.frmMain.tcSweep.SelectedIndex = 0)
-        Assert.True(Idle())
+        Assert.True(app.Idle())
     End Sub
 
     ''' <summary>Job 22: the board's stored sweep (600 points as the program sent it) is capped
@@ -187,7 +183,7 @@ Public Class BoardTests
         Assert.Equal(Color.LightGreen, app.Ui.Run(Function() F.frmCalibrate.lblShort.BackColor))
         app.Ui.Run(Sub() F.frmCalibrate.btnExit.PerformClick())
         app.Ui.Run(Sub() F.frmMain.tcSweep.SelectedIndex = 0)
-        Assert.True(Idle())
+        Assert.True(app.Idle())
     End Sub
 
     ''' <summary>Job 27 (part): Setup's Evaluate Scan Time runs one sweep and reports its time.</summary>
@@ -204,7 +200,7 @@ Public Class BoardTests
         Assert.Equal("Scan time test", app.CloseMessageBox(120))
         Assert.Contains("[:15000000001]", app.Board)
         app.Ui.Run(Sub() F.frmSetUp.btnExit.PerformClick())
-        Assert.True(Idle())
+        Assert.True(app.Idle())
     End Sub
 End Class
 

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Drawing.Printing
 
 ''' <summary>Jobs 20, 21 and 25: export and import of the data tables as CSV, print of a table.</summary>
 <Collection("offline")>
@@ -109,11 +108,7 @@ Public Class FileTests
         OpenDialog(Function() F.frmMain.tsmPrintTable, Function() F.frmPrintTable)
         app.CloseMessageBox(3)
         Dim inkRows = app.Ui.Run(Function()
-                                     Dim page As New Bitmap(850, 1100)
-                                     Dim g = Graphics.FromImage(page)
-                                     g.Clear(Color.White)
-                                     Dim e As New PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
-                                     GetType(PrintDocument).GetMethod("OnPrintPage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F.frmPrintTable.PrintDocument1, {e})
+                                     Dim page = PrintOnBitmap(F.frmPrintTable.PrintDocument1)
                                      F.frmPrintTable.Close()
                                      Dim rows As New List(Of Integer)
                                      For y = 100 To 999

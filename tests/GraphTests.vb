@@ -1,5 +1,3 @@
-Imports System.Drawing.Printing
-
 ''' <summary>The graph: exported as one image, and printed below the title.</summary>
 <Collection("offline")>
 Public Class GraphTests
@@ -31,10 +29,6 @@ Public Class GraphTests
         Return n
     End Function
 
-    Private Shared Sub Raise(ByVal doc As PrintDocument, ByVal name As String, ByVal e As Object)
-        GetType(PrintDocument).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(doc, {e})
-    End Sub
-
     <Fact>
     Public Sub ExportedImageJoinsTheScalesAndHoldsTheTrace()
         Dim result = app.Ui.Run(Function()
@@ -52,18 +46,9 @@ Public Class GraphTests
 
     <Fact>
     Public Sub PrintedPageHoldsTheGraphBelowTheTitle()
-        ' Mono's print controllers need an installed printer, so frmPrintGraph's document prints
-        ' its page straight onto a Letter-sized bitmap (1/100 inch, 1 inch margins).
         Dim page = app.Ui.Run(Function()
                                   FillSwrTable()
-                                  Dim doc = F.frmPrintGraph.PrintDocument1
-                                  Dim bmp As New Bitmap(850, 1100)
-                                  Using g = Graphics.FromImage(bmp)
-                                      g.Clear(Color.White)
-                                      Raise(doc, "OnBeginPrint", New PrintEventArgs())
-                                      Raise(doc, "OnPrintPage", New PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing))
-                                  End Using
-                                  Return bmp
+                                  Return PrintOnBitmap(F.frmPrintGraph.PrintDocument1)
                               End Function)
         ' The title is the first inked row; the graph's top edge is the first row inked across over
         ' half the page, and the blue trace lies below it.
