@@ -26,4 +26,8 @@ trap 'exit 130' INT TERM
 for i in $(seq 100); do [ -e "$PORT" ] && break; sleep 0.1; done
 echo "board stand-in on $PORT, log in $LOG"
 
-MONO_IOMAP=all LD_PRELOAD="$PWD/stubs/bin/ptymodem.so" mono src/bin/Release/net48/SwrAnalyzer.exe
+EXE="$PWD/src/bin/Release/net48/SwrAnalyzer.exe"
+MONO_IOMAP=all LD_PRELOAD="$PWD/stubs/bin/ptymodem.so" mono "$EXE"
+# SetUp, Calibrate and the imports restart the program from the same exe: the stand-in is kept
+# until the last of them ends.
+while pgrep -f "$EXE" >/dev/null; do sleep 1; done

@@ -130,26 +130,26 @@ Public Class frmExportCSV
     End Sub
 
     Private Sub getExportParameters()
-        rtbImport.Text = "Exporting to: " & txtFile.Text & Chr(13)
-        rtbImport.AppendText("Separator character: [ " & separator & " ]" & Chr(13) & Chr(13))
-        rtbImport.AppendText("Start Frequency : " & Format(frmMain.twsStart.value, "###,###,##0") & " Hz" & Chr(13))
-        rtbImport.AppendText("Point of Measure: " & Format(maxCampioniFreq, "###,###,##0") & Chr(13))
+        rtbImport.Text = "Exporting to: " & txtFile.Text & vbCrLf
+        rtbImport.AppendText("Separator character: [ " & separator & " ]" & vbCrLf & vbCrLf)
+        rtbImport.AppendText("Start Frequency : " & Format(frmMain.twsStart.value, "###,###,##0") & " Hz" & vbCrLf)
+        rtbImport.AppendText("Point of Measure: " & Format(maxCampioniFreq, "###,###,##0") & vbCrLf)
         If rbAll.Checked Then
             ' By the time Click fires, the clicked option is already Checked, so this text shows
             ' the new choice.
-            rtbImport.Text += Chr(13) & "Export ALL TABLES"
+            rtbImport.Text += vbCrLf & "Export ALL TABLES"
 
         ElseIf rbSWR.Checked Then
-            rtbImport.Text += Chr(13) & "Export SWR Table"
+            rtbImport.Text += vbCrLf & "Export SWR Table"
 
         ElseIf rbMultiScan1.Checked Then
-            rtbImport.Text += Chr(13) & "Export MultiScan Table #1"
+            rtbImport.Text += vbCrLf & "Export MultiScan Table #1"
 
         ElseIf rbMultiScan2.Checked Then
-            rtbImport.Text += Chr(13) & "Export MultiScan Table #2"
+            rtbImport.Text += vbCrLf & "Export MultiScan Table #2"
 
         ElseIf rbMultiScan3.Checked Then
-            rtbImport.Text += Chr(13) & "Export MultiScan Table #3"
+            rtbImport.Text += vbCrLf & "Export MultiScan Table #3"
 
         End If
 

@@ -44,9 +44,9 @@ Public Class frmImportCSV
         separator = registryRead("Main", "CsvSeparator", ";")
         logTitle("Start Import CSV file")
         txtFile.Text = registryRead("Import", "ImportFile", getdataDir() & "\SwrTable.csv")
-        ' The chooser is offered only when the remembered file is missing. If it is cancelled, the
-        ' missing name stays and the test below fails and closes the form.
-        If System.IO.File.Exists(txtFile.Text) = False Then
+        ' The chooser is offered when the remembered file is missing or fails the test. If it is
+        ' cancelled, that name stays and the test below fails and closes the form.
+        If System.IO.File.Exists(txtFile.Text) = False OrElse Me.testImportParameters() = False Then
             Me.getImportFilename()
         End If
         If Me.testImportParameters() = False Then
@@ -155,15 +155,15 @@ Public Class frmImportCSV
             Return False
         End Try
 
-        rtbImport.Text = "Importing from: " & txtFile.Text & vbCr & vbCr
-        rtbImport.AppendText("Start Frequency : " & Format(startFrequency, "###,###,##0") & " Hz" & vbCr)
-        rtbImport.AppendText("Stop Frequency  : " & Format(stopFrequency, "###,###,##0") & " Hz" & vbCr)
-        rtbImport.AppendText("Step Frequency  : " & Format(stepFrequency, "###,###,##0") & " Hz" & vbCr)
-        rtbImport.AppendText("Point of Measure: " & Format(stepNr, "###,###,##0") & vbCr)
+        rtbImport.Text = "Importing from: " & txtFile.Text & vbCrLf & vbCrLf
+        rtbImport.AppendText("Start Frequency : " & Format(startFrequency, "###,###,##0") & " Hz" & vbCrLf)
+        rtbImport.AppendText("Stop Frequency  : " & Format(stopFrequency, "###,###,##0") & " Hz" & vbCrLf)
+        rtbImport.AppendText("Step Frequency  : " & Format(stepFrequency, "###,###,##0") & " Hz" & vbCrLf)
+        rtbImport.AppendText("Point of Measure: " & Format(stepNr, "###,###,##0") & vbCrLf)
 
         If frmMain.twsStart.value = Me.startFrequency And frmMain.twsStop.value = Me.stopFrequency Then
         Else
-            rtbImport.Text = rtbImport.Text & vbCr & "ALL CURRENT TABLES WILL BE ERASED"
+            rtbImport.Text = rtbImport.Text & vbCrLf & "ALL CURRENT TABLES WILL BE ERASED"
         End If
         Return True
     End Function

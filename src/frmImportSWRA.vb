@@ -136,15 +136,15 @@ Public Class frmImportSWRA
             End If
             Return False
         End If
-        rtbImport.Text = "Importing from SWRA Buffer:" + vbCr + vbCr + _
-                         "Start Frequency: " + Format(startFrequency, "###,###,##0") + " Hz" + vbCr + _
-                         "Stop Frequency : " + Format(stopFrequency, "###,###,##0") + " Hz" + vbCr + _
-                         "Step Frequency : " + Format(stepFrequency, "###,###,##0") + " Hz" + vbCr + _
-                         "Points of measure: " + stepNr.ToString + vbCr
+        rtbImport.Text = "Importing from SWRA Buffer:" + vbCrLf + vbCrLf + _
+                         "Start Frequency: " + Format(startFrequency, "###,###,##0") + " Hz" + vbCrLf + _
+                         "Stop Frequency : " + Format(stopFrequency, "###,###,##0") + " Hz" + vbCrLf + _
+                         "Step Frequency : " + Format(stepFrequency, "###,###,##0") + " Hz" + vbCrLf + _
+                         "Points of measure: " + stepNr.ToString + vbCrLf
         ' Same test as in prepareToImport: only a change of start or stop erases the tables.
         If (frmMain.twsStart.value = startFrequency And frmMain.twsStop.value = stopFrequency) Then
         Else
-            rtbImport.Text = rtbImport.Text + vbCr + "ALL CURRENT TABLES WILL BE ERASED"
+            rtbImport.Text = rtbImport.Text + vbCrLf + "ALL CURRENT TABLES WILL BE ERASED"
         End If
         Return True
     End Function

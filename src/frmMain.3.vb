@@ -147,6 +147,7 @@ Private Sub connectionOff(ByVal sender As Object, ByVal status As String)
     pbSwr1.Position = 0
     pbSwr1.Text = ""
     Call setOnLine(False)
+    enableMenu(True)
     Call logMsg(4, "frmMain.connectionOff [" + status + "] connection lost.")
     ' Setting runStatus to 1 also ends the one-shot wait loop.
     runStatus = 1

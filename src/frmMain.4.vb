@@ -468,19 +468,23 @@ Partial Public Class frmMain
         For Each proc In System.Diagnostics.Process.GetProcesses
             ' The match is a case-insensitive substring, so this process matches too. It is
             ' skipped because its own start time is never earlier than itself.
-            If InStr(proc.ProcessName, "SWRA", CompareMethod.Text) > 0 Then
+            Try
+                If InStr(proc.ProcessName, "SWRA", CompareMethod.Text) > 0 Then
 
-                ' Search for a match in the process name.
-                If (proc.StartTime < selfProc.StartTime) Then
+                    ' Search for a match in the process name.
+                    If (proc.StartTime < selfProc.StartTime) Then
 
-                    ' There is a match and this instance is newer.
-                    MessageBox.Show("Another instance is already running.", "Already Running [" & proc.ProcessName & "]", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        ' There is a match and this instance is newer.
+                        MessageBox.Show("Another instance is already running.", "Already Running [" & proc.ProcessName & "]", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
-                    ' Indicate that the other instance was found.
-                    Return True
+                        ' Indicate that the other instance was found.
+                        Return True
+                    End If
+
                 End If
-
-            End If
+            Catch ex As InvalidOperationException
+                ' The process ended while it was read: it is no other instance.
+            End Try
         Next
 
         ' The instance is first.

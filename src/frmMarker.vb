@@ -90,7 +90,8 @@ Public Class frmMarker
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         ' Close marker form; 
-        frmMain.btnMarker_Click(Me, Nothing)
+        frmMain.btnMarker.FlatStyle = Windows.Forms.FlatStyle.System
+        Me.Visible = False
     End Sub
 
     Private Sub btnM1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnM1.Click

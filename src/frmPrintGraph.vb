@@ -290,6 +290,12 @@ Public Class frmPrintGraph
 
     End Sub
 
+    Private Sub rtbTitle_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles rtbTitle.MouseDown
+        ' Under Mono the small preview's hidden "Printing" window keeps the keyboard focus, and a
+        ' click alone does not take it back.
+        rtbTitle.Focus()
+    End Sub
+
     Private Sub btnPrintPreview_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPrintPreview.Click
 
         Try
@@ -309,7 +315,13 @@ Public Class frmPrintGraph
 
         If (PrintDialog1.ShowDialog() = DialogResult.OK) Then
             PrintDialog1.Document = PrintDocument1
-            PrintDialog1.Document.Print()
+            Try
+                ' Mono leaves a preview's controller on the document, which prints into the preview.
+                PrintDialog1.Document.PrintController = New StandardPrintController
+                PrintDialog1.Document.Print()
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, "Print Graphic", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End Try
         End If
 
     End Sub

@@ -287,10 +287,19 @@ Public Class frmPrintTable
         Return pos
     End Function
 
+    Private Sub rtbTitle_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles rtbTitle.MouseDown
+        ' Under Mono the small preview's hidden "Printing" window keeps the keyboard focus, and a
+        ' click alone does not take it back.
+        rtbTitle.Focus()
+    End Sub
+
     Private Sub btnPrintPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrintPreview.Click
         Try
             PrintPreviewDialog1.Document = PrintDocument1
+            ' As in frmPrintGraph: Mono keeps the small preview's controller on the document.
+            PrintDocument1.PrintController = Nothing
             PrintPreviewDialog1.ShowDialog()
+            PrintDocument1.PrintController = Nothing
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Print Graphic", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
@@ -299,7 +308,13 @@ Public Class frmPrintTable
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         If PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             PrintDialog1.Document = PrintDocument1
-            PrintDialog1.Document.Print()
+            Try
+                ' Mono leaves a preview's controller on the document, which prints into the preview.
+                PrintDialog1.Document.PrintController = New StandardPrintController
+                PrintDialog1.Document.Print()
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, "Print Graphic", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End Try
         End If
     End Sub
 

@@ -67,9 +67,9 @@ Public Class frmTable
     '
     '
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        ' Closing goes through the main form's table button handler. ControlBox is off, so this
-        ' button is the only close control on the window.
-        frmMain.btnTable_Click(Me, Nothing)
+        ' ControlBox is off, so this button is the only close control on the window.
+        frmMain.btnTable.FlatStyle = Windows.Forms.FlatStyle.System
+        Me.Visible = False
     End Sub
     '
     ' QUESTO PER LA NUOVA VERSIONE

@@ -71,6 +71,13 @@ Public Class scaleUnitY
         myRectangle.Height = Me.Height
         myBitmap = New Bitmap(myRectangle.Width, myRectangle.Height, Me.CreateGraphics)
         Me.DrawToBitmap(myBitmap, myRectangle)
+        ' Mono's DrawToBitmap leaves out child controls, so the visible value labels are drawn
+        ' where they stand.
+        Using g As Graphics = Graphics.FromImage(myBitmap)
+            For Each l As Label In lbl
+                If l.Visible Then TextRenderer.DrawText(g, l.Text, l.Font, l.Bounds, l.ForeColor, TextFormatFlags.Right Or TextFormatFlags.VerticalCenter Or TextFormatFlags.NoPadding)
+            Next
+        End Using
         Return myBitmap
     End Function
 

@@ -127,10 +127,11 @@ Public Class thumbWheelSwitch
         Dim scrollBar As VScrollBar = DirectCast(sender, VScrollBar) 'VScrollBar(WhatHasBeenClicked)
         Dim ScrollEvent As ScrollEventArgs = DirectCast(e, ScrollEventArgs)
 
-        If CDbl(ScrollEvent.OldValue.ToString) <> ScrollEvent.NewValue Then
+        If ScrollEvent.NewValue <> 0 Then
             ' Each bar's Tag holds its digit weight, from 100,000,000 on the leftmost down to 1 on
             ' the ninth. A bar rests at 0 and its value falls when clicked upward, so a NewValue
-            ' of -1 on the 1,000 bar adds 1,000.
+            ' of -1 on the 1,000 bar adds 1,000. The rest position, not OldValue, is compared:
+            ' Mono gives OldValue -1.
             Me.myValue -= scrollBar.Tag * ScrollEvent.NewValue
 
             If (Me.myValue > Me.myValueMax) Then

@@ -212,7 +212,8 @@ End Class
 <Collection("online apart")>
 Public Class BoardApartTests
 
-    ''' <summary>Job 5: the board stops answering during a sweep; the window goes offline.</summary>
+    ''' <summary>Job 5: the board stops answering during a sweep; the window goes offline and
+    ''' its menus are enabled again.</summary>
     <Fact>
     Public Sub LostBoardTakesTheWindowOffline()
         Using app As New OnlineApp()
@@ -225,6 +226,7 @@ Public Class BoardApartTests
             Assert.True(app.Ui.WaitFor(Function() F.frmMain.tssOnLine.Text = "Off Line", 90))
             Assert.Equal("NOT CONNECTED", app.Ui.Run(Function() F.frmMain.tssStatus.Text))
             Assert.False(app.Ui.Run(Function() F.frmMain.btnStartStop.Enabled))
+            Assert.True(app.Ui.Run(Function() F.frmMain.tsmExportTable.Enabled AndAlso F.frmMain.tsmPrintGraph.Enabled AndAlso F.frmMain.tsmSetUp.Enabled))
         End Using
     End Sub
 

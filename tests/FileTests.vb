@@ -31,6 +31,7 @@ Public Class FileTests
                         F.frmExportCSV.btnExport.PerformClick()
                     End Sub)
         Assert.Equal("Export Data Table", app.CloseMessageBox())
+        Assert.Equal(7, app.Ui.Run(Function() F.frmExportCSV.rtbImport.Lines.Length))
         Dim lines = File.ReadAllLines(one)
         Assert.Equal("ROW,FREQ,RL0,SWR0", lines(0))
         Assert.Equal(SwrAnalyzer.maxCampioniFreq + 2, lines.Length)
@@ -89,6 +90,7 @@ Public Class FileTests
         Dim good = WriteCsv(SwrAnalyzer.maxCampioniFreq)
         app.Ui.Run(Sub() reg.registryWrite("Import", "ImportFile", good))
         OpenDialog(Function() F.frmMain.tsmImportCSV, Function() F.frmImportCSV)
+        Assert.Equal("Start Frequency : 2,000,000 Hz", app.Ui.Run(Function() F.frmImportCSV.rtbImport.Lines(2)))
         app.Ui.Post(Sub() F.frmImportCSV.btnImport.PerformClick())
         Assert.Equal("Import Data Table", app.CloseMessageBox())
         app.WaitForMain()
@@ -101,12 +103,36 @@ Public Class FileTests
         File.Delete(other) : File.Delete(good)
     End Sub
 
-    ''' <summary>Job 25: the table print draws the title and, under it, the rows of the table.
-    ''' No printer is installed here, so the page is drawn on a bitmap.</summary>
+    ''' <summary>Job 21: a remembered file that is no export CSV gets its message, then the chooser
+    ''' again; cancelling it repeats the message and closes the import.</summary>
+    <Fact>
+    Public Sub ImportOffersTheChooserAgainAfterABadFile()
+        Dim bad = Path.GetTempFileName()
+        File.WriteAllText(bad, "hello" & vbLf)
+        app.Ui.Run(Sub() reg.registryWrite("Import", "ImportFile", bad))
+        app.Ui.WaitFor(Function() Not Application.OpenForms.Cast(Of Form).Contains(F.frmImportCSV))
+        app.WaitForMain()
+        app.Ui.Post(Sub() F.frmMain.tsmImportCSV.PerformClick())
+        Assert.Equal("Import from CSV file", app.CloseMessageBox())
+        Dim chooser = Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso f.Text = "Import data table")
+        Assert.True(app.Ui.WaitFor(Function() chooser() IsNot Nothing))
+        app.Ui.Run(Sub() chooser().Close())
+        Assert.Equal("Import from CSV file", app.CloseMessageBox())
+        File.Delete(bad)
+    End Sub
+
+    ''' <summary>Job 25: Print Preview leaves the document to the preview dialog's own controller
+    ''' and frees it again (Mono keeps a preview's controller on it); the table print draws the
+    ''' title and, under it, the rows of the table. No printer is installed here, so the page is
+    ''' drawn on a bitmap.</summary>
     <Fact>
     Public Sub PrintTablePageShowsRowsUnderTitle()
         OpenDialog(Function() F.frmMain.tsmPrintTable, Function() F.frmPrintTable)
         app.CloseMessageBox(3)
+        app.Ui.Post(Sub() F.frmPrintTable.btnPrintPreview.PerformClick())
+        Assert.True(app.Ui.WaitFor(Function() F.frmPrintTable.PrintPreviewDialog1.Visible))
+        app.Ui.Run(Sub() F.frmPrintTable.PrintPreviewDialog1.Close())
+        Assert.True(app.Ui.WaitFor(Function() Not F.frmPrintTable.PrintPreviewDialog1.Visible AndAlso F.frmPrintTable.PrintDocument1.PrintController Is Nothing))
         Dim inkRows = app.Ui.Run(Function()
                                      Dim page = PrintOnBitmap(F.frmPrintTable.PrintDocument1)
                                      F.frmPrintTable.Close()

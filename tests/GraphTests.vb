@@ -29,6 +29,8 @@ Public Class GraphTests
         Return n
     End Function
 
+    ''' <summary>Job 23: the image joins the level scale (with its values), the screen with the
+    ''' trace and the frequency scale.</summary>
     <Fact>
     Public Sub ExportedImageJoinsTheScalesAndHoldsTheTrace()
         Dim result = app.Ui.Run(Function()
@@ -37,11 +39,33 @@ Public Class GraphTests
                                     Dim u = p.Controls("ScaleUnitY1"), s = p.Controls("ScaleScreen1"), fq = p.Controls("Scalefrequency1")
                                     Dim img = p.exportGraph()
                                     Dim trace = Color.FromArgb(reg.registryRead("Color", "Graph1Print", Color.DarkBlue.ToArgb)).ToArgb
+                                    Dim scaleInk = Count(img.Clone(New Rectangle(0, 0, u.Width, u.Height), img.PixelFormat), Function(c) c.GetBrightness < 0.3)
                                     Return Tuple.Create(img.Size, New Size(Math.Max(u.Width + s.Width, fq.Width), Math.Max(u.Height, s.Height) + fq.Height),
-                                                        Count(img, Function(c) c.ToArgb = trace), s.Width)
+                                                        Count(img, Function(c) c.ToArgb = trace), s.Width, scaleInk)
                                 End Function)
         Assert.Equal(result.Item2, result.Item1)
         Assert.True(result.Item3 >= result.Item4 \ 2, "trace pixels: " & result.Item3)
+        Assert.True(result.Item5 > 100, "level scale ink: " & result.Item5)
+    End Sub
+
+    ''' <summary>Job 24: with the small preview drawn (its hidden "Printing" window keeps the
+    ''' focus under Mono), a click into the title gives it the keyboard focus; the title typed is
+    ''' kept in Notes/UserTitle.</summary>
+    <Fact>
+    Public Sub PrintTitleTakesTheFocusWhenClicked()
+        app.WaitForMain()
+        app.Ui.Post(Sub() F.frmMain.tsmPrintGraph.PerformClick())
+        Assert.True(app.Ui.WaitFor(Function() F.frmPrintGraph.Visible))
+        Dim focused = app.Ui.Run(Function()
+                                     F.frmPrintGraph.PrintPreviewControl1.Refresh()
+                                     GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F.frmPrintGraph.rtbTitle, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+                                     Dim r = F.frmPrintGraph.rtbTitle.Focused
+                                     F.frmPrintGraph.rtbTitle.Text = "Dipole"
+                                     F.frmPrintGraph.Close()
+                                     Return r
+                                 End Function)
+        Assert.True(focused)
+        Assert.Equal("Dipole", app.Ui.Run(Function() CStr(reg.registryRead("Notes", "UserTitle", ""))))
     End Sub
 
     <Fact>

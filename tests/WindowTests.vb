@@ -64,6 +64,23 @@ Public Class WindowOfflineTests
         Assert.NotEqual(r(3), r(5))
     End Sub
 
+    ''' <summary>Jobs 9 and 13: the thumbwheel arrows step their digit up and down, with the scroll
+    ''' events that Mono raises (OldValue -1).</summary>
+    <Fact>
+    Public Sub ThumbwheelArrowsStepTheirDigitUpAndDown()
+        Dim values = app.Ui.Run(Function()
+                                    Dim tws = F.frmMain.twsStart
+                                    Dim bar = tws.Controls.OfType(Of VScrollBar)().First(Function(b) CInt(b.Tag) = 10000000)
+                                    Dim click = Sub(type As ScrollEventType, newValue As Integer) GetType(ScrollBar).GetMethod("OnScroll", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(bar, {New ScrollEventArgs(type, newValue)})
+                                    tws.value = 1000000
+                                    click(ScrollEventType.SmallDecrement, -1)
+                                    Dim up = tws.value
+                                    click(ScrollEventType.SmallIncrement, 1)
+                                    Return {up, tws.value}
+                                End Function)
+        Assert.Equal({11000000, 1000000}, values)
+    End Sub
+
     ''' <summary>Job 18: middle clicks on the graph (cursor position on) list placeholders in the
     ''' grid; Delete removes the selected one, and the last one empties the grid.</summary>
     <Fact>
@@ -111,14 +128,14 @@ Public Class WindowOnlineTests
         Assert.True(app.OneShot())
     End Sub
 
-    ''' <summary>Job 15: Min and Max put M1 on the dip and M2 on the worst row, with their SWR and
+    ''' <summary>Job 15 (the window open during the sweep): Min and Max put M1 on the dip and M2 on the worst row, with their SWR and
     ''' the bandwidth; M1->Start and M2->Stop set the thumbwheels; Show, On top and the marker
     ''' rows are saved for the next start.</summary>
     <Fact>
     Public Sub MarkerMinMaxBandwidthAndThumbwheels()
+        app.Ui.Run(Sub() F.frmMain.btnMarker.PerformClick())
         Sweep()
         app.Ui.Run(Sub()
-                       F.frmMain.btnMarker.PerformClick()
                        F.frmMarker.btnMin.PerformClick()
                        F.frmMarker.btnMax.PerformClick()
                    End Sub)
@@ -148,13 +165,13 @@ Public Class WindowOnlineTests
         Assert.False(app.Ui.Run(Function() F.frmMarker.Visible))
     End Sub
 
-    ''' <summary>Job 16: the table window shows the rows of the sweep; Clear empties them; Clear at
-    ''' start and On top are saved.</summary>
+    ''' <summary>Job 16: the table window, open during the sweep, shows its rows; Clear empties
+    ''' them; Clear at start and On top are saved; one click on Close hides it.</summary>
     <Fact>
     Public Sub TableShowsRowsClearsAndKeepsItsChecks()
+        app.Ui.Run(Sub() F.frmMain.btnTable.PerformClick())
         Sweep()
         Dim shown = app.Ui.Run(Function()
-                                   F.frmMain.btnTable.PerformClick()
                                    Dim g = F.frmTable.DataGridView1
                                    Return {F.frmTable.Text, CStr(g.Rows.Count), CStr(g.Rows(0).Cells("Freq").Value), CStr(g.Rows(300).Cells("SWR").Value)}
                                End Function)
@@ -173,6 +190,7 @@ Public Class WindowOnlineTests
                                      Return r
                                  End Function)
         Assert.Equal({"0", "False", "True", "False", "True"}, cleared)
+        Assert.False(app.Ui.Run(Function() F.frmTable.Visible))
     End Sub
 
     ''' <summary>Job 19: the analysis lists the dip with its SWR, return loss and bandwidths at SWR
