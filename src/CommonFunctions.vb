@@ -762,5 +762,36 @@ Module CommonFunctions
         Return BitConverter.ToString(bytes_Input, 0)
     End Function
 
+    ''' <summary>
+    ''' Prints a document on the printer chosen in its settings. Under Mono the printer's graphics
+    ''' place text in points whatever the page unit, so there the pages are printed as the preview
+    ''' draws them.
+    ''' </summary>
+    Public Sub printToPrinter(ByVal doc As Printing.PrintDocument)
+        ' Mono leaves a preview's controller on the document, which would print into the preview.
+        doc.PrintController = New Printing.StandardPrintController
+        If Environment.OSVersion.Platform <> PlatformID.Unix Then
+            doc.Print()
+            Return
+        End If
+        Dim preview As New Printing.PreviewPrintController
+        doc.PrintController = preview
+        doc.Print()
+        Dim pages() As Printing.PreviewPageInfo = preview.GetPreviewPageInfo()
+        Dim n As Integer = 0
+        Using printer As New Printing.PrintDocument
+            printer.DocumentName = doc.DocumentName
+            printer.PrinterSettings = doc.PrinterSettings
+            printer.DefaultPageSettings = doc.DefaultPageSettings
+            printer.PrintController = New Printing.StandardPrintController
+            AddHandler printer.PrintPage, Sub(sender As Object, e As Printing.PrintPageEventArgs)
+                                              e.Graphics.DrawImage(pages(n).Image, e.PageBounds)
+                                              n += 1
+                                              e.HasMorePages = n < pages.Length
+                                          End Sub
+            printer.Print()
+        End Using
+    End Sub
+
 End Module
 End Namespace

@@ -316,9 +316,7 @@ Public Class frmPrintGraph
         If (PrintDialog1.ShowDialog() = DialogResult.OK) Then
             PrintDialog1.Document = PrintDocument1
             Try
-                ' Mono leaves a preview's controller on the document, which prints into the preview.
-                PrintDialog1.Document.PrintController = New StandardPrintController
-                PrintDialog1.Document.Print()
+                printToPrinter(PrintDialog1.Document)
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Print Graphic", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
