@@ -768,22 +768,21 @@ Module CommonFunctions
     ''' draws them.
     ''' </summary>
     Public Sub printToPrinter(ByVal doc As Printing.PrintDocument)
-        ' Mono leaves a preview's controller on the document, which would print into the preview.
-        doc.PrintController = New Printing.StandardPrintController
         If Environment.OSVersion.Platform <> PlatformID.Unix Then
             doc.Print()
             Return
         End If
+        ' A controller of its own, also because Mono leaves a preview's controller on the document.
         Dim preview As New Printing.PreviewPrintController
         doc.PrintController = preview
         doc.Print()
         Dim pages() As Printing.PreviewPageInfo = preview.GetPreviewPageInfo()
         Dim n As Integer = 0
+        ' A new document prints with Mono's standard controller.
         Using printer As New Printing.PrintDocument
             printer.DocumentName = doc.DocumentName
             printer.PrinterSettings = doc.PrinterSettings
             printer.DefaultPageSettings = doc.DefaultPageSettings
-            printer.PrintController = New Printing.StandardPrintController
             AddHandler printer.PrintPage, Sub(sender As Object, e As Printing.PrintPageEventArgs)
                                               e.Graphics.DrawImage(pages(n).Image, e.PageBounds)
                                               n += 1
