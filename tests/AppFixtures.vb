@@ -140,6 +140,16 @@ Public Class OnlineApp
         Return Idle()
     End Function
 
+    ''' <summary>One Shot from 13.2 to 15.2 MHz (600 steps of 3,333 Hz), around the stand-in's
+    ''' 14.2 MHz resonance; True when the sweep has ended.</summary>
+    Public Function SweepAroundTheDip() As Boolean
+        Ui.Run(Sub()
+                   F.frmMain.twsStart.value = 13200000
+                   F.frmMain.twsStop.value = 15200000
+               End Sub)
+        Return OneShot()
+    End Function
+
     Public Sub ClearBoard()
         SyncLock received
             received.Clear()

@@ -150,11 +150,7 @@ Public Class BoardTests
     ''' at 500 points, which the import reports as a size mismatch; Cancel keeps the settings.</summary>
     <Fact>
     Public Sub ImportFromBoardReportsTheCappedSize()
-        app.Ui.Run(Sub()
-                       F.frmMain.twsStart.value = 13200000
-                       F.frmMain.twsStop.value = 15200000
-                   End Sub)
-        Assert.True(app.OneShot())
+        Assert.True(app.SweepAroundTheDip())
         app.Ui.Post(Sub() F.frmMain.tsmImportSWRA.PerformClick())
         Assert.Equal("Import from SWRA Board", app.CloseMessageBox())
         Assert.Contains("[:27] -> [:27013200000000003333", app.Board)

@@ -119,22 +119,14 @@ Public Class WindowOnlineTests
         app.Ui.Run(Sub() F.frmMain.tcSweep.SelectedIndex = 0)
     End Sub
 
-    ''' <summary>One Shot from 13.2 to 15.2 MHz (600 steps of 3,333 Hz).</summary>
-    Private Sub Sweep()
-        app.Ui.Run(Sub()
-                       F.frmMain.twsStart.value = 13200000
-                       F.frmMain.twsStop.value = 15200000
-                   End Sub)
-        Assert.True(app.OneShot())
-    End Sub
-
-    ''' <summary>Job 15 (the window open during the sweep): Min and Max put M1 on the dip and M2 on the worst row, with their SWR and
-    ''' the bandwidth; M1->Start and M2->Stop set the thumbwheels; Show, On top and the marker
-    ''' rows are saved for the next start.</summary>
+    ''' <summary>Job 15 (the window open during the sweep): Min and Max put M1 on the dip and M2
+    ''' on the worst row, with their SWR and the bandwidth; M1->Start and M2->Stop set the
+    ''' thumbwheels; Show, On top and the marker rows are saved for the next start; one click on
+    ''' Close hides it.</summary>
     <Fact>
     Public Sub MarkerMinMaxBandwidthAndThumbwheels()
         app.Ui.Run(Sub() F.frmMain.btnMarker.PerformClick())
-        Sweep()
+        Assert.True(app.SweepAroundTheDip())
         app.Ui.Run(Sub()
                        F.frmMarker.btnMin.PerformClick()
                        F.frmMarker.btnMax.PerformClick()
@@ -170,7 +162,7 @@ Public Class WindowOnlineTests
     <Fact>
     Public Sub TableShowsRowsClearsAndKeepsItsChecks()
         app.Ui.Run(Sub() F.frmMain.btnTable.PerformClick())
-        Sweep()
+        Assert.True(app.SweepAroundTheDip())
         Dim shown = app.Ui.Run(Function()
                                    Dim g = F.frmTable.DataGridView1
                                    Return {F.frmTable.Text, CStr(g.Rows.Count), CStr(g.Rows(0).Cells("Freq").Value), CStr(g.Rows(300).Cells("SWR").Value)}
@@ -198,7 +190,7 @@ Public Class WindowOnlineTests
     ''' box, the 3 dB pass band and Q (about 40). After Clear, Refresh lists no dip.</summary>
     <Fact>
     Public Sub SwrAnalyzeListsTheDipWithBandwidthsAndFilterQ()
-        Sweep()
+        Assert.True(app.SweepAroundTheDip())
         Dim text = app.Ui.Run(Function()
                                   F.frmMain.btnSwrAnalyze.PerformClick()
                                   WindowOfflineTests.ClickBox(F.frmSwrAnalyze.cbFilter)
