@@ -123,8 +123,8 @@ Public Class FileTests
 
     ''' <summary>Job 25: Print Preview leaves the document to the preview dialog's own controller
     ''' and frees it again (Mono keeps a preview's controller on it); the table print draws the
-    ''' title and, under it, the rows of the table. No printer is installed here, so the page is
-    ''' drawn on a bitmap.</summary>
+    ''' title and, under it, the rows of the table. The page is drawn on a bitmap, not sent to the
+    ''' printer.</summary>
     <Fact>
     Public Sub PrintTablePageShowsRowsUnderTitle()
         OpenDialog(Function() F.frmMain.tsmPrintTable, Function() F.frmPrintTable)
