@@ -371,9 +371,12 @@ Public Class SerialBT
         Dim buffer(bytesNr - 1) As Byte
 
         Try
-            ' Read may return fewer bytes than requested; the count is ignored and the remaining
-            ' bytes stay zero.
-            comPort.Read(buffer, 0, bytesNr)    ' leggo N samples
+            ' Read may return fewer bytes than requested, so it is called until all have come; a
+            ' timeout throws and is caught below.
+            Dim count As Integer = 0
+            Do While count < bytesNr
+                count = count + comPort.Read(buffer, count, bytesNr - count)    ' leggo N samples
+            Loop
 
         Catch ex As Exception
             Log.logMsg(3, "BT0: readBuffer error [" & ex.Message & "].")

@@ -40,6 +40,8 @@ Public Class SerialCDC
     Private maxBufferSize As Integer = 8192
     Private retry As Integer
     Private flagRunning As Boolean = False
+    ' True while reception is started (comStartContinuosRxData, resumeRX) and not paused.
+    Private flagRx As Boolean = False
     Private tmrRX As System.Timers.Timer
     Public Event ThreadCompleteHex(ByVal sender As Object, ByVal bufferRX() As Byte)
     Public Event ThreadConnectionLost(ByVal sender As Object, ByVal status As String)
@@ -202,6 +204,7 @@ Public Class SerialCDC
 
         tmrBP.Stop()
         retry = 0
+        flagRx = True
 
         Log.logMsg(0, "CDC: set Read/Write Timeout to: " & 5000.ToString & ".")
 
@@ -272,10 +275,10 @@ Public Class SerialCDC
             RemoveHandler comPort.DataReceived, AddressOf RxData
 
             Log.logMsg(0, "CDC: port [" & _portName & "] RX handler removed.")
-        Else
-            ' In thread mode the thread is aborted. This is the only exit from its loop.
-            _bt.Abort()
         End If
+        ' The thread is aborted in both modes (in event mode it waits at its gates). This is the
+        ' only exit from its loop.
+        _bt.Abort()
 
         Try
             ' close port      
@@ -415,7 +418,8 @@ Public Class SerialCDC
         retry = 0
         If flagUseEvent = True Then
             RemoveHandler comPort.DataReceived, AddressOf RxData
-            AddHandler comPort.DataReceived, AddressOf RxData
+            ' The handler comes back only while reception is started, so a stop stays stopped.
+            If flagRx Then AddHandler comPort.DataReceived, AddressOf RxData
         Else
             _btAutoEvent2.Set()
         End If
@@ -494,8 +498,12 @@ Public Class SerialCDC
         Try
 
             ' In event mode every record is a fixed 11 bytes, which matches a frame with length 3
-            ' in BackgroundProcess.
-            comPort.Read(bufferRX, 0, 11)
+            ' in BackgroundProcess. Read may return fewer, so the rest is read as it comes unless
+            ' the header is a forced stop (zero length); a timeout throws and is caught below.
+            Dim count As Integer = comPort.Read(bufferRX, 0, 11)
+            Do While count < 11 And (bufferRX(2) <> 0 Or bufferRX(3) <> 0)
+                count = count + comPort.Read(bufferRX, count, 11 - count)
+            Loop
 
 
             Dim bufferHex As String = System.BitConverter.ToString(bufferRX, 0)
@@ -525,11 +533,16 @@ Public Class SerialCDC
 
             Dim cont As Integer = 0
 
-            ' This writes four times, for cont = 1 to 4.
-            Do
-                comPort.Write(":" & vbCr)
-                cont = cont + 1
-            Loop Until cont > 3
+            ' This writes four times, for cont = 1 to 4. A failed write is logged, so flagRunning
+            ' is still cleared below.
+            Try
+                Do
+                    comPort.Write(":" & vbCr)
+                    cont = cont + 1
+                Loop Until cont > 3
+            Catch ex As Exception
+                Log.logMsg(4, "CDC: bpI sync write error [" & ex.Message & "].")
+            End Try
 
         Else
             Log.logMsg(4, "CDC: bpI ERROR CR not found bytes recived:" & (bytesNr).ToString)
@@ -544,6 +557,7 @@ Public Class SerialCDC
     Public Event ThreadComplete(ByVal bufferRX() As Byte)
     Private Sub resumeRX()
         retry = 0
+        flagRx = True
         comPort.WriteTimeout = 5000
         comPort.ReadTimeout = 5000
         Log.logMsg(0, "CDC: set Read/Write Timeout to: " & (5000).ToString & ".")
@@ -561,6 +575,7 @@ Public Class SerialCDC
 
     Private Sub pauseRX()
         retry = 0
+        flagRx = False
         tmrBP.Stop()
         If flagUseEvent = True Then
             RemoveHandler comPort.DataReceived, AddressOf RxData

@@ -125,11 +125,12 @@ Public Class SerialD2XX
 
         my_Status = FT_Write_String(FT_Handle, msg, Len(msg), BytesWritten)
         If my_Status <> FT_OK Then
-            ' Status 1 reopens the port and does not return False. The message is not written
-            ' again here.
-            If my_Status = 1 Then
-                OpenPort()
-            Else
+            ' Status 1 (invalid handle) reopens the port and writes the message once more; a
+            ' failed reopen or write returns False.
+            If my_Status = 1 AndAlso OpenPort() Then
+                my_Status = FT_Write_String(FT_Handle, msg, Len(msg), BytesWritten)
+            End If
+            If my_Status <> FT_OK Then
                 Log.logMsg(LogLevel.Info, "Write: " & _portName & " Failed: " & my_Status.ToString & ".")
                 Return False
             End If
@@ -221,7 +222,7 @@ Public Class SerialD2XX
         ' Loop through the list of devices and get the serial number
         ' list save the my_serial numbers in a combobox.
 
-        For portIndex = 0 To numDevs
+        For portIndex = 0 To numDevs - 1
             my_Status = D2XX_Unit_NET.FT_GetDeviceString(portIndex, temp, D2XX_Unit_NET.FT_LIST_BY_INDEX Or D2XX_Unit_NET.FT_OPEN_BY_SERIAL_NUMBER)
             If my_Status <> FT_OK Then
                 Exit Sub
@@ -250,27 +251,29 @@ Public Class SerialD2XX
         Dim str As String = ""
 
         ' This holds the background loop at its next pass while this foreground read owns the
-        ' device.
+        ' device; the lock keeps a pass already running from reading at the same time.
         _btAutoEvent2.Reset()
 
-        Do
-            FT_Status = FT_Read_Bytes(FT_Handle, BufferIn, 1, BytesReturned)
-            Ch = Chr(BufferIn)
-            ' Chr runs before the status check. On an error or a timeout, any partial line is
-            ' dropped and an empty string is returned. The ending CR is not included.
-            If FT_Status <> FT_OK Then
-                str = ""
-                Exit Do
-            ElseIf BytesReturned <> 1 Then
-                str = ""
-                Exit Do
-            End If
-            If Ch = vbCr Then
-                Exit Do
-            Else
-                str = str + Ch
-            End If
-        Loop
+        SyncLock lockRead
+            Do
+                FT_Status = FT_Read_Bytes(FT_Handle, BufferIn, 1, BytesReturned)
+                Ch = Chr(BufferIn)
+                ' Chr runs before the status check. On an error or a timeout, any partial line is
+                ' dropped and an empty string is returned. The ending CR is not included.
+                If FT_Status <> FT_OK Then
+                    str = ""
+                    Exit Do
+                ElseIf BytesReturned <> 1 Then
+                    str = ""
+                    Exit Do
+                End If
+                If Ch = vbCr Then
+                    Exit Do
+                Else
+                    str = str + Ch
+                End If
+            Loop
+        End SyncLock
         _btAutoEvent2.Set()
 
         readLine = str
@@ -282,7 +285,7 @@ Public Class SerialD2XX
 
         _btAutoEvent2.Reset()
 
-        FT_Status = FT_Read_Bytes(FT_Handle, comBuffer(0), bytesNr, BytesReceived)
+        FT_Status = Read_Data_Bytes(comBuffer, bytesNr, BytesReceived)
         If ((FT_Status = FT_OK) And (BytesReceived = bytesNr)) Then
             _btAutoEvent2.Set()
             Return True
@@ -351,15 +354,18 @@ Public Class SerialD2XX
                 Do
                     FT_Status = FT_GetQueueStatus(FT_Handle, numBytes)
                     If FT_Status <> FT_OK Then
-                        ' A failed query counts as an empty queue and the wait goes on.
-                        numBytes = 0
+                        ' A failed query (e.g. the port was closed) ends the wait, and the loop
+                        ' goes back to its gates.
+                        numBytes = 1
+                        Exit Do
                     End If
                 Loop While ((numBytes < 5))
                 tmrTimer.Stop()
                 'byte read loop
                 FT_Status = Read_Data_Bytes(buffer, 5, BytesReceived)
                 If ((FT_Status = FT_OK) And (BytesReceived = 5)) Then
-                    ' 5 bytes received
+                    ' 5 bytes received: the link is alive, so the watchdog count starts again
+                    retry = 0
 
                     If buffer(0) = 58 Then
                         ' dummy record, command record, data record, ready record
@@ -376,7 +382,7 @@ Public Class SerialD2XX
                             If (numBytes > retBufferSize) Then
                                 'error disgarded buffer too large
                                 Dim discardBuffer(numBytes - 1) As Byte
-                                FT_Status = FT_Read_Bytes(FT_Handle, discardBuffer(0), numBytes, BytesReceived)
+                                FT_Status = Read_Data_Bytes(discardBuffer, numBytes, BytesReceived)
                                 ' The first two discarded bytes fill buffer(5) and buffer(6), so
                                 ' the 7-byte buffer can be read as text. An oversized count may
                                 ' come from an ACK or NAK text reply and not from a real header.
@@ -413,6 +419,7 @@ Public Class SerialD2XX
                                     Else
                                         Log.logMsg(LogLevel.Error, "D2X: ERROR missed CR.")
                                         resync()
+                                        numBytes = 1
                                     End If
                                 Else
                                     Log.logMsg(LogLevel.Error, "D2X: ERROR" & _
@@ -501,8 +508,8 @@ Public Class SerialD2XX
             Return
         End Try
 
-        ' retry is set to 0 only in the constructor, so the limit counts elapses across all waits.
-        ' On the fourth elapse the port is closed and the connection is reported lost.
+        ' retry is set to 0 whenever a header arrives, so the limit counts elapses with no data in
+        ' between. On the fourth elapse the port is closed and the connection is reported lost.
         retry = retry + 1
 
         If retry > 3 Then

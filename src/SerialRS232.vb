@@ -43,13 +43,14 @@ Public Class SerialRS232
     ' --------------------------------------------------------------------------------------------------------------
     ' 2) INITIALIZE class 
     Sub New()
-        ' Defaults are 9600 baud, 8 data bits, no parity and one stop bit. This constructor does
-        ' not open the port.
+        ' Defaults are 9600 baud, 8 data bits, no parity, one stop bit and CR line ends. This
+        ' constructor does not open the port.
         _baudRate = 9600
         _parity = 0
         _stopBits = 1
         _dataBits = 8
         _portName = "COM1"
+        _newLine = vbCr
     End Sub
 
     Sub New(ByVal portName As String)
@@ -219,7 +220,7 @@ Public Class SerialRS232
     End Function
 
     Public Overrides Sub comStartContinuosRxData(ByVal stepTime As Integer)
-        comPort.Open()
+        If Not comPort.IsOpen Then comPort.Open()
         Log.logMsg(3, "RS232: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " NOT AVAILABLE")
     End Sub
 

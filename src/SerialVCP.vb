@@ -98,6 +98,8 @@ Public Class SerialVCP
     Dim retry As Integer = 0
     Dim maxBufferSize As Integer = 8192
     Dim flagRunning As Boolean = False
+    ' True while reception is resumed (resumeRX) and not paused (pauseRX).
+    Dim flagRx As Boolean = False
 
 
     ''' <summary>
@@ -128,7 +130,7 @@ Public Class SerialVCP
     ''' <summary>
     ''' Alive timer. It fires 5 s after the last frame or sync and sends ":" CR, which the log calls
     ''' CMD_SYNC. Any write error, or a fourth consecutive firing with no frame in between, closes
-    ''' the port and raises connection lost. enableEvent, pauseRX and resync reset the count.
+    ''' the port and raises connection lost. rx, enableEvent, pauseRX and resync reset the count.
     ''' </summary>
     Private Sub tmrBP_Elapsed()
         tmrBP.Stop()
@@ -235,6 +237,7 @@ Public Class SerialVCP
         Log.logMsg(0, "CON: disable alive timer.")
 
         Log.logMsg(1, "CON: start RX events.")
+        resumeRX(stepTime)
 
         WriteData(":01" + vbCr)
 
@@ -285,10 +288,9 @@ Public Class SerialVCP
 
             RemoveHandler comPort.DataReceived, AddressOf DataReceived
             Log.logMsg(0, "VCP: port [" & _portName & "] RX handler removed.")
-        Else
-            'abort the thread
-            _bt.Abort()
         End If
+        'abort the thread, in both modes (in event mode it waits on its wait handles)
+        _bt.Abort()
         'close port
         Try
             If comPort.IsOpen Then
@@ -389,7 +391,8 @@ Public Class SerialVCP
 
     ''' <summary>
     ''' Detaches the RX handler and holds the thread on _btAutoEvent2 so a synchronous reply is not
-    ''' consumed as a frame. Streaming is re-enabled only after a line is read successfully.
+    ''' consumed as a frame. Streaming that was resumed is re-enabled only after a line is read
+    ''' successfully.
     ''' </summary>
     Private Function readLine() As String
         Dim str As String
@@ -424,16 +427,17 @@ Public Class SerialVCP
     Private Sub enableEvent()
         retry = 0
         If flagUseEvent Then
-            'ENABLE THE EVENT DRIVEN/THREAD
+            'ENABLE THE EVENT DRIVEN/THREAD, only while reception is resumed
             RemoveHandler comPort.DataReceived, AddressOf DataReceived
-            AddHandler comPort.DataReceived, AddressOf DataReceived
+            If flagRx Then AddHandler comPort.DataReceived, AddressOf DataReceived
         Else
             _btAutoEvent2.Set()
         End If
     End Sub
 
     ''' <summary>
-    ''' Spins until the 5-byte frame header is buffered, then hands over to rx.
+    ''' Hands over to rx once the 5-byte frame header is buffered; with fewer bytes it returns, and
+    ''' the event comes again when more arrive.
     ''' </summary>
     Private Sub DataReceived(ByVal sender As Object, ByVal e As SerialDataReceivedEventArgs)
         Dim bytesNr As Integer
@@ -455,6 +459,7 @@ Public Class SerialVCP
                         rx(bytesNr)
                         Exit Do
                     End If
+                    Exit Do
                 Loop
             Catch ex As Exception
                 Log.logMsg(4, "VCP: receive event error 2 [" & ex.Message & "].")
@@ -526,7 +531,8 @@ Public Class SerialVCP
                 resync()
             End If
 
-            'safe interval timer setup to:
+            'safe interval timer setup to: data came, so the alive count starts again
+            retry = 0
             tmrBP.Stop()
             tmrBP.Start()
         End If
@@ -540,6 +546,7 @@ Public Class SerialVCP
     ''' </summary>
     Private Sub resumeRX(ByVal interval As Integer)
         retry = 0
+        flagRx = True
         Log.logMsg(0, "VCP: set Read/Write Timeout to: " & 5000 & ".")
         comPort.WriteTimeout = 5000
         comPort.ReadTimeout = 5000
@@ -558,6 +565,7 @@ Public Class SerialVCP
 
     Private Sub pauseRX()
         retry = 0
+        flagRx = False
         tmrBP.Stop()
 
         If flagUseEvent Then

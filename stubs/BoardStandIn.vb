@@ -120,7 +120,10 @@ Module BoardStandIn
                 Dim s As Integer = sampleAt(Val(getState("11")))
                 Dim frame As Byte() = {58, 3, 0, 3, 0, 0, CByte(s And 255), CByte(s >> 8), 0, 0, 13}
                 Console.Error.WriteLine("board: [" & cmd & "] -> " & BitConverter.ToString(frame))
-                write(master, frame, New IntPtr(frame.Length))
+                ' As over a radio link, the frame comes in two pieces, the last 5 bytes 100 ms later.
+                write(master, frame, New IntPtr(6))
+                Threading.Thread.Sleep(100)
+                write(master, frame.Skip(6).ToArray(), New IntPtr(5))
                 Return
             Case "27"
                 reply = ":27" & Format(sweepStart, "000000000") & Format(sweepStep, "000000000") & Format(sweepCount, "0000")

@@ -22,7 +22,8 @@ Public Class BoardTests
                           End Function)
     End Function
 
-    ''' <summary>Job 7: Start sends the sweep parameters, rows arrive and fill the table; Stop ends it.</summary>
+    ''' <summary>Job 7: Start sends the sweep parameters, rows arrive and fill the table; Stop ends it.
+    ''' Each reading is asked at its own step, so the start is never asked twice in a row.</summary>
     <Fact>
     Public Sub StartStopSweepFillsTable()
         app.Ui.Run(Sub()
@@ -38,6 +39,7 @@ Public Class BoardTests
         Assert.Contains("[:14000000600]", app.Board)
         Assert.Contains("[:01]", app.Board)
         Assert.Contains("[:24013200000] -> [:24", app.Board)
+        Assert.DoesNotMatch("\[:24013200000\] -> [^\n]*\n[^\n]*\[:24013200000\]", app.Board)
         Assert.Equal("Start", app.Ui.Run(Function() F.frmMain.btnStartStop.Text))
         Assert.NotEqual("", app.Ui.Run(Function() CStr(CommonFunctions.dataTable(0).sweepTable.Rows(10)(3))))
     End Sub
@@ -157,7 +159,8 @@ Public Class BoardTests
         Assert.Equal(600, app.Ui.Run(Function() CInt(reg.registryRead("DDS", "SampleNr", 600))))
     End Sub
 
-    ''' <summary>Job 26: DDS trim and the RL bridge open and short sweeps read the board.</summary>
+    ''' <summary>Job 26: DDS trim and the RL bridge open and short sweeps read the board, whose
+    ''' binary replies come in two pieces; the mean open reading lies within the load's readings.</summary>
     <Fact>
     Public Sub CalibrateTrimsAndSweepsTheBridge()
         app.Ui.Post(Sub() F.frmMain.tsmCalibrate.PerformClick())
@@ -177,6 +180,8 @@ Public Class BoardTests
         Assert.Contains("[:11035000000]", app.Board)
         Assert.Equal(Color.LightGreen, app.Ui.Run(Function() F.frmCalibrate.lblOpen.BackColor))
         Assert.Equal(Color.LightGreen, app.Ui.Run(Function() F.frmCalibrate.lblShort.BackColor))
+        Dim open = app.Ui.Run(Function() CType(GetType(frmCalibrate).GetField("openCalibPointsSample", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F.frmCalibrate), PointF()))
+        Assert.InRange(open(open.Length - 1).Y, 2494.0F, 3277.0F)
         app.Ui.Run(Sub() F.frmCalibrate.btnExit.PerformClick())
         app.Ui.Run(Sub() F.frmMain.tcSweep.SelectedIndex = 0)
         Assert.True(app.Idle())
