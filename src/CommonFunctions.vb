@@ -44,8 +44,8 @@ Module CommonFunctions
 
     'query 64-bit High-Resolution Performance Counter
     '--------------------------------------------------------
-    Declare Function QueryPerformanceCounter Lib "kernel32" (ByRef X As Decimal) As Boolean
-    Declare Function QueryPerformanceFrequency Lib "kernel32" (ByRef X As Decimal) As Boolean
+    Declare Function QueryPerformanceCounter Lib "kernel32" (ByRef X As Long) As Boolean
+    Declare Function QueryPerformanceFrequency Lib "kernel32" (ByRef X As Long) As Boolean
     '-----------------------------------------------------------------
     Private Declare Function GetLocaleInfo Lib "kernel32" Alias "GetLocaleInfoA" (ByVal Locale As Integer, ByVal LCType As Integer, ByVal lpLCData As String, ByVal cchData As Integer) As Integer
 
@@ -135,8 +135,7 @@ Module CommonFunctions
     Public Const MINFREQ_DEFAULT As Integer = 1000000
 
     ''' <summary>
-    ''' Matches VREF_PLUS_DEFAULT (2500 mV). initGlobal divides this by the ADC step to get the
-    ''' full-scale count.
+    ''' Matches VREF_PLUS_DEFAULT (2500 mV). The volt scale runs from 0 up to this value.
     ''' </summary>
     Public fondoScalaVolt As Single = 2.5           'full scale ADC input Voltage (V)
 
@@ -352,9 +351,9 @@ Module CommonFunctions
         ADCstepVOLT = leggiADCstep()
         Log.logMsg(Log.MessageType.Normal, "ADC: step Volt: [" & ADCstepVOLT.ToString & "].")
 
-        ' Example: 2.5 / (2.5 / 1023) = 1023 counts. With the 4095 divisor it gives 4095. Option
-        ' Strict Off rounds the Double into Int16 here.
-        maxCampioniVolt = fondoScalaVolt / leggiADCstep()
+        ' Example: 2.5 / (2.5 / 1023) = 1023 counts, whatever VRef+. With the 4095 divisor it
+        ' gives 4095. Option Strict Off rounds the Double into Int16 here.
+        maxCampioniVolt = vPlus / ADCstepVOLT
         Log.logMsg(Log.MessageType.Normal, "ADC: sample nr: [" & maxCampioniVolt.ToString & "].")
 
     End Sub
@@ -413,7 +412,7 @@ Module CommonFunctions
         ' program runs.
         If Not sampleError Then
 
-            If sample = 1023 Then
+            If sample = maxCampioniVolt Then
                 risposta = CType(MsgBox("Overflow reading the RL Bridge voltage." & vbCr & _
                                                                              "Voltage is equal to VRef+ " & " [" & Format(vPlus, format_mV) & "V]." & vbCr & vbCr & _
                                                                              "Do you want to ignore this error and continue ?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo, "DEBUG: ADC Reading Error"), DialogResult)
@@ -596,11 +595,12 @@ Module CommonFunctions
 
         Dim ItemBuffer As String
         Dim ReturnCount As Integer
-        ' The API writes into the passed string, so it is prefilled to 10 characters. On failure
-        ' the count is 0 and the result is empty.
+        ' The API writes into the passed string, so it is prefilled to 10 characters. The count
+        ' includes the terminating NUL, which is left out. On failure the count is 0 and the
+        ' result is empty.
         ItemBuffer = New String("a"c, 10)
         ReturnCount = GetLocaleInfo(LOCALE_USER_DEFAULT, LOCALE_STHOUSAND, ItemBuffer, 10)
-        ThousandSeparator = Left(ItemBuffer, ReturnCount)
+        ThousandSeparator = Left(ItemBuffer, Math.Max(ReturnCount - 1, 0))
 
     End Function
     'Return decimal separator

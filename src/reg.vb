@@ -38,10 +38,11 @@ Module reg
 
         'if the key is NOT here, it has obviously not been installed yet!
         If K Is Nothing Then
-            My.Computer.Registry.CurrentUser.CreateSubKey(subkey)
+            My.Computer.Registry.CurrentUser.CreateSubKey(subkey).Close()
             K = My.Computer.Registry.CurrentUser.OpenSubKey(subkey, True)
             'and return the default value to us programmatically
             K.SetValue(Key, DefaultValue)
+            K.Close()
             My.Computer.Registry.CurrentUser.Close()
             Log.logMsg(Log.MessageType.Normal, "REG: new key [" & Section & "] [" & Key & "] [" & DefaultValue.ToString & "].")
             ' Returns the DefaultValue object passed in, not a value read back from the registry.
@@ -57,7 +58,8 @@ Module reg
             End If
 
             'else returned the value requested
-            Return K.GetValue(Key, DefaultValue)
+            registryRead = K.GetValue(Key, DefaultValue)
+            K.Close()
         End If
 
     End Function
@@ -74,7 +76,7 @@ Module reg
 
         'if the key is NOT here, it has obviously not been installed yet!
         If K Is Nothing Then
-            My.Computer.Registry.CurrentUser.CreateSubKey(subkey)
+            My.Computer.Registry.CurrentUser.CreateSubKey(subkey).Close()
             K = My.Computer.Registry.CurrentUser.OpenSubKey(subkey, True)
             'write sub-key right away
             K.SetValue(Key, Value)
@@ -85,6 +87,7 @@ Module reg
             My.Computer.Registry.CurrentUser.Close()
             My.Computer.Registry.CurrentUser.Flush()
         End If
+        K.Close()
 
     End Sub
 
@@ -128,7 +131,7 @@ Module reg
 
             My.Computer.Registry.CurrentUser.Close()
 
-        Catch ex As Exception
+        Catch ex As ArgumentException
             ' The key should not be there. We've already gotten rid
             ' of it. It's not a problem, so just continue on.
 

@@ -19,7 +19,8 @@ Public Class scaleFrequency
         Dim Bm As Bitmap
         Dim theFont As New Font("Tahoma", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
         ' This bitmap is only a surface for measuring text widths; nothing drawn on it is shown.
-        Bm = New Bitmap(100, 100, Me.CreateGraphics)
+        Dim screenG As Graphics = Me.CreateGraphics
+        Bm = New Bitmap(100, 100, screenG)
         g = Graphics.FromImage(Bm)
         lblStart.Location = New Point(35, 0)
         lblStart.Text = myStartFrequencyStr
@@ -31,6 +32,10 @@ Public Class scaleFrequency
         sSize = g.MeasureString(myCenterFrequencyStr, theFont)
         lblCenter.Location = New Point(CInt(CType((meWidth - sSize.Width - 35) / 2, Single)), 0)
         lblCenter.Text = myCenterFrequencyStr
+        g.Dispose()
+        Bm.Dispose()
+        screenG.Dispose()
+        theFont.Dispose()
     End Sub
     ''' <summary>
     ''' The caller owns the returned image.
@@ -39,7 +44,8 @@ Public Class scaleFrequency
         calcFrequenciesStr()
         Dim p As New Pen(Color.LightGreen, 1)
         Dim theFont As New Font("Arial", 8)
-        Dim Bm As New Bitmap(Me.Width, Me.Height, Me.CreateGraphics)
+        Dim screenG As Graphics = Me.CreateGraphics
+        Dim Bm As New Bitmap(Me.Width, Me.Height, screenG)
         Dim g As Graphics = Graphics.FromImage(Bm)
         g.Clear(Color.White)
         g.DrawString(myStartFrequencyStr, theFont, Brushes.Black, 35, 0)
@@ -49,6 +55,9 @@ Public Class scaleFrequency
         sSize = g.MeasureString(myCenterFrequencyStr, theFont)
         g.DrawString(myCenterFrequencyStr, theFont, Brushes.Black, (Me.Width - sSize.Width) / 2, 0)
         g.Dispose()
+        screenG.Dispose()
+        p.Dispose()
+        theFont.Dispose()
         Return Bm
     End Function
     Private Sub calcFrequenciesStr()
@@ -85,7 +94,7 @@ Public Class scaleFrequency
         Else
             If range > 10000 Then
                 frequency = CInt(Math.Round(frequency / 1000))
-                Return Format(frequency / 1000, "#0.000") & " KHz"
+                Return Format(frequency / 1000, "#0.000") & " MHz"
             Else
                 Return Format(frequency, "###,###,##0") & " Hz"
             End If

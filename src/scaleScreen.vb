@@ -112,7 +112,9 @@ Public Class scaleScreen
         Dim formDrawToPrinter As Graphics
 
         gridKey = 0
-        bmpOut = New Bitmap(Me.Width, Me.Height, Me.CreateGraphics)
+        Using screenG As Graphics = Me.CreateGraphics
+            bmpOut = New Bitmap(Me.Width, Me.Height, screenG)
+        End Using
         ' Dividing by maxCampioniFreq - 1 puts the last sample exactly on the right edge. The
         ' screen uses Width / maxCampioniFreq (Resize), set back at the end.
         stepX = Me.Width / (maxCampioniFreq - 1)
@@ -129,6 +131,7 @@ Public Class scaleScreen
         Call Me.drawFigure(formDrawToPrinter)
         Call Me.drawMarker(formDrawToPrinter)
         formDrawToPrinter.DrawRectangle(System.Drawing.Pens.Black, 0, 0, Me.Width - 1, Me.Height - 1)
+        formDrawToPrinter.Dispose()
 
         stepX = Me.Width / maxCampioniFreq
         stepY = Me.Height / maxCampioniVolt
@@ -431,7 +434,7 @@ Public Class scaleScreen
 
         flagShowMarker = CBool(registryRead("Scale", "ShowMarker", False))
         gridKey = 1 'default
-        image1 = New Bitmap(Me.Size.Width, Me.Size.Height, Me.CreateGraphics)
+        image1 = New Bitmap(Me.Size.Width, Me.Size.Height, gr)
 
         ' m_BufferBitmap holds the grid, bands, 0 dB level and scale name. It is rebuilt only
         ' while flagScale is set (resize, scale type change, printing). Every other paint copies
@@ -446,6 +449,7 @@ Public Class scaleScreen
             Me.drawScaleName(m_BufferGraphics)
 
             Me.m_BufferGraphics.DrawImage(image1, 0, 0)
+            If m_BufferBitmap IsNot Nothing Then m_BufferBitmap.Dispose()
             Me.m_BufferBitmap = image1
         Else
             m_BufferGraphics = Graphics.FromImage(image1)
@@ -460,6 +464,8 @@ Public Class scaleScreen
 
         m_BufferGraphics.Dispose()
         gr.DrawImage(image1, 0, 0)
+        ' The copy is drawn; only the grid bitmap is kept.
+        If Not flagScale Then image1.Dispose()
 
         ' The first pass only builds the grid bitmap. Clearing the flag and recursing makes the
         ' same paint draw the traces, cursor and markers on a copy of that bitmap. Without the
@@ -668,7 +674,7 @@ Public Class scaleScreen
             'for Y scales
             'set graphics for each channell [i)
             For i = lowIndex To hiIndex
-                oldYArray(i) = unitToY(myScaleType, dataTable(i).sweepTable.Rows(0).Item("YValue")) * stepY
+                oldYArray(i) = unitToY(myScaleType, -dBSign * dataTable(i).sweepTable.Rows(0).Item("YValue")) * stepY
             Next i
 
             ' Reads rows 1 to maxCampioniFreq, so each drawn table needs maxCampioniFreq + 1 rows.
@@ -702,6 +708,7 @@ Public Class scaleScreen
         ' ShowMarker is re-read on each screen paint. Printing uses whatever value the last screen
         ' paint left.
         If Not flagShowMarker Then
+            myFont.Dispose()
             Exit Sub
         End If
 
@@ -764,6 +771,7 @@ Public Class scaleScreen
 
         Catch myException As Exception
         End Try
+        myFont.Dispose()
 
     End Sub
 

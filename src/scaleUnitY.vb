@@ -15,6 +15,9 @@ Public Class scaleUnitY
 
     Private mydBScaleSign As Integer = -1 '-1, scala positiva, 1 scala negativa
     Private ADCstepDB As Double = 0.0586
+    ' One regular and one bold font serve every label and every redraw.
+    Private labelFont As New Drawing.Font("Tahoma", 8.25!, Drawing.FontStyle.Regular, Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Private labelFontBold As New Drawing.Font("Tahoma", 8.25!, Drawing.FontStyle.Bold, Drawing.GraphicsUnit.Point, CType(0, Byte))
 
     Public Sub New()
         InitializeComponent()
@@ -69,7 +72,9 @@ Public Class scaleUnitY
         myRectangle = New Rectangle()
         myRectangle.Width = Me.Width
         myRectangle.Height = Me.Height
-        myBitmap = New Bitmap(myRectangle.Width, myRectangle.Height, Me.CreateGraphics)
+        Using screenG As Graphics = Me.CreateGraphics
+            myBitmap = New Bitmap(myRectangle.Width, myRectangle.Height, screenG)
+        End Using
         Me.DrawToBitmap(myBitmap, myRectangle)
         ' Mono's DrawToBitmap leaves out child controls, so the visible value labels are drawn
         ' where they stand.
@@ -89,7 +94,11 @@ Public Class scaleUnitY
             lbl(n).Visible = False
             lbl(n).BorderStyle = BorderStyle.None
             lbl(n).BackColor = Drawing.Color.Transparent
-            lbl(n).Font = New Drawing.Font("Tahoma", 8.25!, Drawing.FontStyle.Regular, Drawing.GraphicsUnit.Point, CType(0, Byte))
+            lbl(n).Font = labelFont
+            ' valoriSWR sizes and aligns its labels itself; the others keep the designer's.
+            lbl(n).AutoSize = False
+            lbl(n).Size = New Drawing.Size(35, 25)
+            lbl(n).TextAlign = Drawing.ContentAlignment.MiddleRight
         Next
 
         ' Any other value leaves every label hidden.
@@ -109,7 +118,7 @@ Public Class scaleUnitY
         stepScala = meHeight / 4
 
         n = 4
-        For q = 0 To 5
+        For q = 0 To 4
             lbl(q).Location = New Drawing.Point(0, q * stepScala - lbl(q).Height / 2)
             lbl(q).Visible = True
 
@@ -148,7 +157,7 @@ Public Class scaleUnitY
         lbl(1).Visible = True
         lbl(1).BackColor = Drawing.Color.Beige
         lbl(1).BorderStyle = BorderStyle.FixedSingle
-        lbl(1).Font = New Drawing.Font("Tahoma", 8.25!, Drawing.FontStyle.Bold, Drawing.GraphicsUnit.Point, CType(0, Byte))
+        lbl(1).Font = labelFontBold
 
         If myScaleUnitType = 1 Then
             lbl(1).Text = "0dB"
@@ -196,7 +205,7 @@ Public Class scaleUnitY
         lbl(0).Visible = True
         lbl(0).BackColor = Drawing.Color.Beige
         lbl(0).BorderStyle = BorderStyle.FixedSingle
-        lbl(0).Font = New Drawing.Font("Tahoma", 8.25!, Drawing.FontStyle.Bold, Drawing.GraphicsUnit.Point, CType(0, Byte))
+        lbl(0).Font = labelFontBold
 
         lbl(0).Text = "SWR"
         lbl(0).Location = New Drawing.Point(0, 0)

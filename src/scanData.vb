@@ -194,6 +194,7 @@ Public Class scanData
 
             mySweepTable.Rows(myRow).Item("YValue") = sampleStr.yValue
             mySweepTable.Rows(myRow).Item(3) = sampleStr.yStr1
+            mySweepTable.Rows(myRow).Item(4) = sampleStr.yStr2
             myRow += 1
         Next
     End Sub
@@ -316,6 +317,7 @@ Public Class scanData
                 End If
                 myValue.yValue = CType(myVdB0, Single)
                 myValue.yStr1 = Format$(myVdB0, "#0.00")
+                myValue.yStr2 = myValue.yStr1
 
             Case 3
                 'Return value in decibel SWR (input value from DB8000)
@@ -479,7 +481,7 @@ Public Class scanData
     ''' <remarks></remarks>
     Private Sub createTable(ByVal StartFrequency As Integer, ByVal StepFrequency As Integer, ByVal StepNumber As Integer, ByVal TipoScala As Integer)
 #Region "Local variables"
-        Dim frequenza As Single
+        Dim frequenza As Integer
         Dim yStr As yValueStr
         Dim strCalibration As calibFigure
 #End Region
@@ -525,8 +527,8 @@ Public Class scanData
                 mySweepTable.Columns(3).ColumnName = "Col3"
                 mySweepTable.Columns(4).ColumnName = "dB"
             Case 2
-                mySweepTable.Columns(3).ColumnName = "dB"
                 mySweepTable.Columns(4).ColumnName = "Col4"
+                mySweepTable.Columns(3).ColumnName = "dB"
             Case 3
                 mySweepTable.Columns(3).ColumnName = "SWR"
                 mySweepTable.Columns(4).ColumnName = "RL dB"

@@ -96,8 +96,8 @@ Public Class thumbWheelSwitch
     End Sub
     Private Sub myTxt_KeyPressed(ByVal sender As Object, ByVal e As KeyPressEventArgs)
 
-        ' Only digit characters get through. Backspace and other control keys also fail this test.
-        If (Char.IsNumber(e.KeyChar) = False) Then
+        ' Only digit characters and Backspace get through. Other control keys fail this test.
+        If (Char.IsNumber(e.KeyChar) = False) And e.KeyChar <> ControlChars.Back Then
             e.Handled = True
             Microsoft.VisualBasic.Beep()
         End If

@@ -68,6 +68,51 @@ Public Class GraphTests
         Assert.Equal("Dipole", app.Ui.Run(Function() CStr(reg.registryRead("Notes", "UserTitle", ""))))
     End Sub
 
+    ''' <summary>The table's value columns: from scale 1 to scale 2 they are renamed and both
+    ''' filled; a whole-sweep update writes the return loss (column 4) beside the SWR.</summary>
+    <Fact>
+    Public Sub TableColumnsFollowTheScaleAndTheWholeSweepUpdate()
+        Dim r = app.Ui.Run(Function()
+                               Dim t = CommonFunctions.dataTable(3)
+                               t.convertScale(1)
+                               t.convertScale(2)
+                               Dim row = t.sweepTable.Rows(0)
+                               Dim scale2 = t.sweepTable.Columns(3).ColumnName & " " & CStr(row(3)) & "|" & CStr(row(4))
+                               t.convertScale(3)
+                               t.clearTable()
+                               Dim before = CStr(t.sweepTable.Rows(1)(4))
+                               ' Sample 2600 (40 + 10 * 256) for rows 0 and 1, from byte 4.
+                               t.updateTable(3, 0, 0, New Byte() {0, 0, 0, 0, 40, 10, 40, 10, 0, 0})
+                               Dim updated = CStr(t.sweepTable.Rows(1)(4))
+                               t.convertScale(3)
+                               Dim result = {scale2, before, updated, CStr(t.sweepTable.Rows(1)(4))}
+                               t.clearTable()
+                               Return result
+                           End Function)
+        Assert.Equal("dB 30.00|30.00", r(0))
+        Assert.NotEqual(r(1), r(2))
+        Assert.Equal(r(3), r(2))
+    End Sub
+
+    ''' <summary>Job 23 (frequency scale): a sweep 60 kHz wide shows its frequencies in MHz to the
+    ''' kHz.</summary>
+    <Fact>
+    Public Sub FrequencyScaleShowsANarrowSweepInMHz()
+        Dim texts = app.Ui.Run(Function()
+                                   F.frmMain.tcSweep.SelectedIndex = 0
+                                   Dim rows = CommonFunctions.dataTable(0).sweepTable.Rows
+                                   Dim start = CInt(rows(0)("XValue")), stepHz = CInt(rows(1)("XValue")) - start, n = rows.Count - 1
+                                   Dim fq = DirectCast(F.frmMain.PanelSWR1.Controls("Scalefrequency1"), scaleFrequency)
+                                   CommonFunctions.dataTable(0).regenerateTable(14200000, 100, n, 3)
+                                   fq.Refresh()
+                                   Dim r = {fq.lblStart.Text, fq.lblCenter.Text}
+                                   CommonFunctions.dataTable(0).regenerateTable(start, stepHz, n, 3)
+                                   fq.Refresh()
+                                   Return r
+                               End Function)
+        Assert.Equal({"14.200 MHz", "14.230 MHz"}, texts)
+    End Sub
+
     <Fact>
     Public Sub PrintedPageHoldsTheGraphBelowTheTitle()
         Dim page = app.Ui.Run(Function()
