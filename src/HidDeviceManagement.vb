@@ -67,6 +67,10 @@ Namespace SwrAnalyzer
                                                            ByVal Flags As Int32) As IntPtr
         End Function
 
+        <DllImport("user32.dll", SetLastError:=True)> _
+        Public Shared Function UnregisterDeviceNotification(ByVal Handle As IntPtr) As Boolean
+        End Function
+
         ''' <summary>
         ''' Fills devicePathName, from index 0, with the paths of the present interfaces of class
         ''' myGuid, at most as many as the array holds; the other entries are left as they are.

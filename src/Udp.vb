@@ -68,26 +68,30 @@ Public Class UdpListener
         Dim ep As New System.Net.IPEndPoint(System.Net.IPAddress.Any, 0)
         Dim bytes As [Byte]()
         Dim data As String
-        Stopped = False
         Log.logMsg(0, "UDP: listener thread reading on port [" & lport.ToString & "].")
 
-        While True
-            ' The loop polls every 5 ms and checks Stopped under the lock on each pass.
-            System.Threading.Thread.Sleep(5)
-            SyncLock SyncObj
-                If Stopped Then Exit While
-            End SyncLock
-            ' Receive is called only when data is waiting, so it does not block and a stop request
-            ' is seen within one poll.
-            If Listener.Client.Available > 0 Then
-                bytes = Listener.Receive(ep)
-                ' ASCII decoding turns every byte above 127 into "?".
-                data = System.Text.Encoding.ASCII.GetString(bytes)
-                ' Handlers run on the listener thread and delay the next receive. Form controls
-                ' must be updated through Invoke.
-                RaiseEvent OnDataReceived(Me, New UdpReceivedEventArgs(Listener, ep, data))
-            End If
-        End While
+        Try
+            While True
+                ' The loop polls every 5 ms and checks Stopped under the lock on each pass.
+                System.Threading.Thread.Sleep(5)
+                SyncLock SyncObj
+                    If Stopped Then Exit While
+                End SyncLock
+                ' Receive is called only when data is waiting, so it does not block and a stop request
+                ' is seen within one poll.
+                If Listener.Client.Available > 0 Then
+                    bytes = Listener.Receive(ep)
+                    ' ASCII decoding turns every byte above 127 into "?".
+                    data = System.Text.Encoding.ASCII.GetString(bytes)
+                    ' Handlers run on the listener thread and delay the next receive. Form controls
+                    ' must be updated through Invoke.
+                    RaiseEvent OnDataReceived(Me, New UdpReceivedEventArgs(Listener, ep, data))
+                End If
+            End While
+        Catch ex As Exception
+            ' A socket error or a handler's exception ends the thread; the port is still closed.
+            Log.logMsg(4, "UDP: listener thread ERROR [" & ex.Message & "].")
+        End Try
         Listener.Close()
         Listener = Nothing
     End Sub
@@ -96,9 +100,11 @@ Public Class UdpListener
         Log.logTitle("Start UDP listener")
         Dim thListener As System.Threading.Thread
         ' The thread is a foreground thread, so the process keeps running until StopUdpListener
-        ' ends the loop.
+        ' ends the loop, or an error ends it.
         thListener = New System.Threading.Thread(AddressOf CicleListener)
         thListener.Name = "SwraUdpThread"
+        ' Cleared before the thread starts, so a StopUdpListener that comes at once is not lost.
+        Stopped = False
         thListener.Start()
         Log.logMsg(0, "UDP: listener thread started.")
     End Sub

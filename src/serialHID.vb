@@ -37,6 +37,9 @@ Namespace SwrAnalyzer
         Dim myDevicePathName As String
         Private writeHandle As Microsoft.Win32.SafeHandles.SafeFileHandle
 
+        ' The connection window of the UI thread, which creates this link. Default form instances
+        ' are per thread, so the timer threads reach it through this field.
+        Private connectForm As frmConnectAnalyzer = frmConnectAnalyzer
         Dim UseControlTransfersOnly As Boolean = False
         Dim readTimeoutRetry As Short = 0
         Dim writeTimeoutRetry As Short = 0
@@ -51,7 +54,9 @@ Namespace SwrAnalyzer
         Public Event connectionLost(ByVal sender As Object, ByVal msg As String)
 
         Dim comBuffer() As Byte = Nothing
-        Dim comBufferRx() As Byte = Nothing
+        ' Until a record arrives, the end-of-stream signal is sent as an analyzer record
+        ' (':', type 5, count 0, CR).
+        Dim comBufferRx() As Byte = {58, 5, 0, 0, 13}
         Dim busy As Boolean = False
         Dim bytesNr As Integer
 
@@ -117,6 +122,8 @@ Namespace SwrAnalyzer
             Dim i As Short
             Dim strArray() As Byte = {0}
 
+            ' A failed read gives no buffer, which reads as no reply.
+            If buffer Is Nothing Then Return ""
             i = 1 ' buffer(0): wakeup byte
 
             ' When no CR is found, reading past the end throws and is swallowed here, leaving i
@@ -145,6 +152,8 @@ Namespace SwrAnalyzer
             ' Returns     : True on success, False on failure.                           
 
             Dim reportBuffer() As Byte
+            ' The stream written to: a stalled write that OnWriteTimeout cut off finds another.
+            Dim reportStream As FileStream = fileStreamdevicedata
             Array.Resize(reportBuffer, CInt(MyHid.Capabilities.OutputReportByteLength))
 
             ' The message is copied from index 1 on, leaving index 0 as report ID 0. It must fit
@@ -198,9 +207,10 @@ Namespace SwrAnalyzer
                 success = False
             End Try
             ' Any failed send closes the stream and handle, so every later call fails until
-            ' comFindTheHid succeeds again.
+            ' comFindTheHid succeeds again. A stream that OnWriteTimeout has reopened meanwhile
+            ' stays open.
             If Not success Then
-                comCloseCommunications()
+                If fileStreamdevicedata Is reportStream Then comCloseCommunications()
                 Log.logMsg(4, "SerialHID.SendOutputReport failed to send command.")
             End If
             SendOutputReports = success
@@ -209,8 +219,8 @@ Namespace SwrAnalyzer
         End Function
 
         ''' <summary>
-        ''' Returns the report with the report ID at index 0. Returns Nothing when the handle is
-        ''' invalid or the device has no input report, and callers must handle that.
+        ''' Returns the report with the report ID at index 0. Returns Nothing when the read fails,
+        ''' the handle is invalid or the device has no input report, and callers must handle that.
         ''' </summary>
         Private Function ReadInputReports(ByVal [async] As Boolean) As Array
             ' Purpose     : Read Input reports via control transfer using GetInputReportViaControlTransfer 
@@ -286,9 +296,12 @@ Namespace SwrAnalyzer
             End Try
 
 skip1:
-            ' The read timer is stopped on every exit path, so a late timeout cannot send a sync
-            ' after the read has finished.
+            ' The read timer is stopped and the read flag cleared on every exit path, so a late
+            ' timeout cannot send a sync after the read has finished and a failed read does not
+            ' hold up later polls. A failed read returns no buffer.
             tmrReadTimeout.Stop()
+            transferInProgress = False
+            If Not success Then inputReportBuffer = Nothing
 
             Return inputReportBuffer
 
@@ -391,8 +404,9 @@ skip1:
             x = ReadInputReports(False)
 
             ' Index 0 of the report is the report ID and is skipped. bytesNr must not exceed
-            ' InputReportByteLength - 1.
-            Array.Copy(x, 1, y, 0, bytesNr)
+            ' InputReportByteLength - 1. A failed read leaves y zero-filled, which callers read
+            ' as a bad reply.
+            If x IsNot Nothing Then Array.Copy(x, 1, y, 0, bytesNr)
             Return y
 
         End Function
@@ -457,8 +471,8 @@ skip1:
         End Function
 
         ''' <summary>
-        ''' The stream is closed before the handle it wraps. myDeviceDetected is cleared so the
-        ''' device must be found again.
+        ''' The stream is closed before the handle it wraps, and the device notifications are
+        ''' unregistered. myDeviceDetected is cleared so the device must be found again.
         ''' </summary>
         Public Overrides Sub comCloseCommunications()
 
@@ -470,6 +484,11 @@ skip1:
                 If (Not (hidHandle.IsInvalid)) Then
                     hidHandle.Close()
                 End If
+            End If
+            ' The device notifications that comFindTheHid registered end with the link.
+            If deviceNotificationHandle <> IntPtr.Zero Then
+                HidDeviceManagement.UnregisterDeviceNotification(deviceNotificationHandle)
+                deviceNotificationHandle = IntPtr.Zero
             End If
             myDeviceDetected = False
             Log.logMsg(0, "HID: communications closed.")
@@ -566,7 +585,7 @@ skip1:
                     ' Requires a form that has a handle.
 
                     success = MyDeviceManagement.RegisterForDeviceNotifications(myDevicePathName, _
-                                                        frmConnectAnalyzer.Handle, _
+                                                        connectForm.Handle, _
                                                         myGuid, _
                                                         deviceNotificationHandle)
 
@@ -639,11 +658,13 @@ skip1:
 
             ' Specify what you want to happen when the Elapsed event is raised.
 
-            If busy Then Exit Sub
+            SyncLock Me
+                If busy Then Exit Sub
 
-            ' System.Timers.Timer can raise Elapsed again while a previous handler is still
-            ' running, and the busy flag makes such overlapping ticks return at once.
-            busy = True
+                ' System.Timers.Timer can raise Elapsed again while a previous handler is still
+                ' running, and the busy flag makes such overlapping ticks return at once.
+                busy = True
+            End SyncLock
             Array.Resize(comBuffer, CInt(MyHid.Capabilities.InputReportByteLength))
 
             Try
@@ -666,11 +687,12 @@ skip1:
                     ElseIf comBuffer(2) > 7 Then
                         Log.logMsg(3, "HID: collect data ERROR wrong record type [" + Bytes_To_String2(comBuffer) + "].")
                     Else
-                        ' A zero count stops polling. bytesNr is a field, so the CR check below
-                        ' then uses the length left over from the previous record.
+                        ' A zero count stops polling. Its record holds no items, so its CR sits
+                        ' at index 0 * 2 + 1 + 4 = 5.
                         If comBuffer(3) = 0 And comBuffer(4) = 0 Then 'all FS's
                             tmrContinuousDataCollect.Stop()
                             Log.logMsg(0, "HID: forced stop.")
+                            bytesNr = 1
                         Else
                             ' The record header gives a count in bytes 3 (low) and 4 (high), and
                             ' each counted item takes two bytes plus one extra byte. For example,
@@ -813,9 +835,10 @@ onDataExit:
             Log.logMsg(4, "SerialHID.OnWriteTimeout FindTheHid [" + success.ToString + "].")
 
             If success Then
-                frmMain.setOnLineLed(-1)
-                ' Status 2 and LED value -1 mark the analyzer as online again after the reconnect.
-                frmConnectAnalyzer.status = 2
+                ' The LED is set on the UI thread, where frmMain is the visible main window.
+                connectForm.BeginInvoke(New MethodInvoker(Sub() frmMain.setOnLineLed(2)))
+                ' Status 2 and LED value 2 mark the analyzer as online again after the reconnect.
+                connectForm.status = 2
                 Log.logMsg(4, "SerialHID.OnWriteTimeout set on line")
 
                 'if transfers are going on, we start trying to Poll stream

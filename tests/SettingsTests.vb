@@ -138,6 +138,34 @@ Public Class SettingsTests
         Assert.Equal("hello swr", data)
     End Sub
 
+    ''' <summary>Job 31: when a handler throws, the listener ends and lets its port go.</summary>
+    <Fact>
+    Public Sub UdpListenerFreesItsPortWhenAHandlerThrows()
+        Dim port = 64000 + New Random().Next(100, 900)
+        app.Ui.Run(Sub() reg.registryWrite("Net", "UDPportReceive", port))
+        Dim listener As New SwrAnalyzer.UdpListener()
+        AddHandler listener.OnDataReceived, Sub(s, e) Throw New InvalidOperationException(e.DATA)
+        listener.StartUdpListener()
+        Threading.Thread.Sleep(300)
+        Using client As New UdpClient()
+            client.Send(Text.Encoding.ASCII.GetBytes("bad"), 3, "127.0.0.1", port)
+        End Using
+        Assert.True(PortFreed(port))
+    End Sub
+
+    Private Shared Function PortFreed(ByVal port As Integer) As Boolean
+        For i = 1 To 20
+            Try
+                Using New UdpClient(port)
+                End Using
+                Return True
+            Catch ex As SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Return False
+    End Function
+
     ''' <summary>Job 31: the client list is saved to the registry and read back.</summary>
     <Fact>
     Public Sub ClientListIsSavedAndReadBack()
