@@ -179,9 +179,9 @@ Public Class frmCalibrate
 
     ''' <summary>
     ''' Sweeps from DDSminFreq in steps of CalibStep kHz, reading one averaged sample per step, and
-    ''' puts the mean of all steps in the extra last slot (X = 70000000). The step count comes from
-    ''' DDSMaxFreq alone, not the range: with a 1000 kHz step and a 60 MHz maximum, 61 points are
-    ''' read and the array holds 62.
+    ''' puts the mean of all steps in the extra last slot (X = 70000000). The step count spans
+    ''' DDSminFreq to DDSMaxFreq: with a 1000 kHz step from 1 to 60 MHz, 60 points are read and
+    ''' the array holds 61.
     ''' </summary>
     Private Function read0dB(ByRef calibPointsSample() As PointF) As Single
         Dim i As Integer
@@ -192,7 +192,7 @@ Public Class frmCalibrate
         Dim cycleiteration As Integer
 
         tempfreq = DDSminFreq
-        cycleiteration = CInt(DDSMaxFreq / samplefreq)
+        cycleiteration = CInt((DDSMaxFreq - DDSminFreq) / samplefreq)
         ' ReDim on the ByRef parameter replaces the caller's field array, so a new sweep discards
         ' the previous one.
         ReDim calibPointsSample(cycleiteration + 1)
@@ -362,7 +362,8 @@ Public Class frmCalibrate
 
         step0_3 = Math.Truncate(openCalibPointsSample.GetLength(0) / 10)
         index = 0
-        For j As Integer = 0 To step0_3 * 9 Step step0_3
+        ' Fewer than ten points give step 0, which sends point 0 alone.
+        For j As Integer = 0 To step0_3 * 9 Step Math.Max(step0_3, 1)
             Try
                 ampiez = Math.Round(sampleToDb(CInt(openCalibPointsSample(j).Y), 0.025, 2), 2)
                 If ampiez > 0 Then

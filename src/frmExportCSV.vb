@@ -229,6 +229,7 @@ Public Class frmExportCSV
 
         Catch ex As Exception
             Call Log.logMsg(Log.MessageType.Error, "EXP: file [" & filename & "] error: [" & ex.Message & ".]")
+            If csvFile IsNot Nothing Then csvFile.Close()
             MsgBox("Error exporting the data table." & Chr(13) & ex.Message, MsgBoxStyle.Critical, "Export Data Table")
             Exit Sub
         End Try
@@ -277,6 +278,7 @@ Public Class frmExportCSV
             Next
         Catch ex As Exception
             Call Log.logMsg(Log.MessageType.Error, "EXP: file [" & fileName & "] error: [" & ex.Message & ".]")
+            If csvFile IsNot Nothing Then csvFile.Close()
             MsgBox("Error exporting the data table." & Chr(13) & ex.Message, MsgBoxStyle.Critical, "Export Data Table")
             Exit Sub
         End Try

@@ -251,6 +251,8 @@ Public Class frmImportSWRA
         ' I indicate import is possible.
         btnImport.Enabled = False
         btnStop.Visible = True
+        ' The loop yields to the UI, so the table choice is locked until the form closes.
+        gbTable.Enabled = False
         flagImport = True
         prepareToImport()
         readSWRAbuffer()

@@ -433,13 +433,12 @@ Partial Public Class frmMain
 
             myPicture = activePanel.exportGraph
 
-            ' The format is picked from the last three characters of the path. For example,
-            ' "x.jpeg" yields "PEG", and so does any ending other than jpg, bmp or png, and then
-            ' no image is written.
-            Select Case UCase(Microsoft.VisualBasic.Right(fullPath, 3))
-                Case "JPG" : myPicture.Save(fullPath, System.Drawing.Imaging.ImageFormat.Jpeg)
-                Case "BMP" : myPicture.Save(fullPath, System.Drawing.Imaging.ImageFormat.Bmp)
-                Case "PNG" : myPicture.Save(fullPath, System.Drawing.Imaging.ImageFormat.Png)
+            ' The format is picked from the extension: jpg or jpeg, bmp, and PNG for any other
+            ' name, so an image is always written.
+            Select Case UCase(Path.GetExtension(fullPath))
+                Case ".JPG", ".JPEG" : myPicture.Save(fullPath, System.Drawing.Imaging.ImageFormat.Jpeg)
+                Case ".BMP" : myPicture.Save(fullPath, System.Drawing.Imaging.ImageFormat.Bmp)
+                Case Else : myPicture.Save(fullPath, System.Drawing.Imaging.ImageFormat.Png)
             End Select
         End If
     End Sub

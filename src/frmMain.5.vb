@@ -400,6 +400,7 @@ Partial Public Class frmMain
             If myFlagView = 1 Then
                 frmConnectAnalyzer.sendCMD(":02" & vbCr)
                 Log.logMsg(0, "SCAN: stop receiving data from Generator.")
+                syncronize()
                 frmConnectAnalyzer.sendCMD(":10000000000" & vbCr)
             ElseIf (runStatus = 2) Or (runStatus = 3) Then
                 '-- sweep in progress, simulate a click to button stop

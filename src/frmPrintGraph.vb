@@ -191,6 +191,7 @@ Public Class frmPrintGraph
 
         p.X = pagePoint.X
         p.Y = pagePoint.Y
+        pen.Dispose()
 
         Return p
 
@@ -228,6 +229,7 @@ Public Class frmPrintGraph
         lblPoint.X = pagePos.X + rect.Width
         e.Graphics.DrawString(frmMain.tbMultiScan3.Text, fontTesto, Brushes.Black, lblPoint.X, pagePos.Y)
 
+        bkgColor.Dispose()
         ' Only y advances, by the 15-unit swatch height. x is returned unchanged.
         p.Y = p.Y + rect.Height
         Return p
@@ -268,10 +270,10 @@ Public Class frmPrintGraph
                 strToPrint = strToPrint.Substring(charFit)
 
                 If strToPrint.Length > 0 Then
-                    ListaParagrafi.Remove(nParagraph)
-                    ' The remainder goes back in at the same position so the next page picks it up
-                    ' first.
+                    ' The remainder goes in before the paragraph, which is then removed, so the
+                    ' next page picks it up first, even when it was the last one.
                     ListaParagrafi.Add(strToPrint, Nothing, nParagraph)
+                    ListaParagrafi.Remove(nParagraph + 1)
                     Exit Do
                 Else
                     conteggio = conteggio - 1

@@ -283,6 +283,8 @@ Public Class frmPrintTable
         pos.Y += fontTesto.Height
         e.Graphics.DrawLine(pen1, CSng(e.MarginBounds.Left), pos.Y, CSng(e.MarginBounds.Left + e.MarginBounds.Width), pos.Y)
 
+        fontTesto.Dispose()
+        pen1.Dispose()
         ' The returned Y is one text line below the input, on the lower rule.
         Return pos
     End Function

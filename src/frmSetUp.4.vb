@@ -65,6 +65,7 @@ Partial Public Class frmSetUp
         If Not (vRefPlus = nudVrefPlus.Value) Or Not (calibStep = nudCalibStep.Value) Then          'Check if VrefPlus or steps have changed.
             Log.logMsg(3, "SET: Vref or Steps has been changed, reset calibration flag.")
             reg.registryWrite("ReturnLoss", "Calibrate", False)
+            clearCalib = False
         End If
 
         '
@@ -459,7 +460,7 @@ Partial Public Class frmSetUp
     '
     Private Sub btnClearCalib_Click(sender As System.Object, e As System.EventArgs) Handles btnClearCalib.Click
         Dim res As New MsgBoxResult
-        res = MsgBox("Current calibration parameters will be cleared. " & vbCr & "Please confirm.", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, "SWR Analyzer Calibration")
+        res = MsgBox("Current calibration parameters will be cleared. " & vbCr & "Please confirm.", MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "SWR Analyzer Calibration")
         ' With YesNo, the box returns only Yes or No, so anything but No goes on to clear.
         If res = MsgBoxResult.No Then Exit Sub
         btnClearCalib.BackColor = Color.Red

@@ -126,11 +126,11 @@ Public Class frmSwrAnalyze
         Next
         res.X = CSng(currentLine("Freq"))
 
-        ' The downward walk does not look for "Inf"; with no sample above the threshold it ends at
-        ' row 0.
+        ' On the downward walk an "Inf" SWR counts as above the threshold; with no sample above it
+        ' the walk ends at row 0.
         For i = start To 0 Step -1
             currentLine = dataTable(scanNumber).sweepTable.Rows(i)
-            If (currentLine(3) > swrValue) Then Exit For
+            If (currentLine(3) = "Inf") OrElse (currentLine(3) > swrValue) Then Exit For
         Next
         res.Y = CSng(currentLine("Freq"))
 
@@ -170,13 +170,15 @@ Public Class frmSwrAnalyze
     End Sub
 
     ''' <summary>
-    ''' Runs on both hide and show; the position is saved only on hide.
+    ''' Runs on both hide and show; the position is saved on hide, and the analysis (with its
+    ''' dip markers) is refreshed only on show.
     ''' </summary>
     Private Sub frmSwrAnalyze_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         If Me.Visible = False Then
             saveFormPosition()
+        Else
+            refreshAnalysis()
         End If
-        refreshAnalysis()
 
     End Sub
 

@@ -75,9 +75,9 @@ Public Class frmTable
     ' QUESTO PER LA NUOVA VERSIONE
     '
     Public Sub changeScanTable(ByVal myScanNumber As Int16)
-        Me.Text = "Scan Table #" & scanNumber.ToString
+        Me.Text = "Scan Table #" & myScanNumber.ToString
         ' carica la tabella
-        Me.DataGridView1.DataSource = dataTable(scanNumber).sweepTable
+        Me.DataGridView1.DataSource = dataTable(myScanNumber).sweepTable
 
         Call sortComumns()
     End Sub
@@ -103,9 +103,10 @@ Public Class frmTable
     '
     Public Sub sortComumns(Optional ByVal tipoScala As Int32 = -1)
         With DataGridView1
-            ' Rebinds the grid itself, so callers need not set DataSource first. The fixed indices
-            ' below assume sweepTable has at least eight columns in this order.
-            .DataSource = dataTable(scanNumber).sweepTable
+            ' Binds an unbound grid itself, so callers need not set DataSource first; a bound grid
+            ' keeps the table that changeScanTable chose. The fixed indices below assume
+            ' sweepTable has at least eight columns in this order.
+            If .DataSource Is Nothing Then .DataSource = dataTable(scanNumber).sweepTable
 
             If flagDebug = False Then
                 .Columns(0).Visible = False

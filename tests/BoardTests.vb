@@ -157,6 +157,36 @@ Public Class BoardTests
         Assert.Equal(600, app.Ui.Run(Function() CInt(reg.registryRead("DDS", "SampleNr", 600))))
     End Sub
 
+    ''' <summary>Job 22: with steps that match the board's stored sweep (500), the import fills
+    ''' the table chosen at its start; the other tables stay as they were.</summary>
+    <Fact>
+    Public Sub ImportFromBoardFillsOnlyTheChosenTable()
+        app.Ui.Run(Sub()
+                       CommonFunctions.maxCampioniFreq = 500
+                       reg.registryWrite("DDS", "SampleNr", 500)
+                   End Sub)
+        Try
+            Assert.True(app.SweepAroundTheDip())
+            Dim adc = Function(t As Integer) app.Ui.Run(Function() CommonFunctions.dataTable(t).sweepTable.Rows.Cast(Of DataRow)().Select(Function(r) CInt(r("SampleADC"))).ToArray())
+            Dim multi = adc(2)
+            app.Ui.Post(Sub() F.frmMain.tsmImportSWRA.PerformClick())
+            Assert.True(app.Ui.WaitFor(Function() F.frmImportSWRA.Visible AndAlso F.frmImportSWRA.btnImport.Enabled))
+            app.Ui.Post(Sub() F.frmImportSWRA.btnImport.PerformClick())
+            Assert.True(app.Ui.WaitFor(Function() Val(F.frmImportSWRA.lblFreq.Text) >= 100, 60))
+            ' The user picks another table while the import runs; a click reaches only an enabled button.
+            app.Ui.Run(Sub() If F.frmImportSWRA.rbMultiScan2.Enabled Then F.frmImportSWRA.rbMultiScan2.PerformClick())
+            Assert.Equal("Import Data Table", app.CloseMessageBox(60))
+            Assert.Equal(multi, adc(2))
+            Assert.True(adc(0)(500) > 0)
+        Finally
+            app.Ui.Run(Sub()
+                           CommonFunctions.maxCampioniFreq = 600
+                           reg.registryWrite("DDS", "SampleNr", 600)
+                           F.frmMain.tcSweep.SelectedIndex = 0
+                       End Sub)
+        End Try
+    End Sub
+
     ''' <summary>Job 26: DDS trim and the RL bridge open and short sweeps read the board.</summary>
     <Fact>
     Public Sub CalibrateTrimsAndSweepsTheBridge()

@@ -64,6 +64,31 @@ Public Class FileTests
         File.Delete(one) : File.Delete(all)
     End Sub
 
+    ''' <summary>Job 20: an export that fails while writing (the table is shorter than the step
+    ''' count) reports the error and leaves the file closed, for one table and for all.</summary>
+    <Fact>
+    Public Sub FailedExportLeavesTheFileClosed()
+        Dim name = Path.GetTempFileName() : File.Delete(name)
+        Dim steps = app.Ui.Run(Function() SwrAnalyzer.maxCampioniFreq)
+        app.Ui.Run(Sub() SwrAnalyzer.maxCampioniFreq = steps + 10)
+        Try
+            For Each choice In {Function() F.frmExportCSV.rbSWR, Function() F.frmExportCSV.rbAll}
+                OpenDialog(Function() F.frmMain.tsmExportTable, Function() F.frmExportCSV)
+                app.Ui.Post(Sub()
+                                F.frmExportCSV.txtFile.Text = name
+                                choice().PerformClick()
+                                F.frmExportCSV.btnExport.PerformClick()
+                            End Sub)
+                Assert.Equal("Export Data Table", app.CloseMessageBox())
+                Using File.Open(name, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+                End Using
+                File.Delete(name)
+            Next
+        Finally
+            app.Ui.Run(Sub() SwrAnalyzer.maxCampioniFreq = steps)
+        End Try
+    End Sub
+
     Private Shared Function WriteCsv(ByVal steps As Integer) As String
         Dim name = Path.GetTempFileName()
         Dim lines As New List(Of String) From {"ROW;FREQ;RL0;SWR0"}

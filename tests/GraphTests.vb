@@ -1,3 +1,5 @@
+Imports System.IO
+
 ''' <summary>The graph: exported as one image, and printed below the title.</summary>
 <Collection("offline")>
 Public Class GraphTests
@@ -46,6 +48,24 @@ Public Class GraphTests
         Assert.Equal(result.Item2, result.Item1)
         Assert.True(result.Item3 >= result.Item4 \ 2, "trace pixels: " & result.Item3)
         Assert.True(result.Item5 > 100, "level scale ink: " & result.Item5)
+    End Sub
+
+    ''' <summary>Job 23: File > Export Graphic under a name ending in .jpeg writes a JPEG image.</summary>
+    <Fact>
+    Public Sub ExportGraphicWritesJpegForJpegName()
+        Dim name = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".jpeg")
+        app.WaitForMain()
+        app.Ui.Post(Sub() F.frmMain.tsmExportGraph.PerformClick())
+        Dim field = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F.frmMain.SaveFileDialog1)
+        Assert.True(app.Ui.WaitFor(Function() Application.OpenForms.Cast(Of Form).Any(Function(f) f.Visible AndAlso f.Text = "Export graphic")))
+        app.Ui.Run(Sub()
+                       CType(field("fileNameComboBox"), ComboBox).Text = name
+                       CType(field("openSaveButton"), Button).PerformClick()
+                   End Sub)
+        Assert.True(app.Ui.WaitFor(Function() File.Exists(name)))
+        Dim head = File.ReadAllBytes(name).Take(2).ToArray()
+        File.Delete(name)
+        Assert.Equal({&HFF, &HD8}, head)
     End Sub
 
     ''' <summary>Job 24: with the small preview drawn (its hidden "Printing" window keeps the

@@ -105,6 +105,29 @@ Public Class WindowOfflineTests
         Assert.Equal("", grid())
         app.Ui.Run(Sub() F.frmPlaceHolder.btnClose.PerformClick())
     End Sub
+
+    ''' <summary>Job 19: a dip whose lower side meets an "Inf" SWR before any row above 1.5 is
+    ''' analysed, the "Inf" row taken as the lower edge.</summary>
+    <Fact>
+    Public Sub SwrAnalyzeTakesAnInfRowAsTheLowerEdge()
+        Dim r = app.Ui.Run(Function()
+                               F.frmMain.tcSweep.SelectedIndex = 0
+                               Dim t = CommonFunctions.dataTable(0)
+                               For i = 0 To t.sweepTable.Rows.Count - 1
+                                   Dim row = t.sweepTable.Rows(i).ItemArray
+                                   row(3) = If(i = 290, "Inf", If(Math.Abs(i - 300) < 20, "1.2", "3.0"))
+                                   row(5) = 100 + Math.Abs(i - 300)
+                                   t.updateCsv(i, row)
+                               Next
+                               F.frmMain.btnSwrAnalyze.PerformClick()
+                               Dim text = F.frmSwrAnalyze.rtbSwrAnalysis.Text
+                               F.frmSwrAnalyze.btnClose.PerformClick()
+                               Dim x = Function(i As Integer) CSng(t.sweepTable.Rows(i)("Freq"))
+                               Return {text, "1. Resonace at: " & CStr(t.sweepTable.Rows(300)("Freq")), "BandWidth @1.5SWR : " & Format((x(320) - x(290)) / 1000, "###,###,##0") & " KHz"}
+                           End Function)
+        Assert.StartsWith(r(1), r(0))
+        Assert.Contains(r(2), r(0))
+    End Sub
 End Class
 
 ''' <summary>The windows that read the rows of a sweep from the board stand-in (its load resonates
