@@ -157,36 +157,6 @@ Public Class BoardTests
         Assert.Equal(600, app.Ui.Run(Function() CInt(reg.registryRead("DDS", "SampleNr", 600))))
     End Sub
 
-    ''' <summary>Job 22: with steps that match the board's stored sweep (500), the import fills
-    ''' the table chosen at its start; the other tables stay as they were.</summary>
-    <Fact>
-    Public Sub ImportFromBoardFillsOnlyTheChosenTable()
-        app.Ui.Run(Sub()
-                       CommonFunctions.maxCampioniFreq = 500
-                       reg.registryWrite("DDS", "SampleNr", 500)
-                   End Sub)
-        Try
-            Assert.True(app.SweepAroundTheDip())
-            Dim adc = Function(t As Integer) app.Ui.Run(Function() CommonFunctions.dataTable(t).sweepTable.Rows.Cast(Of DataRow)().Select(Function(r) CInt(r("SampleADC"))).ToArray())
-            Dim multi = adc(2)
-            app.Ui.Post(Sub() F.frmMain.tsmImportSWRA.PerformClick())
-            Assert.True(app.Ui.WaitFor(Function() F.frmImportSWRA.Visible AndAlso F.frmImportSWRA.btnImport.Enabled))
-            app.Ui.Post(Sub() F.frmImportSWRA.btnImport.PerformClick())
-            Assert.True(app.Ui.WaitFor(Function() Val(F.frmImportSWRA.lblFreq.Text) >= 100, 60))
-            ' The user picks another table while the import runs; a click reaches only an enabled button.
-            app.Ui.Run(Sub() If F.frmImportSWRA.rbMultiScan2.Enabled Then F.frmImportSWRA.rbMultiScan2.PerformClick())
-            Assert.Equal("Import Data Table", app.CloseMessageBox(60))
-            Assert.Equal(multi, adc(2))
-            Assert.True(adc(0)(500) > 0)
-        Finally
-            app.Ui.Run(Sub()
-                           CommonFunctions.maxCampioniFreq = 600
-                           reg.registryWrite("DDS", "SampleNr", 600)
-                           F.frmMain.tcSweep.SelectedIndex = 0
-                       End Sub)
-        End Try
-    End Sub
-
     ''' <summary>Job 26: DDS trim and the RL bridge open and short sweeps read the board.</summary>
     <Fact>
     Public Sub CalibrateTrimsAndSweepsTheBridge()
@@ -267,6 +237,39 @@ Public Class BoardApartTests
             Assert.True(SpinWait.SpinUntil(Function() app.Board.Contains("[:96] -> [:ACK ]"), 10000))
             Assert.Contains("[:11010000000]", app.Board)
             Assert.Equal(width, app.Ui.Run(Function() CInt(reg.registryRead("Status", "MainWidth", 0))))
+        End Using
+    End Sub
+
+    ''' <summary>Job 22: with steps that match the board's stored sweep (500), the import fills
+    ''' the table chosen at its start; the other tables stay as they were. (On an instance of its
+    ''' own: after it the shared instance's sweeps did not end.)</summary>
+    <Fact>
+    Public Sub ImportFromBoardFillsOnlyTheChosenTable()
+        Using app As New OnlineApp()
+            app.Ui.Run(Sub()
+                           CommonFunctions.maxCampioniFreq = 500
+                           reg.registryWrite("DDS", "SampleNr", 500)
+                       End Sub)
+            Try
+                Assert.True(app.SweepAroundTheDip())
+                Dim adc = Function(t As Integer) app.Ui.Run(Function() CommonFunctions.dataTable(t).sweepTable.Rows.Cast(Of DataRow)().Select(Function(r) CInt(r("SampleADC"))).ToArray())
+                Dim multi = adc(2)
+                app.Ui.Post(Sub() F.frmMain.tsmImportSWRA.PerformClick())
+                Assert.True(app.Ui.WaitFor(Function() F.frmImportSWRA.Visible AndAlso F.frmImportSWRA.btnImport.Enabled))
+                app.Ui.Post(Sub() F.frmImportSWRA.btnImport.PerformClick())
+                Assert.True(app.Ui.WaitFor(Function() Val(F.frmImportSWRA.lblFreq.Text) >= 100, 60))
+                ' The user picks another table while the import runs; a click reaches only an enabled button.
+                app.Ui.Run(Sub() If F.frmImportSWRA.rbMultiScan2.Enabled Then F.frmImportSWRA.rbMultiScan2.PerformClick())
+                Assert.Equal("Import Data Table", app.CloseMessageBox(60))
+                Assert.Equal(multi, adc(2))
+                Assert.True(adc(0)(500) > 0)
+            Finally
+                app.Ui.Run(Sub()
+                               CommonFunctions.maxCampioniFreq = 600
+                               reg.registryWrite("DDS", "SampleNr", 600)
+                               F.frmMain.tcSweep.SelectedIndex = 0
+                           End Sub)
+            End Try
         End Using
     End Sub
 
