@@ -245,6 +245,39 @@ Public Class BoardApartTests
         End Using
     End Sub
 
+    ''' <summary>Job 22: with steps that match the board's stored sweep (500), the import fills
+    ''' the table chosen at its start; the other tables stay as they were. (On an instance of its
+    ''' own: after it the shared instance's sweeps did not end.)</summary>
+    <Fact>
+    Public Sub ImportFromBoardFillsOnlyTheChosenTable()
+        Using app As New OnlineApp()
+            app.Ui.Run(Sub()
+                           CommonFunctions.maxCampioniFreq = 500
+                           reg.registryWrite("DDS", "SampleNr", 500)
+                       End Sub)
+            Try
+                Assert.True(app.SweepAroundTheDip())
+                Dim adc = Function(t As Integer) app.Ui.Run(Function() CommonFunctions.dataTable(t).sweepTable.Rows.Cast(Of DataRow)().Select(Function(r) CInt(r("SampleADC"))).ToArray())
+                Dim multi = adc(2)
+                app.Ui.Post(Sub() F.frmMain.tsmImportSWRA.PerformClick())
+                Assert.True(app.Ui.WaitFor(Function() F.frmImportSWRA.Visible AndAlso F.frmImportSWRA.btnImport.Enabled))
+                app.Ui.Post(Sub() F.frmImportSWRA.btnImport.PerformClick())
+                Assert.True(app.Ui.WaitFor(Function() Val(F.frmImportSWRA.lblFreq.Text) >= 100, 60))
+                ' The user picks another table while the import runs; a click reaches only an enabled button.
+                app.Ui.Run(Sub() If F.frmImportSWRA.rbMultiScan2.Enabled Then F.frmImportSWRA.rbMultiScan2.PerformClick())
+                Assert.Equal("Import Data Table", app.CloseMessageBox(60))
+                Assert.Equal(multi, adc(2))
+                Assert.True(adc(0)(500) > 0)
+            Finally
+                app.Ui.Run(Sub()
+                               CommonFunctions.maxCampioniFreq = 600
+                               reg.registryWrite("DDS", "SampleNr", 600)
+                               F.frmMain.tcSweep.SelectedIndex = 0
+                           End Sub)
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>Job 4: the VCP and CDC drivers (set in the registry) find the board with ":99".</summary>
     <Theory>
     <InlineData("VCP")>
