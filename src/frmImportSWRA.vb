@@ -60,6 +60,7 @@ Public Class frmImportSWRA
         Me.Location = frmPos
         btnImport.Enabled = False
         btnStop.Visible = False
+        gbTable.Enabled = True
         ' STOP takes the Import button's place and is shown only while importing.
         btnStop.Location = btnImport.Location
         rbSWR.Checked = True
@@ -251,7 +252,7 @@ Public Class frmImportSWRA
         ' I indicate import is possible.
         btnImport.Enabled = False
         btnStop.Visible = True
-        ' The loop yields to the UI, so the table choice is locked until the form closes.
+        ' The loop yields to the UI, so the table choice is locked until the form is shown again.
         gbTable.Enabled = False
         flagImport = True
         prepareToImport()
