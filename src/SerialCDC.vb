@@ -700,7 +700,8 @@ Public Class SerialCDC
 
                 End If
 
-            Catch ex As Exception
+            Catch ex As Exception When Not TypeOf ex Is ThreadAbortException
+                ' The abort of comCloseCommunications passes by, so the keep-alive stays stopped.
                 Log.logMsg(4, "CDC: bpS RX exception [" & ex.Message & "].")
 
                 tmrBP.Start()

@@ -663,7 +663,8 @@ Public Class SerialVCP
                         bytesNr = 1
                     End If
                 End If
-            Catch ex As Exception
+            Catch ex As Exception When Not TypeOf ex Is Threading.ThreadAbortException
+                ' The abort of comCloseCommunications passes by, so the keep-alive stays stopped.
                 Log.logMsg(4, "VCP: bpS error [" & ex.Message & "].")
                 tmrBP.Start()
                 bytesNr = 1

@@ -37,9 +37,11 @@ Namespace SwrAnalyzer
         Dim myDevicePathName As String
         Private writeHandle As Microsoft.Win32.SafeHandles.SafeFileHandle
 
-        ' The connection window of the UI thread, which creates this link. Default form instances
-        ' are per thread, so the timer threads reach it through this field.
+        ' The connection window of the UI thread, which creates this link, and that thread's
+        ' context. Default form instances are per thread, and the window's handle ends with its
+        ' start-up dialog, so the timer threads reach that thread's windows through the context.
         Private connectForm As frmConnectAnalyzer = frmConnectAnalyzer
+        Private uiContext As SynchronizationContext = SynchronizationContext.Current
         Dim UseControlTransfersOnly As Boolean = False
         Dim readTimeoutRetry As Short = 0
         Dim writeTimeoutRetry As Short = 0
@@ -582,7 +584,9 @@ skip1:
                 If myDeviceDetected = True Then
 
                     ' Request to receive a notification when a device is attached or removed. 
-                    ' Requires a form that has a handle.
+                    ' Requires a form that has a handle. A registration left by an earlier search
+                    ' is ended before this one replaces it.
+                    If deviceNotificationHandle <> IntPtr.Zero Then HidDeviceManagement.UnregisterDeviceNotification(deviceNotificationHandle)
 
                     success = MyDeviceManagement.RegisterForDeviceNotifications(myDevicePathName, _
                                                         connectForm.Handle, _
@@ -831,12 +835,14 @@ onDataExit:
             comCloseCommunications()
             Log.logMsg(4, "SerialHID.OnWriteTimeout CloseCommunications")
 
-            success = comFindTheHid()
+            ' The search runs on the UI thread, which makes the connection window's handle for the
+            ' device notifications there.
+            uiContext.Send(Sub(state) success = comFindTheHid(), Nothing)
             Log.logMsg(4, "SerialHID.OnWriteTimeout FindTheHid [" + success.ToString + "].")
 
             If success Then
                 ' The LED is set on the UI thread, where frmMain is the visible main window.
-                connectForm.BeginInvoke(New MethodInvoker(Sub() frmMain.setOnLineLed(2)))
+                uiContext.Post(Sub(state) frmMain.setOnLineLed(2), Nothing)
                 ' Status 2 and LED value 2 mark the analyzer as online again after the reconnect.
                 connectForm.status = 2
                 Log.logMsg(4, "SerialHID.OnWriteTimeout set on line")

@@ -89,12 +89,19 @@ Public Class OnlineApp
         Me.New("BT0")
     End Sub
 
-    Protected Sub New(ByVal driver As String)
+    ''' <summary>With firstPort, the connection first tests that port; when the unit is not found
+    ''' there, the setting is pointed at the board and Retry clicked, as a user does.</summary>
+    Protected Sub New(ByVal driver As String, Optional ByVal firstPort As String = Nothing)
         StartBoard()
         Setting("ComPort", "ComDrive", driver)
         Setting("ComPort", "ForceSelection", True)
-        Setting("ComPort", "ForcedPort", Port)
+        Setting("ComPort", "ForcedPort", If(firstPort, Port))
         ShowMain()
+        If firstPort IsNot Nothing Then
+            Ui.WaitFor(Function() F.frmConnectAnalyzer.btnContinue.Visible, 30)
+            Setting("ComPort", "ForcedPort", Port)
+            Ui.Post(Sub() CType(F.frmConnectAnalyzer.Controls.Find("btnRetry", True)(0), Button).PerformClick())
+        End If
         Ui.WaitFor(Function() F.frmMain.Visible, 30)
         CloseMessageBox()
     End Sub

@@ -290,13 +290,26 @@ Public Class BoardApartTests
             Assert.True(app.Ui.Run(Function() F.frmMain.btnStartStop.Enabled))
         End Using
     End Sub
+
+    ''' <summary>Job 4 with CDC after a first port that opens but never answers (a new
+    ''' pseudo-terminal master): Retry finds the board, and after the keep-alive's period (5 s)
+    ''' the idle link has had no sync and is still on line.</summary>
+    <Fact>
+    Public Sub CdcAfterASilentPortStaysOnLineWithoutSyncs()
+        Using app As New DriverApp("CDC", "/dev/ptmx")
+            Assert.True(app.Ui.WaitFor(Function() F.frmConnectAnalyzer.status = 2))
+            Thread.Sleep(7000)
+            Assert.DoesNotContain("board: [:]", app.Board)
+            Assert.Equal(2, app.Ui.Run(Function() F.frmConnectAnalyzer.status))
+        End Using
+    End Sub
 End Class
 
 ''' <summary>The program started against the board stand-in with another serial driver.</summary>
 Public Class DriverApp
     Inherits OnlineApp
 
-    Public Sub New(ByVal driver As String)
-        MyBase.New(driver)
+    Public Sub New(ByVal driver As String, Optional ByVal firstPort As String = Nothing)
+        MyBase.New(driver, firstPort)
     End Sub
 End Class
