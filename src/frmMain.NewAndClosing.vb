@@ -43,12 +43,10 @@ Partial Public Class frmMain
         readStatus()
 
         Dim i As Integer
-        Dim sd As scanData
         ' All four tables (indices 0 to 3) start with the same start frequency, step and step
         ' count.
         For i = 0 To 3
-            sd = New scanData(CInt(myStartFrequency), CInt(myStepFrequency), CInt(myStepNumber), 3)
-            CommonFunctions.dataTable(i) = sd
+            CommonFunctions.dataTable(i) = New scanData(CInt(myStartFrequency), CInt(myStepFrequency), CInt(myStepNumber), 3)
         Next
 
         Dim j As Integer
@@ -119,8 +117,8 @@ Partial Public Class frmMain
             reg.registryWrite("Status", "MainPosY", Me.Location.Y)
         End If
 
-        reg.registryWrite("Status", "MainWidth", CInt(Me.Size.Width))
-        reg.registryWrite("Status", "MainHeight", CInt(Me.Size.Height))
+        reg.registryWrite("Status", "MainWidth", Me.Size.Width)
+        reg.registryWrite("Status", "MainHeight", Me.Size.Height)
         ' WindowState is stored as its integer value.
         reg.registryWrite("Status", "MainStatus", CInt(Me.WindowState))
 

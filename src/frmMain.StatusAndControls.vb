@@ -52,10 +52,10 @@ Partial Public Class frmMain
     End Sub
     Private Sub saveStatus()
         '---------------------------------------------------------Save Status on Registry
-        reg.registryWrite("Status", "GenFreq", (myGenFrequency))
+        reg.registryWrite("Status", "GenFreq", myGenFrequency)
         '--------------
-        reg.registryWrite("Status", "StartFreq", (myStartFrequency))
-        reg.registryWrite("Status", "StopFreq", (myStopFrequency))
+        reg.registryWrite("Status", "StartFreq", myStartFrequency)
+        reg.registryWrite("Status", "StopFreq", myStopFrequency)
         reg.registryWrite("Status", "View", tcSweep.SelectedIndex)
         '-----------------------------------
         reg.registryWrite("Status", "StepFrequency", nudStepFrequency.Value * 1000)
@@ -471,7 +471,7 @@ Partial Public Class frmMain
         calcScanValues()
         '---------------------------------------------------------------Regenerate dataTable is necessary
         lngStopFrequency = myStartFrequency + (myStepFrequency * myStepNumber)
-        If CInt(lngStopFrequency) <> dataTable(scanNumber).sweepTable.Rows(myStepNumber).Item("Freq") Then
+        If lngStopFrequency <> dataTable(scanNumber).sweepTable.Rows(myStepNumber).Item("Freq") Then
             ' Old multi-scan trace values no longer match the new frequency grid, so they are
             ' cleared.
             tbMultiScan10.Text = ""
