@@ -150,7 +150,7 @@ Private Sub connectionOff(ByVal sender As Object, ByVal status As String)
     enableMenu(True)
     Call logMsg(4, "frmMain.connectionOff [" + status + "] connection lost.")
     ' Setting runStatus to 1 also ends the one-shot wait loop.
-    runStatus = 1
+    runStatus = runningStatus.DoNothing
 
 End Sub
 
@@ -179,7 +179,7 @@ Private Sub changeStop(ByVal frequency As Integer)
     End Try
     AddHandler nudStepFrequency.ValueChanged, AddressOf nudStepFrequency_ValueChanged
     If (myFlagView <> 1) Then
-        If runStatus = 2 Then
+        If runStatus = runningStatus.Sweeping Then
             btnRefresh.Visible = True
         End If
     End If
@@ -212,7 +212,7 @@ Private Sub changeStart(ByVal frequency As Integer)
     AddHandler nudStepFrequency.ValueChanged, AddressOf nudStepFrequency_ValueChanged
 
     ' While idle with PowerDown off, the unit is set to the new start frequency at once.
-    If runStatus = 2 Then
+    If runStatus = runningStatus.Sweeping Then
         btnRefresh.Visible = True
     Else
         If Not CBool(reg.registryRead("DDS", "PowerDown", True)) Then
@@ -240,7 +240,7 @@ Private Sub nudStepTime_ValueChanged(ByVal sender As System.Object, ByVal e As S
         nudStepTime.ForeColor = Color.Black
     End If
     lblScanTime.Text = Format((Convert.ToDouble(nudStepTime.Value) * lblStepNumber.Text) / 1000, "#0.0")
-    If (runStatus = 2) Then
+    If (runStatus = runningStatus.Sweeping) Then
         btnRefresh.Visible = True
     End If
 
@@ -258,7 +258,7 @@ Private Sub nudStepFrequency_ValueChanged(ByVal sender As System.Object, ByVal e
 
     End Try
     twsStop.enableEvent = True
-    If (runStatus = 2) Then
+    If (runStatus = runningStatus.Sweeping) Then
         btnRefresh.Visible = True
     End If
 
@@ -272,10 +272,10 @@ Private Sub updateVoltDb(ByVal sender As Object, ByVal bufferRX() As Byte)
     If bufferRX(2) = 0 And bufferRX(3) = 0 Then
         Call logMsg(0, "GEN: forced OFF.")
         sweepLedOn(False)
-        runStatus = 1
+        runStatus = runningStatus.DoNothing
         Exit Sub
     End If
-    runStatus = 2
+    runStatus = runningStatus.Sweeping
     If bufferRX.GetLength(0) <> 11 Then
         Call logMsg(4, "frmMain.updateVoltDb ERROR 1 updating V/dB [" + sender.ToString + _
         "] wrong buffer lenght=" + bufferRX.GetLength(0).ToString + ".")
@@ -323,7 +323,7 @@ Private Sub updateWobbler(ByVal sender As Object, ByVal bufferRX() As Byte)
         Call logMsg(0, "WOB: forced Sweep OFF.")
         sweepLedOn(False)
         btnStartStop.Text = "Start"
-        runStatus = 1
+        runStatus = runningStatus.DoNothing
         Call allVisible()
         setDDSFrequency(twsStart.value)
         eventNr = 0
@@ -354,7 +354,7 @@ Private Sub updateWobblerSingleRow(ByVal sender As Object, ByVal bufferRX() As B
     If bufferRX(2) = 0 And bufferRX(3) = 0 Then
         sweepLedOn(False)
         btnStartStop.Text = "Start"
-        runStatus = 1
+        runStatus = runningStatus.DoNothing
         Call allVisible()
         setDDSFrequency(twsStart.value)
         Call logMsg(0, "WOB: forced Sweep OFF.")
@@ -391,7 +391,7 @@ Private Sub btnStartStop_Click(ByVal sender As System.Object, ByVal e As System.
             Case 0, 3 'SWR
                 Call logMsg(0, "SWR: begin START sweeping.")
                 enableMenu(False)
-                runStatus = 2
+                runStatus = runningStatus.Sweeping
                 sweepLedOn(True)
                 btnStartStop.Text = "Stop"
                 btnStartStop.Enabled = True
@@ -424,11 +424,11 @@ Private Sub btnStartStop_Click(ByVal sender As System.Object, ByVal e As System.
                 frmConnectAnalyzer.sendCMD(":02" & vbCr)
                 ' A one-shot run (runStatus 3) only receives ":02". Reception is neither
                 ' synchronised nor stopped here.
-                If runStatus <> 3 Then
+                If runStatus <> runningStatus.SweepingOneShot Then
                     syncronize()
                     frmConnectAnalyzer.stopContinuosRxData()
                 End If
-                runStatus = 1
+                runStatus = runningStatus.DoNothing
             Case 1 'GENERATOR
                 Call logMsg(5, "SWR GENERATOR: STOP button is disabled.")
             Case Else
@@ -472,7 +472,7 @@ Private Sub btnOneShot_Click(ByVal sender As System.Object, ByVal e As System.Ev
             sweepLedOn(True)
             btnStartStop.Text = "Stop"
             btnStartStop.Enabled = True
-            runStatus = 3
+            runStatus = runningStatus.SweepingOneShot
             frmConnectAnalyzer.sendCMD(":32" + Format(myNoiseFilter, "000000000") + vbCr)
             frmConnectAnalyzer.sendCMD(":10000000000" & vbCr)
             frmConnectAnalyzer.sendCMD(":11" + Format(myStartFrequency, "000000000") + vbCr)
@@ -486,7 +486,7 @@ Private Sub btnOneShot_Click(ByVal sender As System.Object, ByVal e As System.Ev
             ' events are handled re-entrantly from here.
             Do
                 Call Application.DoEvents()
-            Loop While runStatus <> 1
+            Loop While runStatus <> runningStatus.DoNothing
             Call logMsg(0, "SWR: OneShot executed.")
         Case 1 'GENERATOR
             Call logMsg(5, "SWR GENERATOR: ONE SHOT button is disabled.")
@@ -563,22 +563,22 @@ Public Sub btnNotes_Click(ByVal sender As Object, ByVal e As System.EventArgs) H
 End Sub
 
 Private Sub rbSpeed1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbSpeed1.Click
-    If (runStatus = 2) Then btnRefresh.Visible = True
+    If (runStatus = runningStatus.Sweeping) Then btnRefresh.Visible = True
 
 End Sub
 
 Private Sub rbSpeed2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbSpeed2.Click
-    If (runStatus = 2) Then btnRefresh.Visible = True
+    If (runStatus = runningStatus.Sweeping) Then btnRefresh.Visible = True
 
 End Sub
 
 Private Sub rbSpeed3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbSpeed3.Click
-    If (runStatus = 2) Then btnRefresh.Visible = True
+    If (runStatus = runningStatus.Sweeping) Then btnRefresh.Visible = True
 
 End Sub
 
 Private Sub rbSpeed4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbSpeed4.Click
-    If (runStatus = 2) Then btnRefresh.Visible = True
+    If (runStatus = runningStatus.Sweeping) Then btnRefresh.Visible = True
 
 End Sub
 

@@ -12,7 +12,7 @@ Partial Public Class frmMain
     ' *****************************************
 
 
-    Private runStatus As Integer = 0
+    Private runStatus As Integer = runningStatus.Initialize
 
     Private myFlagView As Integer = 0
 
@@ -58,7 +58,7 @@ Partial Public Class frmMain
         Next
 
         ' Set only once construction is finished; closing also writes 1 back before saving.
-        runStatus = 1
+        runStatus = runningStatus.DoNothing
 
     End Sub
 
@@ -86,7 +86,7 @@ Partial Public Class frmMain
                 frmConnectAnalyzer.stopContinuosRxData()
 
                 ' ** NEL CASP DI SOLO SWR CHIUDO LA PROGRAMMAZIONE VFO INVIANDO COMANDO DI STOP ALL'ARDUINO
-            ElseIf runStatus = 2 Or runStatus = 3 Then
+            ElseIf runStatus = runningStatus.Sweeping Or runStatus = runningStatus.SweepingOneShot Then
                 ' The button text is forced to "Stop" before the handler runs, whatever label the
                 ' scan state left it with. The handler receives Nothing for its event arguments.
                 btnStartStop.Text = "Stop"
@@ -103,7 +103,7 @@ Partial Public Class frmMain
 
 
         ' ** SALVO STATUS SU REGISTRY
-        runStatus = 1
+        runStatus = runningStatus.DoNothing
         ' runStatus is reset first, so the saved status never records a scan as running.
         Call saveStatus()
 

@@ -383,7 +383,7 @@ Partial Public Class frmMain
                 frmConnectAnalyzer.sendCMD(":02" & vbCr)
                 syncronize()
                 frmConnectAnalyzer.sendCMD(":10000000000" & vbCr)
-            ElseIf (runStatus = 2) Or (runStatus = 3) Then
+            ElseIf (runStatus = runningStatus.Sweeping) Or (runStatus = runningStatus.SweepingOneShot) Then
                 '-- sweep in progress, simulate a click to button stop
                 Log.logMsg(0, "SWR: Simulate button STOP click.")
                 btnStartStop_Click(Me, Nothing)
@@ -402,7 +402,7 @@ Partial Public Class frmMain
                 Log.logMsg(0, "SCAN: stop receiving data from Generator.")
                 syncronize()
                 frmConnectAnalyzer.sendCMD(":10000000000" & vbCr)
-            ElseIf (runStatus = 2) Or (runStatus = 3) Then
+            ElseIf (runStatus = runningStatus.Sweeping) Or (runStatus = runningStatus.SweepingOneShot) Then
                 '-- sweep in progress, simulate a click to button stop
                 Log.logMsg(0, "SCAN: simulate button STOP click.")
                 btnStartStop_Click(Me, Nothing)
@@ -420,9 +420,9 @@ Partial Public Class frmMain
     Private Sub enableRfGenerator()
         Log.logMsg(0, "GEN: enable RF Generator")
         If frmConnectAnalyzer.status = 2 Then
-            If runStatus <> 1 Then
+            If runStatus <> runningStatus.DoNothing Then
                 frmConnectAnalyzer.sendCMD(":02" & vbCr)
-                If runStatus = 3 Then
+                If runStatus = runningStatus.SweepingOneShot Then
                     Log.logMsg(0, "GEN: STOP oneshot sweeping.")
                 Else
                     Log.logMsg(0, "GEN: STOP sweeping.")
