@@ -96,7 +96,7 @@ Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventA
     btnRefresh.Visible = False
     btnStartStop.Enabled = False
     btnOneShot.Enabled = False
-    Call setOnLineLed(1)
+    Call setOnLineLed(CommonFunctions.onLineStatus.inProgress)
 
     'Inizializzazione controllo canali...
     rbSwrC1.Text = reg.registryRead("DDS", "Button1Text", "1")
@@ -119,7 +119,7 @@ Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventA
     AddHandler frmConnectAnalyzer.dataAnalyzer, AddressOf updateWobblerSingleRow
     AddHandler frmConnectAnalyzer.connectionLost, AddressOf connectionOff
     ' Status 2 is the only value this form treats as connected.
-    If frmConnectAnalyzer.status = 2 Then
+    If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
         frmConnectAnalyzer.sendCMD(":945" & vbCr)
         setOnLine(True)
         Call restoreView()
@@ -159,7 +159,7 @@ Private Sub changeStop(ByVal frequency As Integer)
     myStopFrequency = frequency
     myStartFrequency = twsStart.value
     ' While offline, the new values are only stored. Refresh is offered only in views 0 and 3.
-    If frmConnectAnalyzer.status <> 2 Then
+    If frmConnectAnalyzer.status <> CommonFunctions.onLineStatus.onLine Then
         Beep()
         If myFlagView = 0 Or myFlagView = 3 Then
             btnRefresh.Visible = True
@@ -190,7 +190,7 @@ Private Sub changeStart(ByVal frequency As Integer)
 
     myStartFrequency = frequency
     myStopFrequency = twsStop.value
-    If frmConnectAnalyzer.status <> 2 Then
+    If frmConnectAnalyzer.status <> CommonFunctions.onLineStatus.onLine Then
         Beep()
         If myFlagView = 0 Or myFlagView = 3 Then
             btnRefresh.Visible = True
@@ -225,7 +225,7 @@ End Sub
 Private Sub changeGenerator(ByVal frequency As Integer)
 
     myGenFrequency = frequency
-    If frmConnectAnalyzer.status <> 2 Then
+    If frmConnectAnalyzer.status <> CommonFunctions.onLineStatus.onLine Then
         Beep()
         Exit Sub
     End If
@@ -508,7 +508,7 @@ Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.Ev
         Exit Sub
     End If
     ' Without a connection, only prepareToRun runs, and no sweep is started.
-    If frmConnectAnalyzer.status <> 2 Then
+    If frmConnectAnalyzer.status <> CommonFunctions.onLineStatus.onLine Then
         prepareToRun()
         statusBar(0)
         btnRefresh.Visible = False
@@ -596,7 +596,7 @@ Private Sub btnNoiseFilter_Click(ByVal sender As System.Object, ByVal e As Syste
         btnNoiseFilter.Text = "NF ON"
         Call logMsg(0, "WOB: Noise filter ON [" + myNoiseFilter.ToString + "].")
     End If
-    If frmConnectAnalyzer.status = 2 Then
+    If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
         frmConnectAnalyzer.sendCMD(":32" + Format(myNoiseFilter, "000000000") + vbCr)
     End If
 

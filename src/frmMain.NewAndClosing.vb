@@ -75,7 +75,7 @@ Partial Public Class frmMain
 
 
         ' *** SE STATUS == 2 SI CHIUDE IL MODEM E L'ANALISI VIENE FERMATA
-        If frmConnectAnalyzer.status = 2 Then
+        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
 
             ' ** NEL CASO DI SOLO CURSORE CHIUDO LA VISUALIZZAZIONE CONTINUA SIA NELL'ARDUINO
             ' ** CHE NELLA FINESTRA DI CONNESSIONE

@@ -451,13 +451,13 @@ Partial Public Class frmMain
                 ElseIf m.WParam.ToInt32 = 7 Then
                     ' DBT_DEVNODES_CHANGED indicates that a device has been
                     ' added to or removed from the system.
-                    If frmConnectAnalyzer.status = 0 Then
+                    If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.offLine Then
                         ' not connected: try to connect the unit
                         Log.logMsg(0, "MAIN: SWRA unit board searching...")
                         ' Status 0 is treated as not connected and 2 as connected. A failed
                         ' attempt marks the form offline.
                         frmConnectAnalyzer.tryToConnect()
-                        If frmConnectAnalyzer.status = 2 Then
+                        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
                             setOnLine(True)
                             Log.logMsg(0, "MAIN: force to restore view.")
                             restoreView()
@@ -470,7 +470,7 @@ Partial Public Class frmMain
                     End If
                     ' The attachment check runs only when the connected port is "BT0"; any other
                     ' port skips testHid.
-                    If frmConnectAnalyzer.status = 2 And frmConnectAnalyzer.portInUse = "BT0" Then
+                    If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine And frmConnectAnalyzer.portInUse = "BT0" Then
                         ' connected: check that the unit is still attached
                         Dim isAttached As Boolean = frmConnectAnalyzer.testHid()
                         If Not isAttached Then

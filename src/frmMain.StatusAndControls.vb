@@ -229,22 +229,22 @@ Partial Public Class frmMain
         '-----------------------Set the RS232 status LED
         Dim image As Bitmap = Nothing
         Select Case status
-            Case 0 '---- Off Line
+            Case CommonFunctions.onLineStatus.offLine '---- Off Line
                 tssOnLine.Text = "Off Line"
                 image = My.Resources.red_off
-            Case 1 '---- Waiting to connect
+            Case CommonFunctions.onLineStatus.inProgress '---- Waiting to connect
                 tssOnLine.Text = "Connecting"
                 image = My.Resources.red_on
-            Case 2 '---- On Line
+            Case CommonFunctions.onLineStatus.onLine '---- On Line
                 tssOnLine.Text = "On Line"
                 image = My.Resources.green_on
-            Case 3 '---- Transfer data
+            Case CommonFunctions.onLineStatus.onLineLogging '---- Transfer data
                 tssOnLine.Text = "Logging data"
                 image = My.Resources.yellow_blink
-            Case 4 '---- hold
+            Case CommonFunctions.onLineStatus.onHold '---- hold
                 tssOnLine.Text = "On Hold"
                 image = My.Resources.red_on
-            Case 5 '---- wait
+            Case CommonFunctions.onLineStatus.wait '---- wait
                 tssOnLine.Text = "WAIT"
                 image = My.Resources.red_on
         End Select
@@ -261,7 +261,7 @@ Partial Public Class frmMain
     Private Sub sweepLedOn(ByVal flag As Boolean)
         If flag Then
             tmrSweepLed.Start()
-            If frmConnectAnalyzer.status = 2 Then
+            If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
                 frmConnectAnalyzer.sendCMD(":942" & vbCr)
             End If
         Else
@@ -269,7 +269,7 @@ Partial Public Class frmMain
             tssSweepLed.Text = " "
             tmrSweepLed.Stop()
             sweepLed = False
-            If frmConnectAnalyzer.status = 2 Then
+            If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
                 frmConnectAnalyzer.sendCMD(":945" & vbCr)
             End If
         End If
@@ -278,11 +278,11 @@ Partial Public Class frmMain
         '-------------------------------------Set On Line / Off Line
         If flag Then
             enableButtons(True)
-            setOnLineLed(2)
+            setOnLineLed(CommonFunctions.onLineStatus.onLine)
             statusBar(2)
 
         Else
-            setOnLineLed(0)
+            setOnLineLed(CommonFunctions.onLineStatus.offLine)
             statusBar(0)
             sweepLedOn(False)
             enableButtons(False)
@@ -306,7 +306,7 @@ Partial Public Class frmMain
         btnStartStop.Visible = True
         btnSwrAnalyze.Enabled = True
 
-        If frmConnectAnalyzer.status = 2 Then
+        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
             enableFrequencyChange()
             enableScanParameters()
             btnOneShot.Enabled = True
@@ -373,7 +373,7 @@ Partial Public Class frmMain
     End Sub
     Private Sub enableSwr()
         Log.logMsg(0, "SWR: enable Swr")
-        If frmConnectAnalyzer.status = 2 Then
+        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
             ' Leaving generator view stops the data stream and waits for sync before the mode
             ' command is sent. A running sweep or one-shot (runStatus 2 or 3) is stopped through
             ' the Start/Stop handler instead.
@@ -396,7 +396,7 @@ Partial Public Class frmMain
     End Sub
     Private Sub enableSwrMulti()
         Log.logMsg(0, "SCAN: enable MultiScan")
-        If frmConnectAnalyzer.status = 2 Then
+        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
             If myFlagView = 1 Then
                 frmConnectAnalyzer.sendCMD(":02" & vbCr)
                 Log.logMsg(0, "SCAN: stop receiving data from Generator.")
@@ -419,7 +419,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub enableRfGenerator()
         Log.logMsg(0, "GEN: enable RF Generator")
-        If frmConnectAnalyzer.status = 2 Then
+        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
             If runStatus <> runningStatus.DoNothing Then
                 frmConnectAnalyzer.sendCMD(":02" & vbCr)
                 If runStatus = runningStatus.SweepingOneShot Then
