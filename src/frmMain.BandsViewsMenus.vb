@@ -207,7 +207,7 @@ Partial Public Class frmMain
         enableSwr()
         ' myFlagView is 0 for SWR, 3 for multi-scan and 1 for the generator. Setup, calibrate and
         ' export test for 1.
-        myFlagView = 0
+        myFlagView = viewMode.Swr
         dBSign = -1
         ' The single SWR view always uses table 0.
         scanNumber = 0
@@ -233,7 +233,7 @@ Partial Public Class frmMain
         twsStart.Visible = True
         twsStop.Visible = True
         enableSwrMulti()
-        myFlagView = 3
+        myFlagView = viewMode.MultiSwr
         dBSign = -1
         ' If neither of the first two options is checked, scan 3 is used.
         If rbMultiScan1.Checked Then
@@ -258,7 +258,7 @@ Partial Public Class frmMain
         twsStop.Visible = False
         enableRfGenerator()
 
-        myFlagView = 1
+        myFlagView = viewMode.GenCw
         dBSign = -1
 
         'hide buttons
@@ -351,7 +351,7 @@ Partial Public Class frmMain
     Private Sub tsmSetUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmSetUp.Click
         ' A running sweep is stopped before setup opens, except in the generator view. Only
         ' isRunning is checked here, while calibrate also stops on isSweeping.
-        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine AndAlso myFlagView <> 1 AndAlso runStatus = frmMain.runningStatus.Sweeping Then
+        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine AndAlso myFlagView <> viewMode.GenCw AndAlso runStatus = frmMain.runningStatus.Sweeping Then
             btnStartStop_Click(Me, Nothing)
         End If
         ' Holding Ctrl while opening setup turns debug on and stores it, so it stays on in later
@@ -366,7 +366,7 @@ Partial Public Class frmMain
         frmSetUp.Dispose()
     End Sub
     Private Sub tsmCalibrate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmCalibrate.Click
-        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine AndAlso myFlagView <> 1 AndAlso (runStatus = frmMain.runningStatus.Sweeping Or runStatus = frmMain.runningStatus.SweepingOneShot) Then btnStartStop_Click(Me, Nothing)
+        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine AndAlso myFlagView <> viewMode.GenCw AndAlso (runStatus = frmMain.runningStatus.Sweeping Or runStatus = frmMain.runningStatus.SweepingOneShot) Then btnStartStop_Click(Me, Nothing)
         frmCalibrate.ShowDialog()
     End Sub
 
@@ -404,7 +404,7 @@ Partial Public Class frmMain
 
         ' Changing the selected tab raises SelectedIndexChanged, which replaces activePanel before
         ' exportGraph is read below.
-        If myFlagView = 1 Then
+        If myFlagView = viewMode.GenCw Then
             tcSweep.SelectedIndex = 0
         End If
 

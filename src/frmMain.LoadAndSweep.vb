@@ -161,7 +161,7 @@ Private Sub changeStop(ByVal frequency As Integer)
     ' While offline, the new values are only stored. Refresh is offered only in views 0 and 3.
     If frmConnectAnalyzer.status <> CommonFunctions.onLineStatus.onLine Then
         Beep()
-        If myFlagView = 0 Or myFlagView = 3 Then
+        If myFlagView = viewMode.Swr Or myFlagView = viewMode.MultiSwr Then
             btnRefresh.Visible = True
         Else
             btnRefresh.Visible = False
@@ -178,7 +178,7 @@ Private Sub changeStop(ByVal frequency As Integer)
 
     End Try
     AddHandler nudStepFrequency.ValueChanged, AddressOf nudStepFrequency_ValueChanged
-    If (myFlagView <> 1) Then
+    If (myFlagView <> viewMode.GenCw) Then
         If runStatus = runningStatus.Sweeping Then
             btnRefresh.Visible = True
         End If
@@ -192,7 +192,7 @@ Private Sub changeStart(ByVal frequency As Integer)
     myStopFrequency = twsStop.value
     If frmConnectAnalyzer.status <> CommonFunctions.onLineStatus.onLine Then
         Beep()
-        If myFlagView = 0 Or myFlagView = 3 Then
+        If myFlagView = viewMode.Swr Or myFlagView = viewMode.MultiSwr Then
             btnRefresh.Visible = True
         Else
             btnRefresh.Visible = False
@@ -388,7 +388,7 @@ Private Sub btnStartStop_Click(ByVal sender As System.Object, ByVal e As System.
         btnSwrAnalyze.Enabled = False
         prepareToRun()
         Select Case myFlagView
-            Case 0, 3 'SWR
+            Case viewMode.Swr, viewMode.MultiSwr 'SWR
                 Call logMsg(0, "SWR: begin START sweeping.")
                 enableMenu(False)
                 runStatus = runningStatus.Sweeping
@@ -407,7 +407,7 @@ Private Sub btnStartStop_Click(ByVal sender As System.Object, ByVal e As System.
                 frmConnectAnalyzer.sendCMD(":01" & vbCr)
                 frmConnectAnalyzer.startContinuosRxData(myStepTime)
                 Call logMsg(0, "SWR: done START sweeping.")
-            Case 1 'GENERATOR
+            Case viewMode.GenCw 'GENERATOR
                 Call logMsg(5, "SWR GENERATOR: START button is disabled.")
             Case Else
                 Call logMsg(5, "MAIN: START button wrong view: " + myFlagView.ToString + ".")
@@ -419,7 +419,7 @@ Private Sub btnStartStop_Click(ByVal sender As System.Object, ByVal e As System.
         btnStartStop.Enabled = False
         btnOneShot.Enabled = False
         Select Case myFlagView
-            Case 0, 3 'SWR
+            Case viewMode.Swr, viewMode.MultiSwr 'SWR
                 Call logMsg(0, "SWR: STOP sweeping.")
                 frmConnectAnalyzer.sendCMD(":02" & vbCr)
                 ' A one-shot run (runStatus 3) only receives ":02". Reception is neither
@@ -429,14 +429,14 @@ Private Sub btnStartStop_Click(ByVal sender As System.Object, ByVal e As System.
                     frmConnectAnalyzer.stopContinuosRxData()
                 End If
                 runStatus = runningStatus.DoNothing
-            Case 1 'GENERATOR
+            Case viewMode.GenCw 'GENERATOR
                 Call logMsg(5, "SWR GENERATOR: STOP button is disabled.")
             Case Else
                 Call logMsg(5, "MAIN: STOP button wrong view: " + myFlagView.ToString + ".")
         End Select
         btnStartStop.Text = "Start"
         Call allVisible()
-        If myFlagView = 3 Then
+        If myFlagView = viewMode.MultiSwr Then
             btnStartStop.Visible = False
         End If
         btnRefresh.Visible = False
@@ -466,7 +466,7 @@ Private Sub btnOneShot_Click(ByVal sender As System.Object, ByVal e As System.Ev
     enableMenu(False)
     prepareToRun()
     Select Case myFlagView
-        Case 0, 3 'SWR
+        Case viewMode.Swr, viewMode.MultiSwr 'SWR
             Call logMsg(0, "SWR: begin START One Shot sweep.")
             enableMenu(False)
             sweepLedOn(True)
@@ -488,7 +488,7 @@ Private Sub btnOneShot_Click(ByVal sender As System.Object, ByVal e As System.Ev
                 Call Application.DoEvents()
             Loop While runStatus <> runningStatus.DoNothing
             Call logMsg(0, "SWR: OneShot executed.")
-        Case 1 'GENERATOR
+        Case viewMode.GenCw 'GENERATOR
             Call logMsg(5, "SWR GENERATOR: ONE SHOT button is disabled.")
         Case Else
             Call logMsg(5, "MAIN: ONE SHOT button wrong view: " + myFlagView.ToString + ".")

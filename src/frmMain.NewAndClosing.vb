@@ -14,7 +14,7 @@ Partial Public Class frmMain
 
     Private runStatus As Integer = runningStatus.Initialize
 
-    Private myFlagView As Integer = 0
+    Private myFlagView As Integer = viewMode.Swr
 
     ' *****************************************
     ' *****************************************
@@ -79,7 +79,7 @@ Partial Public Class frmMain
 
             ' ** NEL CASO DI SOLO CURSORE CHIUDO LA VISUALIZZAZIONE CONTINUA SIA NELL'ARDUINO
             ' ** CHE NELLA FINESTRA DI CONNESSIONE
-            If myFlagView = 1 Then
+            If myFlagView = viewMode.GenCw Then
                 ' myFlagView 1 is the cursor-only continuous view, so it is stopped both on the
                 ' device and in the connection window.
                 frmConnectAnalyzer.sendCMD(":02" + vbCr)

@@ -314,7 +314,7 @@ Partial Public Class frmMain
         End If
         enableMenu(True)
         ' In view 3 with no run active, the Start button is hidden.
-        If (myFlagView = 3) And (btnStartStop.Text = "Start") Then
+        If (myFlagView = viewMode.MultiSwr) And (btnStartStop.Text = "Start") Then
             btnStartStop.Visible = False
         End If
 
@@ -377,7 +377,7 @@ Partial Public Class frmMain
             ' Leaving generator view stops the data stream and waits for sync before the mode
             ' command is sent. A running sweep or one-shot (runStatus 2 or 3) is stopped through
             ' the Start/Stop handler instead.
-            If myFlagView = 1 Then
+            If myFlagView = viewMode.GenCw Then
                 '--- this code is needed because a swrReverseMode select the generator
                 Log.logMsg(0, "SWR: stop receiving data from Generator.")
                 frmConnectAnalyzer.sendCMD(":02" & vbCr)
@@ -397,7 +397,7 @@ Partial Public Class frmMain
     Private Sub enableSwrMulti()
         Log.logMsg(0, "SCAN: enable MultiScan")
         If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
-            If myFlagView = 1 Then
+            If myFlagView = viewMode.GenCw Then
                 frmConnectAnalyzer.sendCMD(":02" & vbCr)
                 Log.logMsg(0, "SCAN: stop receiving data from Generator.")
                 syncronize()
