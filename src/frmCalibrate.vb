@@ -10,7 +10,7 @@ Public Class frmCalibrate
 
     Private Sub frmCalibrate_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Pairs with the ":02" command sent on load, and resumes continuous reception.
-        If frmConnectAnalyzer.status = 2 Then
+        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
             frmConnectAnalyzer.sendCMD(":01" & Chr(13))
             frmConnectAnalyzer.startContinuosRxData(100)
         End If
@@ -31,7 +31,7 @@ Public Class frmCalibrate
 
         tcCalibrate.SelectedIndex = 0
         frmMain.tcSweep.SelectedIndex = 2
-        If frmConnectAnalyzer.status = 2 Then
+        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
             frmConnectAnalyzer.sendCMD(":02" & Chr(13))
         End If
     End Sub
@@ -394,7 +394,7 @@ Public Class frmCalibrate
     ''' Status 2 is the connected state that every device command on this form requires.
     ''' </summary>
     Private Function pleaseConnect() As Boolean
-        If frmConnectAnalyzer.status <> 2 Then
+        If frmConnectAnalyzer.status <> CommonFunctions.onLineStatus.onLine Then
             MsgBox("SWR Analyzer Unit is not connected.", vbOKOnly + vbExclamation, "SWR Analyzer - Calibrate")
             Return False
         End If

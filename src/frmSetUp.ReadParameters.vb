@@ -17,8 +17,8 @@ Partial Public Class frmSetUp
     Private Sub frmSetUp_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Live reception resumes only when both conditions hold. Otherwise readings stay stopped
         ' after the window closes.
-        If frmConnectAnalyzer.status = 2 Then
-            If frmMain.activeView = 1 Then
+        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
+            If frmMain.activeView = CommonFunctions.viewMode.GenCw Then
                 frmConnectAnalyzer.startContinuosRxData(100)
             End If
         End If

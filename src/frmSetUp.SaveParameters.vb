@@ -147,7 +147,7 @@ Partial Public Class frmSetUp
         ' is 2. In any other state the registry flag is still written, but nothing is sent to the
         ' board.
         If clearCalib = False Then
-            If frmConnectAnalyzer.status = 2 Then frmConnectAnalyzer.sendCMD(":340000000000")  'Reset LF board calibration.
+            If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then frmConnectAnalyzer.sendCMD(":340000000000")  'Reset LF board calibration.
         End If
 
         '
