@@ -150,7 +150,7 @@ Partial Public Class frmSetUp
 
         ' Only the flag is taken from the registry. The button text and colour are reset every
         ' time the window opens.
-        clearCalib = reg.registryRead("ReturnLoss", "Calibrate", False)
+        calibrated = reg.registryRead("ReturnLoss", "Calibrate", False)
         btnClearCalib.Text = "Clear Calibration"
         btnClearCalib.BackColor = Color.Transparent
 

@@ -65,7 +65,7 @@ Partial Public Class frmSetUp
         If Not (vRefPlus = nudVrefPlus.Value) Or Not (calibStep = nudCalibStep.Value) Then          'Check if VrefPlus or steps have changed.
             Log.logMsg(3, "SET: Vref or Steps has been changed, reset calibration flag.")
             reg.registryWrite("ReturnLoss", "Calibrate", False)
-            clearCalib = False
+            calibrated = False
         End If
 
         '
@@ -142,11 +142,11 @@ Partial Public Class frmSetUp
         '
         '   Calibration flag.
         '
-        reg.registryWrite("ReturnLoss", "Calibrate", clearCalib)
+        reg.registryWrite("ReturnLoss", "Calibrate", calibrated)
         ' The board reset is sent only when the saved flag is False and frmConnectAnalyzer.status
         ' is 2. In any other state the registry flag is still written, but nothing is sent to the
         ' board.
-        If clearCalib = False Then
+        If calibrated = False Then
             If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then frmConnectAnalyzer.sendCMD(":340000000000")  'Reset LF board calibration.
         End If
 
@@ -467,7 +467,7 @@ Partial Public Class frmSetUp
         btnClearCalib.Text = "Calibration CLEARED"
         ' This only changes the in-memory flag and the button's look. The registry and the board
         ' are touched only when Save runs saveParameters, so Exit discards the clear.
-        clearCalib = False          'Set calibration flag.
+        calibrated = False          'Set calibration flag.
         Log.logTitle("Calibration flag cleared.")
     End Sub
 

@@ -18,10 +18,10 @@ Partial Public Class frmSetUp
     Dim vRefMinus As Single
     Dim calibStep As Single
     ''' <summary>
-    ''' A Boolean field starts as False, so nothing is flagged for clearing until code in this form
-    ''' sets it.
+    ''' A Boolean field starts as False, the same as a cleared calibration, until readParameters
+    ''' loads the stored Calibrate flag.
     ''' </summary>
-    Dim clearCalib As Boolean
+    Dim calibrated As Boolean
     ''' <summary>
     ''' The list is created when the form is constructed, so it is empty but never Nothing. An
     ''' ArrayList stores items as Object, so each item has to be cast back to its type when it is
