@@ -289,7 +289,7 @@ Public Class frmCalibrate
         Dim i As Integer
         Dim ii As Short
         Dim offset As String = Nothing
-        Dim slope2 As String = Nothing
+        Dim frequencies As String = Nothing
         Dim ampiez As Integer
         Dim ampiezA As Double
         Dim ampiezV As Double
@@ -309,7 +309,7 @@ Public Class frmCalibrate
         ' Indexes the open array by the close array's length, so both sweeps must have the same
         ' number of points.
         For i = 0 To ampiez
-            slope2 = slope2 & closeCalibPointsSample(i).X.ToString & " "
+            frequencies = frequencies & closeCalibPointsSample(i).X.ToString & " "
             ampiezV = sampleToDb(CInt(closeCalibPointsSample(i).Y), 0.025, 2)
             ampiezA = sampleToDb(CInt(openCalibPointsSample(i).Y), 0.025, 2)
             sampleValuesDb = Math.Round(ampiezA, 2)
@@ -336,10 +336,10 @@ Public Class frmCalibrate
         sampleValuesDb = Math.Round(sampleToVolt(CInt(closeCalibPointsSample(ampiez).Y)), 6)
         reg.registryWrite("ReturnLoss", "CloseAvgV", sampleValuesDb)
 
-        slope2 = slope2.TrimStart
-        slope2 = slope2.TrimEnd
+        frequencies = frequencies.TrimStart
+        frequencies = frequencies.TrimEnd
         ' The list ends with the 70000000 entry that marks the average.
-        reg.registryWrite("ReturnLoss", "Freq", slope2)
+        reg.registryWrite("ReturnLoss", "Freq", frequencies)
         offset = offset.TrimStart
         offset = offset.TrimEnd
         reg.registryWrite("ReturnLoss", "0dBOffset", offset)
