@@ -229,7 +229,7 @@ Public Class frmCalibrate
             ' 0 and pulls the average down.
             sampleValue = sampleValue / 3
 
-            calibPointsSample(i).Y = CSng(sampleValue)
+            calibPointsSample(i).Y = sampleValue
             sampleValueSum = sampleValueSum + sampleValue
             lblRLfrequency.Text = "Evaluating V(dB0) at " & Format(calibPointsSample(i).X, "###,###,##0") & " MHz"
             Me.Refresh()
