@@ -10,7 +10,7 @@ Public Class frmCalibrate
 
     Private Sub frmCalibrate_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Pairs with the ":02" command sent on load, and resumes continuous reception.
-        If frmConnectAnalyzer.status = 2 Then
+        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
             frmConnectAnalyzer.sendCMD(":01" & Chr(13))
             frmConnectAnalyzer.startContinuosRxData(100)
         End If
@@ -31,7 +31,7 @@ Public Class frmCalibrate
 
         tcCalibrate.SelectedIndex = 0
         frmMain.tcSweep.SelectedIndex = 2
-        If frmConnectAnalyzer.status = 2 Then
+        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
             frmConnectAnalyzer.sendCMD(":02" & Chr(13))
         End If
     End Sub
@@ -229,7 +229,7 @@ Public Class frmCalibrate
             ' 0 and pulls the average down.
             sampleValue = sampleValue / 3
 
-            calibPointsSample(i).Y = CSng(sampleValue)
+            calibPointsSample(i).Y = sampleValue
             sampleValueSum = sampleValueSum + sampleValue
             lblRLfrequency.Text = "Evaluating V(dB0) at " & Format(calibPointsSample(i).X, "###,###,##0") & " MHz"
             Me.Refresh()
@@ -289,7 +289,7 @@ Public Class frmCalibrate
         Dim i As Integer
         Dim ii As Short
         Dim offset As String = Nothing
-        Dim slope2 As String = Nothing
+        Dim frequencies As String = Nothing
         Dim ampiez As Integer
         Dim ampiezA As Double
         Dim ampiezV As Double
@@ -309,7 +309,7 @@ Public Class frmCalibrate
         ' Indexes the open array by the close array's length, so both sweeps must have the same
         ' number of points.
         For i = 0 To ampiez
-            slope2 = slope2 & closeCalibPointsSample(i).X.ToString & " "
+            frequencies = frequencies & closeCalibPointsSample(i).X.ToString & " "
             ampiezV = sampleToDb(CInt(closeCalibPointsSample(i).Y), 0.025, 2)
             ampiezA = sampleToDb(CInt(openCalibPointsSample(i).Y), 0.025, 2)
             sampleValuesDb = Math.Round(ampiezA, 2)
@@ -336,10 +336,10 @@ Public Class frmCalibrate
         sampleValuesDb = Math.Round(sampleToVolt(CInt(closeCalibPointsSample(ampiez).Y)), 6)
         reg.registryWrite("ReturnLoss", "CloseAvgV", sampleValuesDb)
 
-        slope2 = slope2.TrimStart
-        slope2 = slope2.TrimEnd
+        frequencies = frequencies.TrimStart
+        frequencies = frequencies.TrimEnd
         ' The list ends with the 70000000 entry that marks the average.
-        reg.registryWrite("ReturnLoss", "Freq", slope2)
+        reg.registryWrite("ReturnLoss", "Freq", frequencies)
         offset = offset.TrimStart
         offset = offset.TrimEnd
         reg.registryWrite("ReturnLoss", "0dBOffset", offset)
@@ -394,7 +394,7 @@ Public Class frmCalibrate
     ''' Status 2 is the connected state that every device command on this form requires.
     ''' </summary>
     Private Function pleaseConnect() As Boolean
-        If frmConnectAnalyzer.status <> 2 Then
+        If frmConnectAnalyzer.status <> CommonFunctions.onLineStatus.onLine Then
             MsgBox("SWR Analyzer Unit is not connected.", vbOKOnly + vbExclamation, "SWR Analyzer - Calibrate")
             Return False
         End If

@@ -17,8 +17,8 @@ Partial Public Class frmSetUp
     Private Sub frmSetUp_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Live reception resumes only when both conditions hold. Otherwise readings stay stopped
         ' after the window closes.
-        If frmConnectAnalyzer.status = 2 Then
-            If frmMain.activeView = 1 Then
+        If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
+            If frmMain.activeView = CommonFunctions.viewMode.GenCw Then
                 frmConnectAnalyzer.startContinuosRxData(100)
             End If
         End If
@@ -150,7 +150,7 @@ Partial Public Class frmSetUp
 
         ' Only the flag is taken from the registry. The button text and colour are reset every
         ' time the window opens.
-        clearCalib = reg.registryRead("ReturnLoss", "Calibrate", False)
+        calibrated = reg.registryRead("ReturnLoss", "Calibrate", False)
         btnClearCalib.Text = "Clear Calibration"
         btnClearCalib.BackColor = Color.Transparent
 
