@@ -17,8 +17,6 @@ Public Class panelSweep
     End Sub
 
     Overrides Sub redraw()
-        Dim ctrl As Windows.Forms.Control
-        ctrl = Me.Parent
         scaleScreen1.Refresh()
         ' Markers are refreshed for this panel after the screen repaints.
         frmMarker.refreshMarker(Me)
