@@ -112,7 +112,7 @@ Public Class frmExportCSV
         End If
 
         If rbAll.Checked Then
-            exportAllTable((txtFile.Text))
+            exportAllTable(txtFile.Text)
 
         Else
             exportOneTable(txtFile.Text)

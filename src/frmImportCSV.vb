@@ -200,10 +200,10 @@ Public Class frmImportCSV
                         ' Column 2 holds loss in hundredths of a dB, stored negated. "1550"
                         ' becomes -15.5.
                         rf = -1 * Convert.ToSingle(sItem(2)) / factor
-                        row("YValue") = CSng(rf)
+                        row("YValue") = rf
                         ' Negating the formatted text shows the loss as positive with one decimal.
                         ' -15.5 displays as 15.5.
-                        row(4) = -1 * Format(CSng(rf), "#0.0")
+                        row(4) = -1 * Format(rf, "#0.0")
                         row(3) = dBtoSwr(rf)
                         dataTable(scanNumber).updateCsv(idx, row.ItemArray)
                     Catch ex As Exception
