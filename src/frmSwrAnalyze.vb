@@ -29,7 +29,7 @@ Public Class frmSwrAnalyze
         Dim dips() As System.Drawing.PointF
         Dim currentLine As DataRow
         Dim swrBandWidth, dbBandWidth As PointF
-        Dim ssss As String = ""
+        Dim resonanceMsg As String = ""
 
         '************ LOG *************
         Log.logTitle("Swr Analysis")
@@ -64,11 +64,11 @@ Public Class frmSwrAnalyze
             If (currentLine(3) <> "Inf") Then
                 swrBandWidth = findSwrBandwidth(CInt(currentLine("Row#")), 1.5)
                 Dim swrBandWidth2 As PointF = findSwrBandwidth(CInt(currentLine("Row#")), 2)
-                ssss = (i + 1).ToString + ". Resonace at: " + currentLine("Freq") + " Hz"
+                resonanceMsg = (i + 1).ToString + ". Resonace at: " + currentLine("Freq") + " Hz"
                 '************ LOG *************
-                Log.logMsg(0, ssss)
+                Log.logMsg(0, resonanceMsg)
                 '*********** END LOG **********
-                AppendBoldText(ssss & vbCrLf)
+                AppendBoldText(resonanceMsg & vbCrLf)
                 AppendRegularText("SWR: " + currentLine(3).ToString & " ReturnLoss: " & currentLine("RL dB").ToString & "dB" & vbCrLf)
 
 
