@@ -104,7 +104,7 @@ Public Class frmConnectAnalyzer
             End If
             ' Status 2 is set even for incompatible firmware, so the retry loop stops and
             ' tmrVisible still hides the form.
-            myStatus = 2
+            myStatus = CommonFunctions.onLineStatus.onLine
         Else
             Me.lblMessage.Text = "SWR Analyzer unit not found."
             Me.btnRetry.Visible = True
@@ -112,7 +112,7 @@ Public Class frmConnectAnalyzer
             Me.btnExit.Visible = True
 
             'blink red
-            myStatus = 0
+            myStatus = CommonFunctions.onLineStatus.offLine
         End If
 
         Me.Cursor = Cursors.Default
@@ -141,7 +141,7 @@ Public Class frmConnectAnalyzer
     Public Function testHid() As Boolean
         Dim Msg As String
         ' Status 1 means a search is in progress. Every exit from the search sets it to 0 or 2.
-        myStatus = 1
+        myStatus = CommonFunctions.onLineStatus.inProgress
         Try
             If Me.comm.comFindTheHid Then
                 'connected to SWR Analyzer
@@ -159,10 +159,10 @@ Public Class frmConnectAnalyzer
                 myThreadConnectionLost(Me, 3)
             End If
         Catch ex As Exception
-            myStatus = 0
+            myStatus = CommonFunctions.onLineStatus.offLine
             Log.logMsg(0, "CON: testHid exception [" & ex.Message & "].")
             CommonAnalyzer.descrFW = "(v05.03)"
-            myStatus = 0
+            myStatus = CommonFunctions.onLineStatus.offLine
         End Try
         Return False
 
@@ -172,7 +172,7 @@ Public Class frmConnectAnalyzer
         Dim myMsg As String
         Dim forceSelection As Boolean
 
-        myStatus = 1
+        myStatus = CommonFunctions.onLineStatus.inProgress
         forceSelection = reg.registryRead("ComPort", "ForceSelection", False)
         Try
             If forceSelection = False Then
@@ -190,7 +190,7 @@ Public Class frmConnectAnalyzer
                     Me.lblMessage.Text = myMsg
                     Me.lblMessage.Refresh()
                     Me.Refresh()
-                    myStatus = 2
+                    myStatus = CommonFunctions.onLineStatus.onLine
                     Return True
                 End If
 
@@ -202,7 +202,7 @@ Public Class frmConnectAnalyzer
                         ' Only a port found by scanning is remembered. A forced port is never
                         ' saved as LastPort.
                         reg.registryWrite("ComPort", "LastPort", portName)
-                        myStatus = 2
+                        myStatus = CommonFunctions.onLineStatus.onLine
                         Return True
                     End If
                 Next
@@ -214,18 +214,18 @@ Public Class frmConnectAnalyzer
                 Me.lblMessage.Text = myMsg
                 Me.lblMessage.Refresh()
                 If Me.comm.comTestPort(portName) Then
-                    myStatus = 2
+                    myStatus = CommonFunctions.onLineStatus.onLine
                     Return True
                 End If
             End If
 
             'if nothing is connected
-            myStatus = 0
+            myStatus = CommonFunctions.onLineStatus.offLine
 
             Log.logMsg(3, "CON: *** NO board FOUND ***.")
             Return False
         Catch ex As Exception
-            myStatus = 0
+            myStatus = CommonFunctions.onLineStatus.offLine
             Log.logMsg(0, "CON: testSerial exception [" & ex.Message & "].")
             Return False
         End Try
@@ -258,7 +258,7 @@ Public Class frmConnectAnalyzer
             CommonAnalyzer.descrFW = "teltatix SWRAnalyzer 10bit (v" & CommonAnalyzer.versionFW & ")"
             CommonAnalyzer.unitType = 1
             Log.logMsg(0, "CON: board [" & Mid(msg, 10, 10) & "] [" & CommonAnalyzer.versionFW & "] FOUND on port [" & _usbDriver & "].")
-            myStatus = 2
+            myStatus = CommonFunctions.onLineStatus.onLine
             ' The main window title shows the detected board type and firmware.
             frmMain.Text = CommonAnalyzer.descrFW
             Return True
@@ -270,7 +270,7 @@ Public Class frmConnectAnalyzer
             CommonAnalyzer.descrFW = "teltatix SWRAnalyzer 12bit (v" & CommonAnalyzer.versionFW & ")"
             CommonAnalyzer.unitType = 2
             Log.logMsg(0, "CON: board [" & Mid(msg, 10, 10) & "] [" & CommonAnalyzer.versionFW & "] FOUND on port [" & _usbDriver & "].")
-            myStatus = 2
+            myStatus = CommonFunctions.onLineStatus.onLine
             frmMain.Text = CommonAnalyzer.descrFW
             Return True
 
@@ -278,7 +278,7 @@ Public Class frmConnectAnalyzer
             'wrong board or bad communication
             Log.logMsg(3, "CON: board not recognized, got [" & msg & "].")
             CommonAnalyzer.descrFW = " v05.03"
-            myStatus = 0
+            myStatus = CommonFunctions.onLineStatus.offLine
             frmMain.Text = "teltatix SwrAnalyser " & CommonAnalyzer.descrFW
             Return False
         End If
@@ -314,7 +314,7 @@ Public Class frmConnectAnalyzer
         'Receive the event and sent it to the form.
         'an error is occurred in Serial Thread: connection lost
         'the status says: which error?
-        myStatus = 0
+        myStatus = CommonFunctions.onLineStatus.offLine
 
         'update manager
         Raise(connectionLostEvent, New Object() {sender, status})
@@ -368,7 +368,7 @@ Public Class frmConnectAnalyzer
         Dim ret As Boolean
         ret = Me.comm.comSendCMD(msg)
         If ret = False Then
-            myStatus = 0
+            myStatus = CommonFunctions.onLineStatus.offLine
             Log.logMsg(3, "CON: SendCMD connection LOST[2]")
             ' This is raised directly on the caller's thread, not through Raise, and the status
             ' value is 0.
@@ -441,7 +441,7 @@ Public Class frmConnectAnalyzer
             Me.Refresh()
             Me.tryToConnect()
 
-            If myStatus = 2 Then Exit For
+            If myStatus = CommonFunctions.onLineStatus.onLine Then Exit For
 
             ' Exit is re-enabled before the sleep so a click on it can be handled by DoEvents
             ' between attempts.

@@ -78,7 +78,7 @@ Public Class frmImportSWRA
         Dim receiveBuffer As String
         Dim message As String
 
-        If frmConnectAnalyzer.status <> 2 Then
+        If frmConnectAnalyzer.status <> CommonFunctions.onLineStatus.onLine Then
             MsgBox("Sorry the SWRA unit is not connected." + vbCr & _
                    "Import is impossible.", MsgBoxStyle.Exclamation + _
                     MsgBoxStyle.OkOnly, "Import from SWRA unit")
