@@ -46,7 +46,7 @@ Public Class frmConnectAnalyzer
 
         ' check user selection for the used communication driver
         _usbDriver = reg.registryRead("ComPort", "ComDrive", "HID")
-        Log.logMsg(0, "CON: loading drive: [" & _usbDriver & "].")
+        Log.logMsg(Log.MessageType.Normal, "CON: loading drive: [" & _usbDriver & "].")
 
         ' VCP and CDC leave the designer label "USB". Any unknown registry value falls back to
         ' HID.
@@ -63,7 +63,7 @@ Public Class frmConnectAnalyzer
                 Me.lblDriver.Text = "BlueTooth"
             Case Else
                 MsgBox("Wrong communication driver definition." & vbCr & "Forced HID usage.", MsgBoxStyle.Critical, "SWRA - Communication Driver")
-                Log.logMsg(4, "CON: Wrong communication drive: [" & _usbDriver & "] forced HID.")
+                Log.logMsg(Log.MessageType.Error, "CON: Wrong communication drive: [" & _usbDriver & "] forced HID.")
                 _usbDriver = "HID"
                 Me.comm = New SerialHID()
         End Select
@@ -75,7 +75,7 @@ Public Class frmConnectAnalyzer
 
         'max delay between tx cmd and rx answer
         myDelay = reg.registryRead("ComPort", "DelayTime", 25)
-        Log.logMsg(0, "CON: waiting time after CMD [" & myDelay.ToString & "]mS.")
+        Log.logMsg(Log.MessageType.Normal, "CON: waiting time after CMD [" & myDelay.ToString & "]mS.")
 
         'start connection
         Me.tmrConnect.Enabled = True
@@ -145,14 +145,14 @@ Public Class frmConnectAnalyzer
         Try
             If Me.comm.comFindTheHid Then
                 'connected to SWR Analyzer
-                Log.logMsg(0, "CON: read ID msg on port [HID].")
+                Log.logMsg(Log.MessageType.Normal, "CON: read ID msg on port [HID].")
 
                 ' check that SWR is present 
                 Msg = Me.sendAndReceive(":99" & vbCr)
                 Return testSwraID(Msg)
             Else
                 'not connected
-                Log.logMsg(0, "CON: *** NO board FOUND ***.")
+                Log.logMsg(Log.MessageType.Normal, "CON: *** NO board FOUND ***.")
                 CommonAnalyzer.descrFW = ""
                 ' No board found is reported through the same path as a lost connection, so the
                 ' main window hears about it too.
@@ -160,7 +160,7 @@ Public Class frmConnectAnalyzer
             End If
         Catch ex As Exception
             myStatus = CommonFunctions.onLineStatus.offLine
-            Log.logMsg(0, "CON: testHid exception [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Normal, "CON: testHid exception [" & ex.Message & "].")
             CommonAnalyzer.descrFW = "(v05.03)"
             myStatus = CommonFunctions.onLineStatus.offLine
         End Try
@@ -186,7 +186,7 @@ Public Class frmConnectAnalyzer
                 Me.lblMessage.Refresh()
                 If Me.comm.comTestPort(portName) Then
                     myMsg = "Board found on last used port: " & portName & "."
-                    Log.logMsg(0, "CON: " & myMsg)
+                    Log.logMsg(Log.MessageType.Normal, "CON: " & myMsg)
                     Me.lblMessage.Text = myMsg
                     Me.lblMessage.Refresh()
                     Me.Refresh()
@@ -210,7 +210,7 @@ Public Class frmConnectAnalyzer
                 'force selection of last used port
                 portName = reg.registryRead("ComPort", "ForcedPort", "COM1")
                 myMsg = "Forced to search port: " & portName & "."
-                Log.logMsg(0, "CON: " & myMsg)
+                Log.logMsg(Log.MessageType.Normal, "CON: " & myMsg)
                 Me.lblMessage.Text = myMsg
                 Me.lblMessage.Refresh()
                 If Me.comm.comTestPort(portName) Then
@@ -222,11 +222,11 @@ Public Class frmConnectAnalyzer
             'if nothing is connected
             myStatus = CommonFunctions.onLineStatus.offLine
 
-            Log.logMsg(3, "CON: *** NO board FOUND ***.")
+            Log.logMsg(Log.MessageType.Warning, "CON: *** NO board FOUND ***.")
             Return False
         Catch ex As Exception
             myStatus = CommonFunctions.onLineStatus.offLine
-            Log.logMsg(0, "CON: testSerial exception [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Normal, "CON: testSerial exception [" & ex.Message & "].")
             Return False
         End Try
 
@@ -240,7 +240,7 @@ Public Class frmConnectAnalyzer
             Return True
         End If
 
-        Log.logMsg(0, "CON: SWR Analyzer F/W v[" & CommonAnalyzer.versionFW & "] not fully compatible, requested > 04.04.")
+        Log.logMsg(Log.MessageType.Normal, "CON: SWR Analyzer F/W v[" & CommonAnalyzer.versionFW & "] not fully compatible, requested > 04.04.")
         MsgBox("The SWR Analyzer board f/w version [" & CommonAnalyzer.versionFW & "] is not NOT FULLY compatible with this program." & vbCrLf & "Please update f/w to v04.04 or later." & vbCrLf & " ", MsgBoxStyle.Critical, "SWR Analyzer - Connecting SWR Analyzer")
         Return False
 
@@ -257,7 +257,7 @@ Public Class frmConnectAnalyzer
             CommonAnalyzer.versionFW = Mid(msg, 21, 5)
             CommonAnalyzer.descrFW = "teltatix SWRAnalyzer 10bit (v" & CommonAnalyzer.versionFW & ")"
             CommonAnalyzer.unitType = 1
-            Log.logMsg(0, "CON: board [" & Mid(msg, 10, 10) & "] [" & CommonAnalyzer.versionFW & "] FOUND on port [" & _usbDriver & "].")
+            Log.logMsg(Log.MessageType.Normal, "CON: board [" & Mid(msg, 10, 10) & "] [" & CommonAnalyzer.versionFW & "] FOUND on port [" & _usbDriver & "].")
             myStatus = CommonFunctions.onLineStatus.onLine
             ' The main window title shows the detected board type and firmware.
             frmMain.Text = CommonAnalyzer.descrFW
@@ -269,14 +269,14 @@ Public Class frmConnectAnalyzer
             CommonAnalyzer.versionFW = Mid(msg, 21, 5)
             CommonAnalyzer.descrFW = "teltatix SWRAnalyzer 12bit (v" & CommonAnalyzer.versionFW & ")"
             CommonAnalyzer.unitType = 2
-            Log.logMsg(0, "CON: board [" & Mid(msg, 10, 10) & "] [" & CommonAnalyzer.versionFW & "] FOUND on port [" & _usbDriver & "].")
+            Log.logMsg(Log.MessageType.Normal, "CON: board [" & Mid(msg, 10, 10) & "] [" & CommonAnalyzer.versionFW & "] FOUND on port [" & _usbDriver & "].")
             myStatus = CommonFunctions.onLineStatus.onLine
             frmMain.Text = CommonAnalyzer.descrFW
             Return True
 
         Else
             'wrong board or bad communication
-            Log.logMsg(3, "CON: board not recognized, got [" & msg & "].")
+            Log.logMsg(Log.MessageType.Warning, "CON: board not recognized, got [" & msg & "].")
             CommonAnalyzer.descrFW = " v05.03"
             myStatus = CommonFunctions.onLineStatus.offLine
             frmMain.Text = "teltatix SwrAnalyser " & CommonAnalyzer.descrFW
@@ -369,7 +369,7 @@ Public Class frmConnectAnalyzer
         ret = Me.comm.comSendCMD(msg)
         If ret = False Then
             myStatus = CommonFunctions.onLineStatus.offLine
-            Log.logMsg(3, "CON: SendCMD connection LOST[2]")
+            Log.logMsg(Log.MessageType.Warning, "CON: SendCMD connection LOST[2]")
             ' This is raised directly on the caller's thread, not through Raise, and the status
             ' value is 0.
             RaiseEvent connectionLost(Me, myStatus)
@@ -416,7 +416,7 @@ Public Class frmConnectAnalyzer
         ' End stops the process without raising form closing events, so the port must be closed
         ' first.
         Me.comm.comCloseCommunications()
-        Log.logMsg(0, "CON: exit")
+        Log.logMsg(Log.MessageType.Normal, "CON: exit")
         End
     End Sub
 
@@ -463,7 +463,7 @@ Public Class frmConnectAnalyzer
     Private Sub btnContinue_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnContinue.Click
         ' The form is only hidden and myStatus is left at 0, so the program runs offline.
         Me.Visible = False
-        Log.logMsg(0, "CON: continue OFF LINE")
+        Log.logMsg(Log.MessageType.Normal, "CON: continue OFF LINE")
     End Sub
 
     ''' <summary>

@@ -25,7 +25,7 @@ Public Class frmImportCSV
         registryWrite("Import", "ImportCSVWidth", Me.Size.Width)
         registryWrite("Import", "ImportCSVHeight", Me.Size.Height)
         registryWrite("Import", "ImportFile", txtFile.Text.Trim)
-        logMsg(0, "IMP: completed.")
+        logMsg(Log.MessageType.Normal, "IMP: completed.")
     End Sub
 
     Private Sub frmImportCSV_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -50,7 +50,7 @@ Public Class frmImportCSV
             Me.getImportFilename()
         End If
         If Me.testImportParameters() = False Then
-            logMsg(3, "IMP: CSV import closed by the user.")
+            logMsg(Log.MessageType.Warning, "IMP: CSV import closed by the user.")
             Me.Close()
         End If
     End Sub
@@ -68,7 +68,7 @@ Public Class frmImportCSV
                                 "the current Frequency axis steps [SetUp/Generator = " & setGenSteps.ToString & "]." & vbCr & _
                                 "Do you want to change the SetUp/Generator value to [" & Me.stepNr.ToString & "] and restart ?", _
                                 "Import from CSV file", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation) <> DialogResult.Cancel Then
-                logMsg(3, "IMP: CSV Adjust step number [" & setGenSteps.ToString & "] to CVS file records [" & Me.stepNr.ToString & "] and restart.")
+                logMsg(Log.MessageType.Warning, "IMP: CSV Adjust step number [" & setGenSteps.ToString & "] to CVS file records [" & Me.stepNr.ToString & "] and restart.")
                 registryWrite("DDS", "SampleNr", Me.stepNr)
                 restartApplication()
             End If
@@ -76,12 +76,12 @@ Public Class frmImportCSV
         Else
             ' adjust start/stop frequency to cvs file
             If frmMain.twsStart.value = Me.startFrequency And frmMain.twsStop.value = Me.stopFrequency Then
-                logMsg(0, "IMP: CSV Start & Stop = current thumbwheel values, no clear table.")
+                logMsg(Log.MessageType.Normal, "IMP: CSV Start & Stop = current thumbwheel values, no clear table.")
             Else
                 frmMain.twsStart.value = Me.startFrequency
                 frmMain.twsStop.value = Me.stopFrequency
 
-                logMsg(0, "IMP: CSV set Start = [" & Format(Me.startFrequency, "###,###,##0") & "], Stop = [" & Format(Me.stopFrequency, "###,###,##0") & "].")
+                logMsg(Log.MessageType.Normal, "IMP: CSV set Start = [" & Format(Me.startFrequency, "###,###,##0") & "], Stop = [" & Format(Me.stopFrequency, "###,###,##0") & "].")
 
                 ' regenerate all data tables
                 Dim idx As Integer
@@ -91,7 +91,7 @@ Public Class frmImportCSV
                     dataTable(idx).regenerateTable(CInt(Me.startFrequency), CInt(Me.stepFrequency), Me.stepNr, 3)
                 Next
 
-                logMsg(0, "IMP: CSV clear all tables.")
+                logMsg(Log.MessageType.Normal, "IMP: CSV clear all tables.")
                 frmMain.PanelSWR1.refreshScale()
                 frmMain.PanelSWR2.refreshScale()
 
@@ -121,7 +121,7 @@ Public Class frmImportCSV
         End With
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             txtFile.Text = OpenFileDialog1.FileName
-            logMsg(3, "IMP: cvs file [" & txtFile.Text & "]")
+            logMsg(Log.MessageType.Warning, "IMP: cvs file [" & txtFile.Text & "]")
         End If
     End Sub
 
@@ -151,7 +151,7 @@ Public Class frmImportCSV
             End Using
         Catch e As Exception
             MsgBox("The file [" & txtFile.Text & "] is in use.", MsgBoxStyle.Exclamation, "Import from CSV file")
-            logMsg(3, "IMP: CSV file [" & txtFile.Text & "] in use..")
+            logMsg(Log.MessageType.Warning, "IMP: CSV file [" & txtFile.Text & "] in use..")
             Return False
         End Try
 
@@ -180,8 +180,8 @@ Public Class frmImportCSV
 
         idx = 0
         factor = 100
-        logMsg(0, "IMP: CSV start import from: [" & txtFile.Text & "].")
-        logMsg(0, "IMP: CSV separator: [" & Me.separator & "].")
+        logMsg(Log.MessageType.Normal, "IMP: CSV start import from: [" & txtFile.Text & "].")
+        logMsg(Log.MessageType.Normal, "IMP: CSV separator: [" & Me.separator & "].")
 
         Try
             Using sr As StreamReader = New StreamReader(txtFile.Text)
@@ -207,7 +207,7 @@ Public Class frmImportCSV
                         row(3) = dBtoSwr(rf)
                         dataTable(scanNumber).updateCsv(idx, row.ItemArray)
                     Catch ex As Exception
-                        logMsg(3, "IMP: CSV error reading data table [" & ex.Message & "].")
+                        logMsg(Log.MessageType.Warning, "IMP: CSV error reading data table [" & ex.Message & "].")
                     End Try
                     idx = idx + 1
                 End While
@@ -215,10 +215,10 @@ Public Class frmImportCSV
             ' Runs only if the whole file was read. An outer failure skips the success message,
             ' but the table and panel still redraw below.
             activePanel.Refresh()
-            logMsg(0, "IMP: CSV imported records: [" & idx.ToString & "].")
+            logMsg(Log.MessageType.Normal, "IMP: CSV imported records: [" & idx.ToString & "].")
             MsgBox("Data Table #" & scanNumber.ToString & " succesfully imported", , "Import Data Table")
         Catch ex As Exception
-            logMsg(4, "IMP: error: [" & ex.Message & ".]")
+            logMsg(Log.MessageType.Error, "IMP: error: [" & ex.Message & ".]")
         End Try
         frmTable.Refresh()
         activePanel.redraw()
@@ -267,7 +267,7 @@ Public Class frmImportCSV
         getImportFilename()
         ' If the chooser is cancelled, the previous file name is tested again.
         If testImportParameters() = False Then
-            logMsg(3, "IMP: CSV import closed by the user.")
+            logMsg(Log.MessageType.Warning, "IMP: CSV import closed by the user.")
             Me.Close()
         End If
     End Sub

@@ -67,7 +67,7 @@ Public Class frmImportSWRA
         Log.logTitle("Start Import SWRA Buffer")
         ' False covers no connection, an empty buffer and a point-count mismatch.
         If testSWRABuffer() = False Then
-            Log.logMsg(3, "IMP: SWRA import closed by the user.")
+            Log.logMsg(Log.MessageType.Warning, "IMP: SWRA import closed by the user.")
             Me.Close()
         End If
         btnImport.Enabled = True
@@ -126,12 +126,12 @@ Public Class frmImportSWRA
         ' The tables use the SampleNr setting, default 600, so a different board point count
         ' cannot be imported. OK saves the board count and restarts; both answers return False.
         If stepNr <> sSamples Then
-            Log.logMsg(3, "IMP: SWRA Buffer stepNr [" & stepNr.ToString & "] <> [" & sSamples.ToString & "].")
+            Log.logMsg(Log.MessageType.Warning, "IMP: SWRA Buffer stepNr [" & stepNr.ToString & "] <> [" & sSamples.ToString & "].")
             message = "SWRA Buffer size [points of measure = " & stepNr.ToString & "] does NOT match" + vbCr & _
                       "with the current Frequency axis steps [SetUp/Generator = " & sSamples.ToString & "]." + vbCr & _
                       "Do you want to change the SetUp/Generator value and restart ?"
             If MessageBox.Show(message, "Import from SWRA Board", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) <> Windows.Forms.DialogResult.Cancel Then
-                Log.logMsg(0, "IMP: SWRA Adjust [" & sSamples.ToString & "] to [" & stepNr.ToString & "] and restart.")
+                Log.logMsg(Log.MessageType.Normal, "IMP: SWRA Adjust [" & sSamples.ToString & "] to [" & stepNr.ToString & "] and restart.")
                 reg.registryWrite("DDS", "SampleNr", stepNr)
                 restartApplication()
             End If
@@ -168,17 +168,17 @@ Public Class frmImportSWRA
             frmMain.statusBar(8)
         End If
         If (frmMain.twsStart.value = startFrequency And frmMain.twsStop.value = stopFrequency) Then
-            Log.logMsg(0, "IMP: SWRA Start & Stop = current thumbswheel values, no clear table.")
+            Log.logMsg(Log.MessageType.Normal, "IMP: SWRA Start & Stop = current thumbswheel values, no clear table.")
         Else
             frmMain.twsStart.value = startFrequency
             frmMain.twsStop.value = stopFrequency
-            Log.logMsg(0, "IMP: SWRA set Start = [" + Format(startFrequency, "###,###,##0") + "], Stop = [" + Format(stopFrequency, "###,###,##0") + "].")
+            Log.logMsg(Log.MessageType.Normal, "IMP: SWRA set Start = [" + Format(startFrequency, "###,###,##0") + "], Stop = [" + Format(stopFrequency, "###,###,##0") + "].")
             ' Rebuilds all four tables, SWR and the three MultiScans, on the board's frequency
             ' axis.
             For i = 0 To 3
                 dataTable(i).regenerateTable(startFrequency, stepFrequency, stepNr, 3)
             Next
-            Log.logMsg(0, "IMP: SWRA clear all tables.")
+            Log.logMsg(Log.MessageType.Normal, "IMP: SWRA clear all tables.")
             frmMain.PanelSWR1.refreshScale()
             frmMain.PanelSWR2.refreshScale()
             frmMarker.nudX1.Maximum = Convert.ToDecimal(stepNr)
@@ -247,7 +247,7 @@ Public Class frmImportSWRA
         frmMain.statusBar(9)
         frmMain.Refresh()
 
-        Log.logMsg(0, "IMP: SWRA begin start import.")
+        Log.logMsg(Log.MessageType.Normal, "IMP: SWRA begin start import.")
 
         ' I indicate import is possible.
         btnImport.Enabled = False
@@ -259,10 +259,10 @@ Public Class frmImportSWRA
         readSWRAbuffer()
         ' flagImport stays True unless STOP was pressed during the loop.
         If flagImport = True Then
-            Log.logMsg(0, "IMP: SWRA import completed.")
+            Log.logMsg(Log.MessageType.Normal, "IMP: SWRA import completed.")
             MsgBox("Data Table #" + scanNumber.ToString + " succesfully imported", MsgBoxStyle.OkOnly, "Import Data Table")
         Else
-            Log.logMsg(0, "IMP: SWRA import ABORTED.")
+            Log.logMsg(Log.MessageType.Normal, "IMP: SWRA import ABORTED.")
         End If
         frmMain.statusBar(2)
         Me.Close()

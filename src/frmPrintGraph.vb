@@ -102,7 +102,7 @@ Public Class frmPrintGraph
         ' Graph, title and legend go on the first page only. Later pages carry just the notes that
         ' did not fit.
         If nPagina = 0 Then
-            logMsg(0, "PRN: Print Graphic [" & activePanel.Name & "].")
+            logMsg(Log.MessageType.Normal, "PRN: Print Graphic [" & activePanel.Name & "].")
             pagePoint.X = 0
             pagePoint.Y = 0
             pagePoint.Y = printTitolo(e, pagePoint).Y

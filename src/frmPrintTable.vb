@@ -98,7 +98,7 @@ Public Class frmPrintTable
         Dim pen1 As Pen = New Pen(Color.Black, 2)
 
         If (l = 0) Then
-            Log.logMsg(0, "Print Data Table [" + Me.tableNr.ToString + "].")
+            Log.logMsg(Log.MessageType.Normal, "Print Data Table [" + Me.tableNr.ToString + "].")
 
             p.X = 0
             p.Y = 0

@@ -42,14 +42,14 @@ Public Class frmSwrAnalyze
         ' With no dips the extended marker is left as it was.
         If (dips.Length = 0) Then
             '************ LOG ******************
-            Log.logMsg(0, "No dips found")
+            Log.logMsg(Log.MessageType.Normal, "No dips found")
             Log.logTitle("Swr Analysis executed")
             '*********** END LOG ******************
             Exit Sub
         End If
 
         '************ LOG *************
-        Log.logMsg(0, "Dips found: " + dips.Length.ToString)
+        Log.logMsg(Log.MessageType.Normal, "Dips found: " + dips.Length.ToString)
         '*********** END LOG **********
 
         extMarker.position = dips
@@ -66,7 +66,7 @@ Public Class frmSwrAnalyze
                 Dim swrBandWidth2 As PointF = findSwrBandwidth(CInt(currentLine("Row#")), 2)
                 resonanceMsg = (i + 1).ToString + ". Resonace at: " + currentLine("Freq") + " Hz"
                 '************ LOG *************
-                Log.logMsg(0, resonanceMsg)
+                Log.logMsg(Log.MessageType.Normal, resonanceMsg)
                 '*********** END LOG **********
                 AppendBoldText(resonanceMsg & vbCrLf)
                 AppendRegularText("SWR: " + currentLine(3).ToString & " ReturnLoss: " & currentLine("RL dB").ToString & "dB" & vbCrLf)
