@@ -256,7 +256,7 @@ Public Class frmConnectAnalyzer
             'serial tx-rx is open
             CommonAnalyzer.versionFW = Mid(msg, 21, 5)
             CommonAnalyzer.descrFW = "teltatix SWRAnalyzer 10bit (v" & CommonAnalyzer.versionFW & ")"
-            CommonAnalyzer.unitType = 1
+            CommonAnalyzer.unitType = CommonAnalyzer.ADC_Type.ADC10
             Log.logMsg(Log.MessageType.Normal, "CON: board [" & Mid(msg, 10, 10) & "] [" & CommonAnalyzer.versionFW & "] FOUND on port [" & _usbDriver & "].")
             myStatus = CommonFunctions.onLineStatus.onLine
             ' The main window title shows the detected board type and firmware.
@@ -268,7 +268,7 @@ Public Class frmConnectAnalyzer
             ' characters gives an empty string instead of an error.
             CommonAnalyzer.versionFW = Mid(msg, 21, 5)
             CommonAnalyzer.descrFW = "teltatix SWRAnalyzer 12bit (v" & CommonAnalyzer.versionFW & ")"
-            CommonAnalyzer.unitType = 2
+            CommonAnalyzer.unitType = CommonAnalyzer.ADC_Type.ADC12
             Log.logMsg(Log.MessageType.Normal, "CON: board [" & Mid(msg, 10, 10) & "] [" & CommonAnalyzer.versionFW & "] FOUND on port [" & _usbDriver & "].")
             myStatus = CommonFunctions.onLineStatus.onLine
             frmMain.Text = CommonAnalyzer.descrFW
