@@ -88,7 +88,7 @@ Public Class frmImportCSV
                 ' Indexes 0 to 3 are the SWR table and the three MultiScan tables, the same values
                 ' scanNumber takes.
                 For idx = 0 To 3
-                    dataTable(idx).regenerateTable(CInt(Me.startFrequency), CInt(Me.stepFrequency), Me.stepNr, 3)
+                    dataTable(idx).regenerateTable(CInt(Me.startFrequency), CInt(Me.stepFrequency), Me.stepNr, CommonFunctions.ScaleMode.Swr)
                 Next
 
                 logMsg(Log.MessageType.Normal, "IMP: CSV clear all tables.")

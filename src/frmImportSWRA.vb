@@ -176,7 +176,7 @@ Public Class frmImportSWRA
             ' Rebuilds all four tables, SWR and the three MultiScans, on the board's frequency
             ' axis.
             For i = 0 To 3
-                dataTable(i).regenerateTable(startFrequency, stepFrequency, stepNr, 3)
+                dataTable(i).regenerateTable(startFrequency, stepFrequency, stepNr, CommonFunctions.ScaleMode.Swr)
             Next
             Log.logMsg(Log.MessageType.Normal, "IMP: SWRA clear all tables.")
             frmMain.PanelSWR1.refreshScale()
@@ -236,7 +236,7 @@ Public Class frmImportSWRA
             bufferRX(4) = sequence - (bufferRX(5) * 256)
             bufferRX(7) = sample \ 256
             bufferRX(6) = sample - (bufferRX(7) * 256)
-            dataTable(scanNumber).updateTableSingleRow(3, bufferRX)
+            dataTable(scanNumber).updateTableSingleRow(CommonFunctions.ScaleMode.Swr, bufferRX)
             activePanel.redraw()
             Me.Refresh()
         Next
