@@ -61,7 +61,7 @@ Public Class frmImportCSV
     ''' </summary>
     Public Function prepareToImport() As Boolean
         ' adjust import table to steps of CVS file
-        Dim setGenSteps As Integer = registryRead("DDS", "SampleNr", 600)
+        Dim setGenSteps As Integer = registryRead("DDS", "SampleNr", MAXCAMPIONI_DEFAULT)
 
         If Me.stepNr <> setGenSteps Then
             If MessageBox.Show("The number of records [" & Me.stepNr.ToString & "] to be imported does NOT match" & vbCr & _

@@ -121,7 +121,7 @@ Public Class frmImportSWRA
         ' Example: start 1,000,000 Hz, step 10,000 Hz and 500 points give stop 6,000,000 Hz.
         stopFrequency = startFrequency + stepNr * stepFrequency
 
-        sSamples = reg.registryRead("DDS", "SampleNr", 600)
+        sSamples = reg.registryRead("DDS", "SampleNr", MAXCAMPIONI_DEFAULT)
 
         ' The tables use the SampleNr setting, default 600, so a different board point count
         ' cannot be imported. OK saves the board count and restarts; both answers return False.
