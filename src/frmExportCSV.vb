@@ -263,7 +263,7 @@ Public Class frmExportCSV
                 csvFile.Write(i.ToString & separator & dataTable(0).sweepTable.Rows(i).Item("XValue").ToString)
                 ' Each row holds two columns per table, for tables 0 to 3 in order, ending with a
                 ' single CRLF.
-                For d As Short = 0 To 3
+                For d As Short = 0 To DATA_TABLE_NR
                     swrRow = dataTable(d).sweepTable.Rows(i)
                     swr_Value = CSng(-1 * Math.Round(swrRow.Item("YValue") * precisione, 0))
                     If InStr(1, swrRow.Item(3), "Inf", vbBinaryCompare) > 0 Then

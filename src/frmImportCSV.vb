@@ -87,7 +87,7 @@ Public Class frmImportCSV
                 Dim idx As Integer
                 ' Indexes 0 to 3 are the SWR table and the three MultiScan tables, the same values
                 ' scanNumber takes.
-                For idx = 0 To 3
+                For idx = 0 To DATA_TABLE_NR
                     dataTable(idx).regenerateTable(CInt(Me.startFrequency), CInt(Me.stepFrequency), Me.stepNr, CommonFunctions.ScaleMode.Swr)
                 Next
 

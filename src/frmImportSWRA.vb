@@ -175,7 +175,7 @@ Public Class frmImportSWRA
             Log.logMsg(Log.MessageType.Normal, "IMP: SWRA set Start = [" + Format(startFrequency, "###,###,##0") + "], Stop = [" + Format(stopFrequency, "###,###,##0") + "].")
             ' Rebuilds all four tables, SWR and the three MultiScans, on the board's frequency
             ' axis.
-            For i = 0 To 3
+            For i = 0 To DATA_TABLE_NR
                 dataTable(i).regenerateTable(startFrequency, stepFrequency, stepNr, CommonFunctions.ScaleMode.Swr)
             Next
             Log.logMsg(Log.MessageType.Normal, "IMP: SWRA clear all tables.")
