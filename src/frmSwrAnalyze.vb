@@ -29,7 +29,7 @@ Public Class frmSwrAnalyze
         Dim dips() As System.Drawing.PointF
         Dim currentLine As DataRow
         Dim swrBandWidth, dbBandWidth As PointF
-        Dim ssss As String = ""
+        Dim resonanceMsg As String = ""
 
         '************ LOG *************
         Log.logTitle("Swr Analysis")
@@ -42,14 +42,14 @@ Public Class frmSwrAnalyze
         ' With no dips the extended marker is left as it was.
         If (dips.Length = 0) Then
             '************ LOG ******************
-            Log.logMsg(0, "No dips found")
+            Log.logMsg(Log.MessageType.Normal, "No dips found")
             Log.logTitle("Swr Analysis executed")
             '*********** END LOG ******************
             Exit Sub
         End If
 
         '************ LOG *************
-        Log.logMsg(0, "Dips found: " + dips.Length.ToString)
+        Log.logMsg(Log.MessageType.Normal, "Dips found: " + dips.Length.ToString)
         '*********** END LOG **********
 
         extMarker.position = dips
@@ -64,11 +64,11 @@ Public Class frmSwrAnalyze
             If (currentLine(3) <> "Inf") Then
                 swrBandWidth = findSwrBandwidth(CInt(currentLine("Row#")), 1.5)
                 Dim swrBandWidth2 As PointF = findSwrBandwidth(CInt(currentLine("Row#")), 2)
-                ssss = (i + 1).ToString + ". Resonace at: " + currentLine("Freq") + " Hz"
+                resonanceMsg = (i + 1).ToString + ". Resonace at: " + currentLine("Freq") + " Hz"
                 '************ LOG *************
-                Log.logMsg(0, ssss)
+                Log.logMsg(Log.MessageType.Normal, resonanceMsg)
                 '*********** END LOG **********
-                AppendBoldText(ssss & vbCrLf)
+                AppendBoldText(resonanceMsg & vbCrLf)
                 AppendRegularText("SWR: " + currentLine(3).ToString & " ReturnLoss: " & currentLine("RL dB").ToString & "dB" & vbCrLf)
 
 
