@@ -141,8 +141,8 @@ Namespace SwrAnalyzer
             ' five characters ":ACK ". A CR at index 1 yields an empty string.
             Array.Resize(Of Byte)(strArray, i - 1)
             System.Buffer.BlockCopy(buffer, 1, strArray, 0, i - 1)
-            Dim myStr As New UTF8Encoding
-            BufferToMsg = myStr.GetString(strArray)
+            Dim utf8 As New UTF8Encoding
+            BufferToMsg = utf8.GetString(strArray)
 
         End Function
 
@@ -319,23 +319,23 @@ skip1:
 
         Public Overrides Function comSendAck(ByVal msg As String) As Boolean
 
-            Dim x As String = ""
-            Dim maxRetries As Integer
+            Dim rxMsg As String = ""
+            Dim retry As Integer
 
             Log.logMsg(2, "HID: SendACK [" + msg + "].")
 
-            For maxRetries = 1 To 3
+            For retry = 1 To 3
                 If SendOutputReports(StrToByteArray(msg)) Then
                     Thread.Sleep(MY_DELAY)
-                    x = BufferToMsg(ReadInputReports(False))
+                    rxMsg = BufferToMsg(ReadInputReports(False))
                     ' The match must be exact, including the trailing space, because BufferToMsg
                     ' keeps every byte before the CR.
-                    If x = ":ACK " Then
-                        Log.logMsg(1, "HID: SendACK received [" + x + "].")
+                    If rxMsg = ":ACK " Then
+                        Log.logMsg(1, "HID: SendACK received [" + rxMsg + "].")
                         Return True
                     End If
                 End If
-                Log.logMsg(3, "HID: SendACK retry [" + maxRetries.ToString + "].")
+                Log.logMsg(3, "HID: SendACK retry [" + retry.ToString + "].")
             Next
             Log.logMsg(3, "HID: SendACK missed ACK.")
             Return False
@@ -344,26 +344,26 @@ skip1:
 
         Public Overrides Function comSendAndReceive(ByVal msg As String) As String
 
-            Dim x As String = ""
-            Dim maxRetries As Integer
+            Dim rxMsg As String = ""
+            Dim retry As Integer
 
             Log.logMsg(2, "HID: Send&Receive [" + msg + "].")
 
-            For maxRetries = 1 To 3
+            For retry = 1 To 3
                 ' A failed send closes communications but does not end the loop, so the remaining
                 ' attempts only read.
                 If Not SendOutputReports(StrToByteArray(msg)) Then
                     Log.logMsg(3, "HID: Send&Receive connection LOST.")
                 End If
                 Thread.Sleep(MY_DELAY)
-                x = BufferToMsg(ReadInputReports(False))
+                rxMsg = BufferToMsg(ReadInputReports(False))
                 ' An empty reply is treated the same as no reply. After three attempts the empty
                 ' string is returned.
-                If x <> "" Then
-                    Log.logMsg(1, "HID: Send&Receive received [" + x + "].")
-                    Return x
+                If rxMsg <> "" Then
+                    Log.logMsg(1, "HID: Send&Receive received [" + rxMsg + "].")
+                    Return rxMsg
                 End If
-                Log.logMsg(3, "HID: Send&Receive retry [" + maxRetries.ToString + "].")
+                Log.logMsg(3, "HID: Send&Receive retry [" + retry.ToString + "].")
             Next
 
             Log.logMsg(4, "frmConnectAnalyzer.sendAndReceive timeout, no msg received.")
@@ -373,20 +373,19 @@ skip1:
 
         Public Overrides Function comSendCMD(ByVal msg As String) As Boolean
 
-            Dim x As String = ""
-            Dim maxRetries As Integer
+            Dim retry As Integer
 
             ' The sync command is sent on every poll cycle, so it is left out of the log.
             If msg <> ":" + Chr(13) Then
                 Log.logMsg(2, "HID: SendCMD [" + msg + "].")
             End If
 
-            For maxRetries = 1 To 3
+            For retry = 1 To 3
                 If SendOutputReports(StrToByteArray(msg)) Then
                     Thread.Sleep(MY_DELAY)
                     Return True
                 End If
-                Log.logMsg(3, "HID: SendCMD retry [" + maxRetries.ToString + "].")
+                Log.logMsg(3, "HID: SendCMD retry [" + retry.ToString + "].")
             Next
             Return False
 
@@ -394,32 +393,32 @@ skip1:
 
         Public Overrides Function comSendAndReceiveBuffer(ByVal msg As String, ByVal bytesNr As Integer) As Array
 
-            Dim x() As Byte = New Byte(65) {}
-            ' VB array bounds are inclusive, so y has bytesNr + 1 elements and the last one stays
+            Dim inputReport() As Byte = New Byte(65) {}
+            ' VB array bounds are inclusive, so rxData has bytesNr + 1 elements and the last one stays
             ' 0.
-            Dim y() As Byte = New Byte(bytesNr) {}
+            Dim rxData() As Byte = New Byte(bytesNr) {}
 
             Log.logMsg(2, "HID: Send&ReceiveBuffer [" + msg + "].")
 
             SendOutputReports(StrToByteArray(msg))
             Thread.Sleep(MY_DELAY)
-            x = ReadInputReports(False)
+            inputReport = ReadInputReports(False)
 
             ' Index 0 of the report is the report ID and is skipped. bytesNr must not exceed
-            ' InputReportByteLength - 1. A failed read leaves y zero-filled, which callers read
+            ' InputReportByteLength - 1. A failed read leaves rxData zero-filled, which callers read
             ' as a bad reply.
-            If x IsNot Nothing Then Array.Copy(x, 1, y, 0, bytesNr)
-            Return y
+            If inputReport IsNot Nothing Then Array.Copy(inputReport, 1, rxData, 0, bytesNr)
+            Return rxData
 
         End Function
 
         Public Overrides Function comReceive() As String
 
-            Dim x As String = ""
+            Dim rxMsg As String = ""
 
-            x = BufferToMsg(ReadInputReports(False))
-            Log.logMsg(1, "HID: Receive [" + x + "].")
-            Return x
+            rxMsg = BufferToMsg(ReadInputReports(False))
+            Log.logMsg(1, "HID: Receive [" + rxMsg + "].")
+            Return rxMsg
 
         End Function
 
@@ -509,8 +508,8 @@ skip1:
             '255 is max devid per USB adapter
             Dim Devicepath(255) As String
 
-            Dim myDevicePathInput() As Byte = Nothing
-            Dim myDevicePathOutput() As Byte = Nothing
+            Dim inputReportBuffer() As Byte = Nothing
+            Dim outputReportBuffer() As Byte = Nothing
 
             Try
                 myDeviceDetected = False
@@ -629,14 +628,14 @@ skip1:
                             ' The device wasn't detected as a system or exclusive mouse, keyboard, or other HID.
                             If (MyHid.Capabilities.InputReportByteLength > 0) Then
                                 ' Set the size of the Input report buffer. 
-                                Array.Resize(myDevicePathInput, CInt(MyHid.Capabilities.InputReportByteLength))
+                                Array.Resize(inputReportBuffer, CInt(MyHid.Capabilities.InputReportByteLength))
 
                                 ' Open a FileStream on the device
-                                fileStreamdevicedata = New FileStream(hidHandle, FileAccess.ReadWrite, myDevicePathInput.Length, False)
+                                fileStreamdevicedata = New FileStream(hidHandle, FileAccess.ReadWrite, inputReportBuffer.Length, False)
                             End If
                             If (MyHid.Capabilities.OutputReportByteLength > 0) Then
                                 ' Set the size of the Output report buffer. 
-                                Array.Resize(myDevicePathOutput, CInt(MyHid.Capabilities.OutputReportByteLength))
+                                Array.Resize(outputReportBuffer, CInt(MyHid.Capabilities.OutputReportByteLength))
                             End If
                             ' Flushing drops input reports queued before this open, so the first
                             ' read returns a fresh reply.
