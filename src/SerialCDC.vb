@@ -10,7 +10,7 @@ Public Class SerialCDC
     Private Const FT_PURGE_RX As Integer = 1
     Private Const FT_PURGE_TX As Integer = 2
 
-    Dim z As Integer
+    Dim rxRecordNr As Integer
 
     Public Enum TransmissionType
         Text
@@ -473,7 +473,7 @@ Public Class SerialCDC
                     ' With fewer than 5 bytes the loop samples again and only ends on enough data
                     ' or an exception.
                     If bytesNr >= 5 Then
-                        z = z + 1
+                        rxRecordNr = rxRecordNr + 1
                         RxDataBuffer(bytesNr)
                         Exit Do
                     End If
