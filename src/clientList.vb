@@ -63,7 +63,7 @@ Public Class clientList
             Log.logMsg(0, "UDP: IP" & I.ToString & " [" & key & "].")
         Next I
         ' The count is written after the rows, so it never exceeds the number of keys present.
-        registryWrite("Net", "IPnr", CInt(myListIP.Count))
+        registryWrite("Net", "IPnr", myListIP.Count)
     End Sub
 
     Public Sub addIpRow()

@@ -156,7 +156,7 @@ Namespace SwrAnalyzer
             Dim reportBuffer() As Byte
             ' The stream written to: a stalled write that OnWriteTimeout cut off finds another.
             Dim reportStream As FileStream = fileStreamdevicedata
-            Array.Resize(reportBuffer, CInt(MyHid.Capabilities.OutputReportByteLength))
+            Array.Resize(reportBuffer, MyHid.Capabilities.OutputReportByteLength)
 
             ' The message is copied from index 1 on, leaving index 0 as report ID 0. It must fit
             ' in OutputReportByteLength - 1 bytes, and this copy is outside the Try.
@@ -173,7 +173,7 @@ Namespace SwrAnalyzer
                 Else
                     ' Don't attempt to send an Output report if the HID has no Output report.
                     If (MyHid.Capabilities.OutputReportByteLength > 0) Then
-                        Array.Resize(reportBuffer, CInt(MyHid.Capabilities.OutputReportByteLength))
+                        Array.Resize(reportBuffer, MyHid.Capabilities.OutputReportByteLength)
                         If UseControlTransfersOnly Then
                             success = MyHid.SendOutputReportViaControlTransfer(hidHandle, reportBuffer)
                         Else
@@ -245,7 +245,7 @@ Namespace SwrAnalyzer
                 ' Don't attempt to read the Input report if the device doesn't support it.
                 If (MyHid.Capabilities.InputReportByteLength > 0) Then
                     ' Set the size of the Input report buffer.
-                    Array.Resize(inputReportBuffer, CInt(MyHid.Capabilities.InputReportByteLength))
+                    Array.Resize(inputReportBuffer, MyHid.Capabilities.InputReportByteLength)
 
                     ' Read an Input report.
 
@@ -628,14 +628,14 @@ skip1:
                             ' The device wasn't detected as a system or exclusive mouse, keyboard, or other HID.
                             If (MyHid.Capabilities.InputReportByteLength > 0) Then
                                 ' Set the size of the Input report buffer. 
-                                Array.Resize(inputReportBuffer, CInt(MyHid.Capabilities.InputReportByteLength))
+                                Array.Resize(inputReportBuffer, MyHid.Capabilities.InputReportByteLength)
 
                                 ' Open a FileStream on the device
                                 fileStreamdevicedata = New FileStream(hidHandle, FileAccess.ReadWrite, inputReportBuffer.Length, False)
                             End If
                             If (MyHid.Capabilities.OutputReportByteLength > 0) Then
                                 ' Set the size of the Output report buffer. 
-                                Array.Resize(outputReportBuffer, CInt(MyHid.Capabilities.OutputReportByteLength))
+                                Array.Resize(outputReportBuffer, MyHid.Capabilities.OutputReportByteLength)
                             End If
                             ' Flushing drops input reports queued before this open, so the first
                             ' read returns a fresh reply.
@@ -668,7 +668,7 @@ skip1:
                 ' running, and the busy flag makes such overlapping ticks return at once.
                 busy = True
             End SyncLock
-            Array.Resize(comBuffer, CInt(MyHid.Capabilities.InputReportByteLength))
+            Array.Resize(comBuffer, MyHid.Capabilities.InputReportByteLength)
 
             Try
                 'if a read of a command is pending, skip cycle
