@@ -276,8 +276,8 @@ Public Class SerialBT
 
             ' The setters take strings into Integer fields, so a non-numeric value throws at the
             ' setter. Parity 0 parses to None, and stop bits 1 parses to One.
-            comPort.BaudRate = Int32.Parse(_baudRate)
-            comPort.DataBits = Int32.Parse(_dataBits)
+            comPort.BaudRate = _baudRate
+            comPort.DataBits = _dataBits
             comPort.StopBits = [Enum].Parse(GetType(System.IO.Ports.StopBits), _stopBits)
             comPort.Parity = [Enum].Parse(GetType(System.IO.Ports.Parity), _parity)
             comPort.PortName = _portName

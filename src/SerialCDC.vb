@@ -364,8 +364,8 @@ Public Class SerialCDC
         Try
             If comPort.IsOpen = True Then comPort.Close()
 
-            comPort.BaudRate = Integer.Parse(_baudRate)
-            comPort.DataBits = Integer.Parse(_dataBits)
+            comPort.BaudRate = _baudRate
+            comPort.DataBits = _dataBits
             ' Enum.Parse accepts the numeric string, so 1 gives StopBits.One and 0 gives
             ' Parity.None.
             comPort.StopBits = [Enum].Parse(GetType(System.IO.Ports.StopBits), _stopBits)

@@ -262,8 +262,8 @@ Public Class SerialRS232
         _portName = portName
         Try
             If comPort.IsOpen Then comPort.Close()
-            comPort.BaudRate = Integer.Parse(CStr(_baudRate))
-            comPort.DataBits = Integer.Parse(CStr(_dataBits))
+            comPort.BaudRate = _baudRate
+            comPort.DataBits = _dataBits
             ' Enum.Parse accepts the numeric text, so stop bits 1 gives StopBits.One and parity 0
             ' gives Parity.None. An undefined number fails when assigned, is caught, and the
             ' method returns False.

@@ -363,8 +363,8 @@ Public Class SerialVCP
             End If
 
             'Set the properties of our SerialPort Object
-            comPort.BaudRate = Integer.Parse(_baudRate)                                  'baudRate
-            comPort.DataBits = Integer.Parse(_dataBits)                                  'dataBits
+            comPort.BaudRate = _baudRate                                                 'baudRate
+            comPort.DataBits = _dataBits                                                 'dataBits
             comPort.StopBits = [Enum].Parse(GetType(StopBits), _stopBits)                'stopBits
             comPort.Parity = [Enum].Parse(GetType(Parity), _parity)                      'parity
             comPort.PortName = _portName                                                 'portName
