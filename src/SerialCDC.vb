@@ -10,7 +10,7 @@ Public Class SerialCDC
     Private Const FT_PURGE_RX As Integer = 1
     Private Const FT_PURGE_TX As Integer = 2
 
-    Dim z As Integer
+    Dim rxRecordNr As Integer
 
     Public Enum TransmissionType
         Text
@@ -364,8 +364,8 @@ Public Class SerialCDC
         Try
             If comPort.IsOpen = True Then comPort.Close()
 
-            comPort.BaudRate = Integer.Parse(_baudRate)
-            comPort.DataBits = Integer.Parse(_dataBits)
+            comPort.BaudRate = _baudRate
+            comPort.DataBits = _dataBits
             ' Enum.Parse accepts the numeric string, so 1 gives StopBits.One and 0 gives
             ' Parity.None.
             comPort.StopBits = [Enum].Parse(GetType(System.IO.Ports.StopBits), _stopBits)
@@ -473,7 +473,7 @@ Public Class SerialCDC
                     ' With fewer than 5 bytes the loop samples again and only ends on enough data
                     ' or an exception.
                     If bytesNr >= 5 Then
-                        z = z + 1
+                        rxRecordNr = rxRecordNr + 1
                         RxDataBuffer(bytesNr)
                         Exit Do
                     End If
