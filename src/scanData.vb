@@ -2,7 +2,6 @@ Imports System.Data
 Imports System.Drawing
 Imports System.Linq
 Imports System.Windows.Forms
-Imports SwrAnalyzer.SerialPortProgram
 Imports System.Reflection
 
 Namespace SwrAnalyzer
