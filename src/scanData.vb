@@ -18,21 +18,17 @@ Public Class scanData
     ''' </summary>
     ''' <remarks></remarks>
     Private Structure calibFigure
-#Region "Local variables"
         Public freq As Single
         Public db0 As Single
-#End Region
     End Structure
     ''' <summary>
     ''' The numeric value feeds sorting in findMax and findMin. The two strings are the texts shown
     ''' in columns 3 and 4.
     ''' </summary>
     Public Structure yValueStr
-#Region "Local variables"
         Public yValue As Single 'Y value to store for statistics
         Public yStr1 As String 'Y value to be shown on table
         Public yStr2 As String 'Y value to be shown on table for second format
-#End Region
     End Structure
     ''' <summary>
     ''' Constructor for scanDAta
@@ -42,10 +38,8 @@ Public Class scanData
     ''' <param name="StepNumber"></param>
     ''' <remarks></remarks>
     Public Sub New(ByVal StartFrequency As Integer, ByVal StepFrequency As Integer, ByVal StepNumber As Integer, Optional ByVal TipoScala As Integer = 3)
-#Region "Local variables"
         ' Builds the columns on first use, then adds StepNumber + 1 rows.
         createTable(StartFrequency, StepFrequency, StepNumber, TipoScala)
-#End Region
     End Sub
     ''' <summary>
     '''  Data Table result of the sweep
@@ -55,9 +49,7 @@ Public Class scanData
     ''' <remarks></remarks>
     Public ReadOnly Property sweepTable() As DataTable
         Get
-#Region "Local variables"
             Return mySweepTable
-#End Region
         End Get
     End Property
     Private mySweepTable As New DataTable
@@ -87,22 +79,16 @@ Public Class scanData
     ''' </summary>
     Public Property fondoScalaDb() As Integer
         Get
-#Region "Local variables"
             Return myFondoScalaDb
-#End Region
         End Get
         Set(ByVal Value As Integer)
-#Region "Local variables"
             myFondoScalaDb = Value
-#End Region
         End Set
     End Property
     Private myOffsetDb As Integer
     Public WriteOnly Property offsetDB() As Integer
         Set(ByVal Value As Integer)
-#Region "Local variables"
             myOffsetDb = Value
-#End Region
         End Set
     End Property
 
@@ -128,14 +114,11 @@ Public Class scanData
     ''' changeColumnName then restores the names for the scale.
     ''' </summary>
     Public Sub regenerateTable(ByVal StartFrequency As Integer, ByVal StepFrequency As Integer, ByVal StepNumber As Integer, ByVal myTipoScala As Integer)
-#Region "Local variables"
         mySweepTable.Clear()
         createTable(StartFrequency, StepFrequency, StepNumber, myTipoScala)
         changeColumnName(myTipoScala)
-#End Region
     End Sub
     Public Sub clearTable()
-#Region "Local variables"
         Dim yStr As yValueStr
         ' Calib is -1 and freq is 0, so findCalib returns a zero offset without touching the
         ' registry; the empty value is uncalibrated.
@@ -146,13 +129,10 @@ Public Class scanData
             mySweepTable.Rows(myRow).Item(4) = yStr.yStr2 'ok
             mySweepTable.Rows(myRow).Item("SampleADC") = 0 'ok
         Next
-#End Region
     End Sub
 
     Public Sub randomTable(ByVal myTipoScala As Integer, ByVal StartFrequency As Integer, ByVal StepFrequency As Integer)
-#Region "Local variables"
         Dim myScanData As Integer
-#End Region
 
         ' The loop is inclusive, so the table needs at least maxCampioniFreq + 1 rows. Int(1023 *
         ' Rnd()) + 1 gives 1 to 1023 because Rnd is below 1.
@@ -172,12 +152,10 @@ Public Class scanData
     '<paramb name="comBuffer"</b>buffer dati da trasferire</param>
     '</summary>
     Public Sub updateTable(ByVal myTipoScala As Integer, ByVal StartFrequency As Integer, ByVal StepFrequency As Integer, ByVal comBuffer() As Byte)
-#Region "Local variables"
         Dim myRow As Integer
         Dim sampleReadADC As Integer
         Dim sampleStr As yValueStr
 
-#End Region
         myRow = 0
         ' Samples start at byte 4 as 16-bit values, low byte first; the last two bytes of the
         ' buffer are never read. Example: bytes 0x34, 0x12 give 4660. The table needs one row per
@@ -239,9 +217,7 @@ Public Class scanData
     ''' changing scale needs no new sweep.
     ''' </summary>
     Public Sub convertScale(ByVal myTipoScala As Integer)
-#Region "Local variables"
         Dim yStr As yValueStr
-#End Region
         changeColumnName(myTipoScala)
         For Each myRow As DataRow In mySweepTable.Rows
             yStr = sampleToUnitStr(myTipoScala, CInt(myRow("SampleADC")), CInt(myRow("Row#")))
@@ -260,7 +236,6 @@ Public Class scanData
     ''' <param name="freq">scan frequency</param>
     '''<remarks></remarks>
     Public Function sampleToUnitStr(ByVal myTipo As Integer, ByVal sample As Integer, Optional ByVal calib As Integer = -1, Optional ByVal freq As Integer = 0) As yValueStr
-#Region "Local variables"
         Static db As Single = 0 'dB
         Static vDB0 As Single = 0 'Volt
         Static dB0 As Single = 0 'dB table check
@@ -272,7 +247,6 @@ Public Class scanData
         Dim myV As Double  'scale volt
         Dim myValue As yValueStr
         Dim retCalib As calibFigure
-#End Region
 
         If (vDB0 = 0) Then
             retCalib.db0 = 0
@@ -356,10 +330,8 @@ Public Class scanData
     ''' row it returns row 0; above the last row it returns the last row.
     ''' </summary>
     Public Function findFrequency(ByVal frequency As Integer) As DataRow
-#Region "Local variables"
         Dim firstRow As DataRow
         Dim currentRow As DataRow
-#End Region
         firstRow = mySweepTable.Rows(0)
         currentRow = firstRow
         Try
@@ -392,18 +364,14 @@ Public Class scanData
     ''' fails.
     ''' </summary>
     Public Function findMax() As Integer
-#Region "Local variables"
         Dim tempView As DataView = New DataView(mySweepTable)
-#End Region
         tempView.Sort = "YValue DESC"
         findMax = CInt(tempView.Table.Select("", tempView.Sort)(0).Item("Row#"))
         tempView.Dispose()
     End Function
 
     Public Function getStartFrequency() As Integer
-#Region "Local variables"
         Dim row As DataRow
-#End Region
         row = mySweepTable.Rows(0)
         Return CInt(row.Item("XValue"))
     End Function
@@ -412,9 +380,7 @@ Public Class scanData
     ''' Returns the Row# of the lowest YValue. The table must hold at least one row.
     ''' </summary>
     Public Function findMin() As Integer
-#Region "Local variables"
         Dim tempView As DataView = New DataView(mySweepTable)
-#End Region
         tempView.Sort = "YValue ASC"
         findMin = CInt(tempView.Table.Select("", tempView.Sort)(0).Item("Row#"))
         tempView.Dispose()
@@ -427,7 +393,6 @@ Public Class scanData
     ''' dip found, an empty array is returned.
     ''' </summary>
     Public Function findDips() As System.Array
-#Region "Local variables"
         Dim newDip As Boolean = True
         Dim dips() As PointF = New PointF(-1) {}
         Dim indexDip As Integer = 0
@@ -435,7 +400,6 @@ Public Class scanData
         Dim stepUp As Integer
         Dim sampleADC As Integer
         Dim previousADC As Integer
-#End Region
         previousADC = CInt(sweepTable.Rows(0)("SampleADC"))
         For rowCount As Integer = 1 To CommonFunctions.maxCampioniFreq - 1
             sampleADC = CInt(sweepTable.Rows(rowCount)("SampleADC"))
@@ -479,11 +443,9 @@ Public Class scanData
     ''' <param name="StepNumber"></param>
     ''' <remarks></remarks>
     Private Sub createTable(ByVal StartFrequency As Integer, ByVal StepFrequency As Integer, ByVal StepNumber As Integer, ByVal TipoScala As Integer)
-#Region "Local variables"
         Dim frequenza As Integer
         Dim yStr As yValueStr
         Dim strCalibration As calibFigure
-#End Region
 
         ' Computed with sample 0 and freq 0, so the placeholder text carries no calibration.
         yStr = sampleToUnitStr(TipoScala, 0)
@@ -547,13 +509,11 @@ Public Class scanData
     ''' <remarks></remarks>
     Private Sub readCalibPoint()
         Dim mString As Object
-#Region "Local variables"
         Dim doCalibration As Boolean
         Dim myFreq() As String
         Dim myDb0() As String
         Dim myIndex As Integer
 
-#End Region
         'verifica lettura da registry
         doCalibration = CType(reg.registryRead("ReturnLoss", "Calibrate", False), Boolean)
         If (doCalibration) Then
@@ -585,14 +545,12 @@ Public Class scanData
     ''' </summary>
     ''' <param name="freq">frequenza campione</param>
     Private Function findCalib(ByVal freq As Single) As calibFigure
-#Region "Local variables"
         Dim myM As Double
         Dim myQ As Double
         Dim m_myFreq1 As Single
         Dim m_myCalib1 As Single
         Dim m_myFreq2 As Single
         Dim m_myCalib2 As Single
-#End Region
         If (freq = 0) Then
             findCalib.db0 = 0
             findCalib.freq = 0
