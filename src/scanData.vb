@@ -92,17 +92,17 @@ Public Class scanData
         End Set
     End Property
 
-    Private test1 As Integer
+    Private myLastRow As Integer
     ''' <summary>
     ''' Row number of the last single-row update. updateTableSingleRow reads it when a new scan
     ''' starts, to see whether the previous one ended early.
     ''' </summary>
     Public Property lastRow() As Integer
         Get
-            Return test1
+            Return myLastRow
         End Get
         Set(ByVal Value As Integer)
-            test1 = Value
+            myLastRow = Value
         End Set
     End Property
 
@@ -186,13 +186,13 @@ Public Class scanData
         rowNumber = CInt(comBuffer(4) + comBuffer(5) * 256)
         If rowNumber = 0 And frmTable.autoClear Then
             'startandover for a new scan: cleanup previous scan
-            If ((test1 > 0) And (test1 <> CommonFunctions.maxCampioniFreq)) Then
-                Log.logMsg(Log.MessageType.Warning, System.Reflection.MethodBase.GetCurrentMethod().Name & " unaspected clear table [" & test1.ToString & "].")
+            If ((myLastRow > 0) And (myLastRow <> CommonFunctions.maxCampioniFreq)) Then
+                Log.logMsg(Log.MessageType.Warning, System.Reflection.MethodBase.GetCurrentMethod().Name & " unaspected clear table [" & myLastRow.ToString & "].")
             End If
             clearTable()
         End If
         ' Kept so the next row-0 frame can tell whether this scan reached maxCampioniFreq.
-        test1 = rowNumber
+        myLastRow = rowNumber
         sampleReadADC = CInt(comBuffer(6) + comBuffer(7) * 256)
         mySweepTable.Rows(rowNumber).Item("SampleADC") = sampleReadADC
         sampleStr = sampleToUnitStr(myTipoScala, sampleReadADC, rowNumber, 0)
