@@ -526,11 +526,11 @@ Public Class scanData
             ReDim calibPoint(myFreq.GetLength(0) - 1)
             For myIndex = 0 To calibPoint.GetLength(0) - 1
                 Try
-                    calibPoint(myIndex).db0 = CType(Single.Parse(myDb0(myIndex)), Single)
+                    calibPoint(myIndex).db0 = Single.Parse(myDb0(myIndex))
                 Catch ex As Exception
 
                 End Try
-                calibPoint(myIndex).freq = CType(Single.Parse(myFreq(myIndex)), Single)
+                calibPoint(myIndex).freq = Single.Parse(myFreq(myIndex))
 
             Next
         Else
