@@ -144,7 +144,7 @@ Public Class scanData
         Next
         ' Only SampleADC was filled, so the display columns are recomputed from it here.
         convertScale(myTipoScala)
-        Log.logMsg(0, "Updated data table RANDOM")
+        Log.logMsg(Log.MessageType.Normal, "Updated data table RANDOM")
     End Sub
 
     ''<summary>
@@ -268,7 +268,7 @@ Public Class scanData
                 End If
                 ' The calibration offset is subtracted from the measured dB. Example: 12.3
                 ' measured with dB0 0.3 gives 12.0.
-                myDb = Math.Round(CommonFunctions.sampleToDb(sample, 0.025F, 2.0F) - dBCalib, 8)
+                myDb = Math.Round(CommonFunctions.sampleToDb(sample, CommonFunctions.AD8307slope, CommonFunctions.AD8307offset) - dBCalib, 8)
                 If (myDb > myFondoScalaDb) Then
                     myValue.yStr2 = Format$(CommonFunctions.dBSign * myDb, "#0.0")
                 Else
@@ -299,7 +299,7 @@ Public Class scanData
                 Else
                     dBCalib = CType(mySweepTable.Rows(calib).Item("dB0"), Single)
                 End If
-                myDb0 = Math.Round(CommonFunctions.sampleToDb(sample, 0.025F, 2.0F) - dBCalib, 8)
+                myDb0 = Math.Round(CommonFunctions.sampleToDb(sample, CommonFunctions.AD8307slope, CommonFunctions.AD8307offset) - dBCalib, 8)
                 ' Unlike scale 1, the limit here is multiplied by dBSign before the comparison.
                 If (myDb0 > (CommonFunctions.dBSign * myFondoScalaDb)) Then
                     myValue.yStr2 = Format$(CommonFunctions.dBSign * myDb0, "#0.0")
@@ -470,7 +470,7 @@ Public Class scanData
                                   yStr.yStr2, 0, myRow, strCalibration.db0)
         Next
         frmTable.lblStepFreq.Text = "Step:" & Format$(StepFrequency, "###,###,##0") & " Hz"
-        Log.logMsg(0, "Created Table & Calibration values.")
+        Log.logMsg(Log.MessageType.Normal, "Created Table & Calibration values.")
     End Sub
     ''' <summary>
     ''' change column name depend on scale used
