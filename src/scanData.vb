@@ -246,11 +246,9 @@ Public Class scanData
         Dim myDbcalib As Double  'scale dB calibration
         Dim myV As Double  'scale volt
         Dim myValue As yValueStr
-        Dim retCalib As calibFigure
 
         If (vDB0 = 0) Then
-            retCalib.db0 = 0
-            dBCalib = retCalib.db0
+            dBCalib = 0
         End If
 
         Select Case myTipo
