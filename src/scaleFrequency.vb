@@ -27,10 +27,10 @@ Public Class scaleFrequency
         Dim sSize As New SizeF()
         sSize = g.MeasureString(myStopFrequencyStr, theFont)
         ' meWidth is set only by Resize, so it is 0 until the first resize.
-        lblStop.Location = New Point(CInt(CType(meWidth - sSize.Width - 70, Single)), 0)
+        lblStop.Location = New Point(CInt(meWidth - sSize.Width - 70), 0)
         lblStop.Text = myStopFrequencyStr
         sSize = g.MeasureString(myCenterFrequencyStr, theFont)
-        lblCenter.Location = New Point(CInt(CType((meWidth - sSize.Width - 35) / 2, Single)), 0)
+        lblCenter.Location = New Point(CInt((meWidth - sSize.Width - 35) / 2), 0)
         lblCenter.Text = myCenterFrequencyStr
         g.Dispose()
         Bm.Dispose()
@@ -66,9 +66,9 @@ Public Class scaleFrequency
         Dim freqMin As Integer
         ' The first and last sweep rows are taken as the minimum and maximum, so the sweep table
         ' must be in ascending frequency order.
-        If CommonFunctions.dataTable(CInt(CommonFunctions.scanNumber)).sweepTable.Rows.Count > 0 Then
-            freqMin = CInt(CommonFunctions.dataTable(CInt(CommonFunctions.scanNumber)).sweepTable.Rows(0)("Freq"))
-            freqMax = CInt(CommonFunctions.dataTable(CInt(CommonFunctions.scanNumber)).sweepTable.Rows(CommonFunctions.dataTable(CInt(CommonFunctions.scanNumber)).sweepTable.Rows.Count - 1)("Freq"))
+        If CommonFunctions.dataTable(CommonFunctions.scanNumber).sweepTable.Rows.Count > 0 Then
+            freqMin = CInt(CommonFunctions.dataTable(CommonFunctions.scanNumber).sweepTable.Rows(0)("Freq"))
+            freqMax = CInt(CommonFunctions.dataTable(CommonFunctions.scanNumber).sweepTable.Rows(CommonFunctions.dataTable(CommonFunctions.scanNumber).sweepTable.Rows.Count - 1)("Freq"))
         Else
             ' With no sweep data, the stored limits apply; the defaults give a centre of
             ' (35,000,000 - 1,000,000) / 2 + 1,000,000 = 18,000,000.
