@@ -72,8 +72,8 @@ Public Class scaleFrequency
         Else
             ' With no sweep data, the stored limits apply; the defaults give a centre of
             ' (35,000,000 - 1,000,000) / 2 + 1,000,000 = 18,000,000.
-            freqMax = CInt(reg.registryRead("DDS", "FreqMax", 35000000))
-            freqMin = CInt(reg.registryRead("DDS", "FreqMin", 1000000))
+            freqMax = CInt(reg.registryRead("DDS", "FreqMax", MAXFREQ_DEFAULT))
+            freqMin = CInt(reg.registryRead("DDS", "FreqMin", MINFREQ_DEFAULT))
         End If
 
 
