@@ -265,15 +265,15 @@ Public Class scaleScreen
     Private Sub inizializeGridType()
         Dim fullGridLineCenterColor As Color
         Dim transparencyLevel As Integer
-        Dim SwrBackColor As Object 'Color
+        Dim fullGrid As Object
 
         Dim redMarker As Pen, greenMarker As Pen, DotedMarker As Pen
         ' Alpha 40 of 255 keeps the band shading light enough to show the grid and traces through
         ' it.
         transparencyLevel = 40
-        ' Despite its name, this holds the FullGrid setting. It chooses denser vertical and
+        ' The FullGrid setting chooses denser vertical and
         ' horizontal grids below.
-        SwrBackColor = registryRead("Scale", "FullGrid", False)
+        fullGrid = registryRead("Scale", "FullGrid", False)
         myPenMarker = New Pen(Color.FromArgb(registryRead("Color", "SwrMarker", Color.Cyan.ToArgb)), 1)
         myPenMarkerLabel = New Pen(Color.FromArgb(registryRead("Color", "SwrMarker", Color.Cyan.ToArgb)), 1)
         redMarker = New Pen(Color.Black)
@@ -314,7 +314,7 @@ Public Class scaleScreen
             .backColor = Color.FromArgb(registryRead("Color", "SwrBackColor", Color.Black.ToArgb))
             .lineVCenterType = New Pen(Color.FromArgb(registryRead("Color", "SwrVCenter", Color.Red.ToArgb)), 1)
 
-            If SwrBackColor Then
+            If fullGrid Then
                 .lineV1nr = 0
                 .lineV2nr = 8
             Else
@@ -362,7 +362,7 @@ Public Class scaleScreen
             .backColor = Color.FromArgb(registryRead("Color", "SwrBackColor", Color.Black.ToArgb))
             .lineVCenterType = New Pen(Color.FromArgb(registryRead("Color", "SwrVCenter", Color.Red.ToArgb)), 1)
 
-            If SwrBackColor Then
+            If fullGrid Then
                 .lineV1nr = 40
                 .lineV2nr = 8
             Else
@@ -372,7 +372,7 @@ Public Class scaleScreen
             .lineV1type = New Pen(Color.FromArgb(registryRead("Color", "SwrV1", Color.Green.ToArgb)), 1)
             .lineV2type = New Pen(Color.FromArgb(registryRead("Color", "SwrV2", Color.LightGreen.ToArgb)), 1)
 
-            If SwrBackColor Then
+            If fullGrid Then
                 .lineH1nr = 10
             Else
                 .lineH1nr = 2
