@@ -394,7 +394,7 @@ Public Class scaleScreen
     Private Sub inizializeBandArray()
         Dim bandRegion As Short
         Dim bandMax As Integer
-        Dim bandArraySize As Integer
+        Dim bandNr As Integer
         ' Regions 2 and 3 pick their own table; any other stored value falls back to region 1.
         bandRegion = registryRead("Scale", "Region", 1)
         ' All three regions are copied with region 1's upper bound, so the region 2 and 3 tables
@@ -404,24 +404,24 @@ Public Class scaleScreen
 
         Select Case bandRegion
             Case 3 'region 3
-                For bandArraySize = 0 To bandRegion1.GetUpperBound(0)
+                For bandNr = 0 To bandRegion1.GetUpperBound(0)
                     ' Band edges are multiplied by 1000 and compared directly with the sweep
                     ' table's Freq column in drawBands. Column 2 is the label text.
-                    bandArrayTemp(bandArraySize, 0) = bandRegion3(bandArraySize, 0) * 1000
-                    bandArrayTemp(bandArraySize, 1) = bandRegion3(bandArraySize, 1) * 1000
-                    bandArrayTemp(bandArraySize, 2) = bandRegion3(bandArraySize, 2)
+                    bandArrayTemp(bandNr, 0) = bandRegion3(bandNr, 0) * 1000
+                    bandArrayTemp(bandNr, 1) = bandRegion3(bandNr, 1) * 1000
+                    bandArrayTemp(bandNr, 2) = bandRegion3(bandNr, 2)
                 Next
             Case 2 'region 2
-                For bandArraySize = 0 To bandRegion1.GetUpperBound(0)
-                    bandArrayTemp(bandArraySize, 0) = bandRegion2(bandArraySize, 0) * 1000
-                    bandArrayTemp(bandArraySize, 1) = bandRegion2(bandArraySize, 1) * 1000
-                    bandArrayTemp(bandArraySize, 2) = bandRegion2(bandArraySize, 2)
+                For bandNr = 0 To bandRegion1.GetUpperBound(0)
+                    bandArrayTemp(bandNr, 0) = bandRegion2(bandNr, 0) * 1000
+                    bandArrayTemp(bandNr, 1) = bandRegion2(bandNr, 1) * 1000
+                    bandArrayTemp(bandNr, 2) = bandRegion2(bandNr, 2)
                 Next
             Case Else 'region 1
-                For bandArraySize = 0 To bandRegion1.GetUpperBound(0)
-                    bandArrayTemp(bandArraySize, 0) = bandRegion1(bandArraySize, 0) * 1000
-                    bandArrayTemp(bandArraySize, 1) = bandRegion1(bandArraySize, 1) * 1000
-                    bandArrayTemp(bandArraySize, 2) = bandRegion1(bandArraySize, 2)
+                For bandNr = 0 To bandRegion1.GetUpperBound(0)
+                    bandArrayTemp(bandNr, 0) = bandRegion1(bandNr, 0) * 1000
+                    bandArrayTemp(bandNr, 1) = bandRegion1(bandNr, 1) * 1000
+                    bandArrayTemp(bandNr, 2) = bandRegion1(bandNr, 2)
                 Next
         End Select
 
