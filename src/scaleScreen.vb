@@ -206,7 +206,7 @@ Public Class scaleScreen
                         End If
 
                     Catch myException As Exception
-                        Log.logMsg(3, "scaleScreen.placeHolder: empty table [" + myException.Message + "].")
+                        Log.logMsg(Log.MessageType.Warning, "scaleScreen.placeHolder: empty table [" + myException.Message + "].")
                     End Try
             End Select
 
@@ -689,7 +689,7 @@ Public Class scaleScreen
                 Next i
             Next x
         Catch myException As Exception
-            Log.logMsg(3, "scaleScreen.drawFigure error #2 [" + myException.Message + "].")
+            Log.logMsg(Log.MessageType.Warning, "scaleScreen.drawFigure error #2 [" + myException.Message + "].")
 
         End Try
     End Sub
@@ -796,7 +796,7 @@ Public Class scaleScreen
         Try
             rowTemp = dataTable(scanNumber).sweepTable.Rows(CInt(myMousePosition.X / stepX))
         Catch myException As Exception
-            Log.logMsg(3, "scaleScreen.drawMouse: empty table [" + myException.Message + "].")
+            Log.logMsg(Log.MessageType.Warning, "scaleScreen.drawMouse: empty table [" + myException.Message + "].")
             Exit Sub
         End Try
 
@@ -999,7 +999,7 @@ Public Class scaleScreen
             ' maxCampioniFreq + 1 rows. Otherwise bands are skipped for this drawing.
             hiFreq = dataTable(scanNumber).sweepTable.Rows(maxCampioniFreq).Item("Freq")
         Catch myException As Exception
-            Log.logMsg(3, "scaleScreen.drawBands: empty table [" + myException.Message + "].")
+            Log.logMsg(Log.MessageType.Warning, "scaleScreen.drawBands: empty table [" + myException.Message + "].")
             Exit Sub
         End Try
 

@@ -180,7 +180,7 @@ Public Class scaleUnitY
                 ' free slot.
                 If y = lbl.GetUpperBound(0) Then Exit For
             Catch ex As Exception
-                Log.logMsg(3, "scaleUnitY.valoriLog lbl index = " + y.ToString + " [" + ex.Message + "].")
+                Log.logMsg(Log.MessageType.Warning, "scaleUnitY.valoriLog lbl index = " + y.ToString + " [" + ex.Message + "].")
                 ' On a failed placement the bottom label takes the last slot instead.
                 y = lbl.GetUpperBound(0)
                 Exit For
