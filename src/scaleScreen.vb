@@ -301,7 +301,7 @@ Public Class scaleScreen
             .lineH2type = New Pen(Color.FromArgb(registryRead("Color", "SwrH2Print", Color.LightGreen.ToArgb)), 1)
             .lineH3type = New Pen(Color.FromArgb(registryRead("Color", "SwrH3Print", Color.Coral.ToArgb)), 1)
 
-            .semiTransBrush = New SolidBrush(Color.FromArgb(40, Color.FromArgb(registryRead("Color", "SwrBandPrint", Color.Black.ToArgb))))
+            .semiTransBrush = New SolidBrush(Color.FromArgb(transparencyLevel, Color.FromArgb(registryRead("Color", "SwrBandPrint", Color.Black.ToArgb))))
             .penCursor = New Pen(Color.Black, 1)
         End With
 
