@@ -194,9 +194,9 @@ Public Class scaleUnitY
     End Sub
 
     Private Sub valoriSWR()
-        Dim maximumSWR As Single
+        Dim dbSWR As Single
         Dim stepSWR As Single
-        Dim throughVoltage As Single
+        Dim ySWR As Single
         Dim id As Integer = 0
 
 
@@ -212,12 +212,12 @@ Public Class scaleUnitY
 
         stepSWR = meHeight / maxCampioniVolt
         For id = 0 To dBSwrValue1.GetUpperBound(0)
-            maximumSWR = SwrToDb(dBSwrValue1(id))
-            throughVoltage = unitToY(1, maximumSWR) * stepSWR - lbl(id).Height / 2
+            dbSWR = SwrToDb(dBSwrValue1(id))
+            ySWR = unitToY(1, dbSWR) * stepSWR - lbl(id).Height / 2
             lbl(id + 1).AutoSize = True
             lbl(id + 1).Visible = True
             lbl(id + 1).TextAlign = ContentAlignment.MiddleLeft
-            lbl(id + 1).Location = New Drawing.Point(0, throughVoltage)
+            lbl(id + 1).Location = New Drawing.Point(0, ySWR)
             lbl(id + 1).Text = Format(dBSwrValue1(id), "#0.00")
 
 
