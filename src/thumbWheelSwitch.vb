@@ -6,9 +6,6 @@ Public Class thumbWheelSwitch
 
 #Region "Members"
     Private Const DIGIT As Short = 8
-#End Region
-
-#Region "Members"
     ''' <summary>
     ''' The upper bound of 9 gives ten slots. The layout loop fills indexes 0 to 8 only.
     ''' </summary>
