@@ -9,7 +9,7 @@ Public Class thumbWheelSwitch
     ''' <summary>
     ''' The upper bound of 9 gives ten slots. The layout loop fills indexes 0 to 8 only.
     ''' </summary>
-    Private myVScrollBar As VScrollBar() = New VScrollBar(DIGIT + 2 - 1) {}
+    Private myVScrollBar As VScrollBar() = New VScrollBar(DIGIT + 1) {}
     Private myTxt As TextBox
     Private myValue As Integer
     Private myValueMax As Integer
