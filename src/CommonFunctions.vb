@@ -76,7 +76,7 @@ Module CommonFunctions
     Declare Function ReleaseCapture Lib "user32" () As Integer
 
     Public CommandLineArgs As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
-    Public flagAliveMsg As Boolean = CBool("False")
+    Public flagAliveMsg As Boolean = False
 
     '-------------------------
     ' EXE - DELAY BEWTWEEN RETRY
