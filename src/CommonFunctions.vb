@@ -704,10 +704,10 @@ Module CommonFunctions
     '----------------------------------------------------------
     Public Function BufferToMsg(ByVal buffer As Byte()) As String
 
-        Dim cchecksum(0) As Byte
+        Dim msgBytes(0) As Byte
         Dim ibst As Int16
 
-        cchecksum(0) = 0
+        msgBytes(0) = 0
         ibst = 1
 
         'se il buffer non contiene messaggi (vedi f3 per cancella)
@@ -722,15 +722,15 @@ Module CommonFunctions
         End If
 
         'modifica dimensione array
-        System.Array.Resize(cchecksum, ibst - 1)
+        System.Array.Resize(msgBytes, ibst - 1)
 
         'memcopia da puntatore a puntatore
-        System.Buffer.BlockCopy(buffer, 1, cchecksum, 0, ibst - 1)
+        System.Buffer.BlockCopy(buffer, 1, msgBytes, 0, ibst - 1)
 
         'ritorna una stringa UTF8
         Dim encoding As New System.Text.UTF8Encoding()
 
-        Return encoding.GetString(cchecksum)
+        Return encoding.GetString(msgBytes)
 
     End Function
 
