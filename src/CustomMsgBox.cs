@@ -32,15 +32,15 @@ namespace SwrAnalyzer
 			{
 				// The same handler is detached from the old button before attaching to the new
 				// one, so a replaced button never keeps closing this form.
-				EventHandler value2 = btn_Click;
+				EventHandler handler = btn_Click;
 				if (_btn != null)
 				{
-					this._btn.Click -= value2;
+					this._btn.Click -= handler;
 				}
 				_btn = value;
 				if (_btn != null)
 				{
-					this._btn.Click += value2;
+					this._btn.Click += handler;
 				}
 			}
 		}
@@ -68,15 +68,13 @@ namespace SwrAnalyzer
 			ControlBox = false;
 			StartPosition = FormStartPosition.CenterScreen;
 			Width = 450;
-			CustomMsgBox customMsgBox = this;
 			// Height follows the screen working area, and the text box and button positions below
 			// are derived from it.
-			customMsgBox.Height = SwrAnalyzer.My.MyProject.Computer.Screen.WorkingArea.Height;
+			Height = SwrAnalyzer.My.MyProject.Computer.Screen.WorkingArea.Height;
 			Point point = default(Point);
 			point.X = 5;
 			point.Y = 5;
-			Point location = point;
-			rtb.Location = location;
+			rtb.Location = point;
 			rtb.Width = checked(Width - 20);
 			rtb.Height = checked(Height - 120);
 			rtb.ScrollBars = RichTextBoxScrollBars.Both;
@@ -89,8 +87,7 @@ namespace SwrAnalyzer
 				// = 200.
 				point.X = Width / 2 - btn.Width / 2;
 				point.Y = Height - 100;
-				location = point;
-				btn.Location = location;
+				btn.Location = point;
 				btn.Text = "OK";
 				Controls.Add(btn);
 				ResumeLayout(false);
