@@ -206,7 +206,7 @@ Public Class scaleScreen
                         End If
 
                     Catch myException As Exception
-                        Log.logMsg(3, "scaleScreen.placeHolder: empty table [" + myException.Message + "].")
+                        Log.logMsg(Log.MessageType.Warning, "scaleScreen.placeHolder: empty table [" + myException.Message + "].")
                     End Try
             End Select
 
@@ -265,15 +265,15 @@ Public Class scaleScreen
     Private Sub inizializeGridType()
         Dim fullGridLineCenterColor As Color
         Dim transparencyLevel As Integer
-        Dim SwrBackColor As Object 'Color
+        Dim fullGrid As Object
 
         Dim redMarker As Pen, greenMarker As Pen, DotedMarker As Pen
         ' Alpha 40 of 255 keeps the band shading light enough to show the grid and traces through
         ' it.
         transparencyLevel = 40
-        ' Despite its name, this holds the FullGrid setting. It chooses denser vertical and
+        ' The FullGrid setting chooses denser vertical and
         ' horizontal grids below.
-        SwrBackColor = registryRead("Scale", "FullGrid", False)
+        fullGrid = registryRead("Scale", "FullGrid", False)
         myPenMarker = New Pen(Color.FromArgb(registryRead("Color", "SwrMarker", Color.Cyan.ToArgb)), 1)
         myPenMarkerLabel = New Pen(Color.FromArgb(registryRead("Color", "SwrMarker", Color.Cyan.ToArgb)), 1)
         redMarker = New Pen(Color.Black)
@@ -301,7 +301,7 @@ Public Class scaleScreen
             .lineH2type = New Pen(Color.FromArgb(registryRead("Color", "SwrH2Print", Color.LightGreen.ToArgb)), 1)
             .lineH3type = New Pen(Color.FromArgb(registryRead("Color", "SwrH3Print", Color.Coral.ToArgb)), 1)
 
-            .semiTransBrush = New SolidBrush(Color.FromArgb(40, Color.FromArgb(registryRead("Color", "SwrBandPrint", Color.Black.ToArgb))))
+            .semiTransBrush = New SolidBrush(Color.FromArgb(transparencyLevel, Color.FromArgb(registryRead("Color", "SwrBandPrint", Color.Black.ToArgb))))
             .penCursor = New Pen(Color.Black, 1)
         End With
 
@@ -314,7 +314,7 @@ Public Class scaleScreen
             .backColor = Color.FromArgb(registryRead("Color", "SwrBackColor", Color.Black.ToArgb))
             .lineVCenterType = New Pen(Color.FromArgb(registryRead("Color", "SwrVCenter", Color.Red.ToArgb)), 1)
 
-            If SwrBackColor Then
+            If fullGrid Then
                 .lineV1nr = 0
                 .lineV2nr = 8
             Else
@@ -362,7 +362,7 @@ Public Class scaleScreen
             .backColor = Color.FromArgb(registryRead("Color", "SwrBackColor", Color.Black.ToArgb))
             .lineVCenterType = New Pen(Color.FromArgb(registryRead("Color", "SwrVCenter", Color.Red.ToArgb)), 1)
 
-            If SwrBackColor Then
+            If fullGrid Then
                 .lineV1nr = 40
                 .lineV2nr = 8
             Else
@@ -372,7 +372,7 @@ Public Class scaleScreen
             .lineV1type = New Pen(Color.FromArgb(registryRead("Color", "SwrV1", Color.Green.ToArgb)), 1)
             .lineV2type = New Pen(Color.FromArgb(registryRead("Color", "SwrV2", Color.LightGreen.ToArgb)), 1)
 
-            If SwrBackColor Then
+            If fullGrid Then
                 .lineH1nr = 10
             Else
                 .lineH1nr = 2
@@ -394,7 +394,7 @@ Public Class scaleScreen
     Private Sub inizializeBandArray()
         Dim bandRegion As Short
         Dim bandMax As Integer
-        Dim bandArraySize As Integer
+        Dim bandNr As Integer
         ' Regions 2 and 3 pick their own table; any other stored value falls back to region 1.
         bandRegion = registryRead("Scale", "Region", 1)
         ' All three regions are copied with region 1's upper bound, so the region 2 and 3 tables
@@ -404,24 +404,24 @@ Public Class scaleScreen
 
         Select Case bandRegion
             Case 3 'region 3
-                For bandArraySize = 0 To bandRegion1.GetUpperBound(0)
+                For bandNr = 0 To bandRegion1.GetUpperBound(0)
                     ' Band edges are multiplied by 1000 and compared directly with the sweep
                     ' table's Freq column in drawBands. Column 2 is the label text.
-                    bandArrayTemp(bandArraySize, 0) = bandRegion3(bandArraySize, 0) * 1000
-                    bandArrayTemp(bandArraySize, 1) = bandRegion3(bandArraySize, 1) * 1000
-                    bandArrayTemp(bandArraySize, 2) = bandRegion3(bandArraySize, 2)
+                    bandArrayTemp(bandNr, 0) = bandRegion3(bandNr, 0) * 1000
+                    bandArrayTemp(bandNr, 1) = bandRegion3(bandNr, 1) * 1000
+                    bandArrayTemp(bandNr, 2) = bandRegion3(bandNr, 2)
                 Next
             Case 2 'region 2
-                For bandArraySize = 0 To bandRegion1.GetUpperBound(0)
-                    bandArrayTemp(bandArraySize, 0) = bandRegion2(bandArraySize, 0) * 1000
-                    bandArrayTemp(bandArraySize, 1) = bandRegion2(bandArraySize, 1) * 1000
-                    bandArrayTemp(bandArraySize, 2) = bandRegion2(bandArraySize, 2)
+                For bandNr = 0 To bandRegion1.GetUpperBound(0)
+                    bandArrayTemp(bandNr, 0) = bandRegion2(bandNr, 0) * 1000
+                    bandArrayTemp(bandNr, 1) = bandRegion2(bandNr, 1) * 1000
+                    bandArrayTemp(bandNr, 2) = bandRegion2(bandNr, 2)
                 Next
             Case Else 'region 1
-                For bandArraySize = 0 To bandRegion1.GetUpperBound(0)
-                    bandArrayTemp(bandArraySize, 0) = bandRegion1(bandArraySize, 0) * 1000
-                    bandArrayTemp(bandArraySize, 1) = bandRegion1(bandArraySize, 1) * 1000
-                    bandArrayTemp(bandArraySize, 2) = bandRegion1(bandArraySize, 2)
+                For bandNr = 0 To bandRegion1.GetUpperBound(0)
+                    bandArrayTemp(bandNr, 0) = bandRegion1(bandNr, 0) * 1000
+                    bandArrayTemp(bandNr, 1) = bandRegion1(bandNr, 1) * 1000
+                    bandArrayTemp(bandNr, 2) = bandRegion1(bandNr, 2)
                 Next
         End Select
 
@@ -689,7 +689,7 @@ Public Class scaleScreen
                 Next i
             Next x
         Catch myException As Exception
-            Log.logMsg(3, "scaleScreen.drawFigure error #2 [" + myException.Message + "].")
+            Log.logMsg(Log.MessageType.Warning, "scaleScreen.drawFigure error #2 [" + myException.Message + "].")
 
         End Try
     End Sub
@@ -796,7 +796,7 @@ Public Class scaleScreen
         Try
             rowTemp = dataTable(scanNumber).sweepTable.Rows(CInt(myMousePosition.X / stepX))
         Catch myException As Exception
-            Log.logMsg(3, "scaleScreen.drawMouse: empty table [" + myException.Message + "].")
+            Log.logMsg(Log.MessageType.Warning, "scaleScreen.drawMouse: empty table [" + myException.Message + "].")
             Exit Sub
         End Try
 
@@ -999,7 +999,7 @@ Public Class scaleScreen
             ' maxCampioniFreq + 1 rows. Otherwise bands are skipped for this drawing.
             hiFreq = dataTable(scanNumber).sweepTable.Rows(maxCampioniFreq).Item("Freq")
         Catch myException As Exception
-            Log.logMsg(3, "scaleScreen.drawBands: empty table [" + myException.Message + "].")
+            Log.logMsg(Log.MessageType.Warning, "scaleScreen.drawBands: empty table [" + myException.Message + "].")
             Exit Sub
         End Try
 

@@ -2,7 +2,6 @@ Imports System.Data
 Imports System.Drawing
 Imports System.Linq
 Imports System.Windows.Forms
-Imports SwrAnalyzer.SerialPortProgram
 Imports System.Reflection
 
 Namespace SwrAnalyzer
@@ -19,21 +18,17 @@ Public Class scanData
     ''' </summary>
     ''' <remarks></remarks>
     Private Structure calibFigure
-#Region "Local variables"
         Public freq As Single
         Public db0 As Single
-#End Region
     End Structure
     ''' <summary>
     ''' The numeric value feeds sorting in findMax and findMin. The two strings are the texts shown
     ''' in columns 3 and 4.
     ''' </summary>
     Public Structure yValueStr
-#Region "Local variables"
         Public yValue As Single 'Y value to store for statistics
         Public yStr1 As String 'Y value to be shown on table
         Public yStr2 As String 'Y value to be shown on table for second format
-#End Region
     End Structure
     ''' <summary>
     ''' Constructor for scanDAta
@@ -43,10 +38,8 @@ Public Class scanData
     ''' <param name="StepNumber"></param>
     ''' <remarks></remarks>
     Public Sub New(ByVal StartFrequency As Integer, ByVal StepFrequency As Integer, ByVal StepNumber As Integer, Optional ByVal TipoScala As Integer = 3)
-#Region "Local variables"
         ' Builds the columns on first use, then adds StepNumber + 1 rows.
         createTable(StartFrequency, StepFrequency, StepNumber, TipoScala)
-#End Region
     End Sub
     ''' <summary>
     '''  Data Table result of the sweep
@@ -56,9 +49,7 @@ Public Class scanData
     ''' <remarks></remarks>
     Public ReadOnly Property sweepTable() As DataTable
         Get
-#Region "Local variables"
             Return mySweepTable
-#End Region
         End Get
     End Property
     Private mySweepTable As New DataTable
@@ -88,36 +79,30 @@ Public Class scanData
     ''' </summary>
     Public Property fondoScalaDb() As Integer
         Get
-#Region "Local variables"
             Return myFondoScalaDb
-#End Region
         End Get
         Set(ByVal Value As Integer)
-#Region "Local variables"
             myFondoScalaDb = Value
-#End Region
         End Set
     End Property
     Private myOffsetDb As Integer
     Public WriteOnly Property offsetDB() As Integer
         Set(ByVal Value As Integer)
-#Region "Local variables"
             myOffsetDb = Value
-#End Region
         End Set
     End Property
 
-    Private test1 As Integer
+    Private myLastRow As Integer
     ''' <summary>
     ''' Row number of the last single-row update. updateTableSingleRow reads it when a new scan
     ''' starts, to see whether the previous one ended early.
     ''' </summary>
     Public Property lastRow() As Integer
         Get
-            Return test1
+            Return myLastRow
         End Get
         Set(ByVal Value As Integer)
-            test1 = Value
+            myLastRow = Value
         End Set
     End Property
 
@@ -129,14 +114,11 @@ Public Class scanData
     ''' changeColumnName then restores the names for the scale.
     ''' </summary>
     Public Sub regenerateTable(ByVal StartFrequency As Integer, ByVal StepFrequency As Integer, ByVal StepNumber As Integer, ByVal myTipoScala As Integer)
-#Region "Local variables"
         mySweepTable.Clear()
         createTable(StartFrequency, StepFrequency, StepNumber, myTipoScala)
         changeColumnName(myTipoScala)
-#End Region
     End Sub
     Public Sub clearTable()
-#Region "Local variables"
         Dim yStr As yValueStr
         ' Calib is -1 and freq is 0, so findCalib returns a zero offset without touching the
         ' registry; the empty value is uncalibrated.
@@ -147,13 +129,10 @@ Public Class scanData
             mySweepTable.Rows(myRow).Item(4) = yStr.yStr2 'ok
             mySweepTable.Rows(myRow).Item("SampleADC") = 0 'ok
         Next
-#End Region
     End Sub
 
     Public Sub randomTable(ByVal myTipoScala As Integer, ByVal StartFrequency As Integer, ByVal StepFrequency As Integer)
-#Region "Local variables"
         Dim myScanData As Integer
-#End Region
 
         ' The loop is inclusive, so the table needs at least maxCampioniFreq + 1 rows. Int(1023 *
         ' Rnd()) + 1 gives 1 to 1023 because Rnd is below 1.
@@ -165,7 +144,7 @@ Public Class scanData
         Next
         ' Only SampleADC was filled, so the display columns are recomputed from it here.
         convertScale(myTipoScala)
-        Log.logMsg(0, "Updated data table RANDOM")
+        Log.logMsg(Log.MessageType.Normal, "Updated data table RANDOM")
     End Sub
 
     ''<summary>
@@ -173,12 +152,10 @@ Public Class scanData
     '<paramb name="comBuffer"</b>buffer dati da trasferire</param>
     '</summary>
     Public Sub updateTable(ByVal myTipoScala As Integer, ByVal StartFrequency As Integer, ByVal StepFrequency As Integer, ByVal comBuffer() As Byte)
-#Region "Local variables"
         Dim myRow As Integer
         Dim sampleReadADC As Integer
         Dim sampleStr As yValueStr
 
-#End Region
         myRow = 0
         ' Samples start at byte 4 as 16-bit values, low byte first; the last two bytes of the
         ' buffer are never read. Example: bytes 0x34, 0x12 give 4660. The table needs one row per
@@ -209,13 +186,13 @@ Public Class scanData
         rowNumber = CInt(comBuffer(4) + comBuffer(5) * 256)
         If rowNumber = 0 And frmTable.autoClear Then
             'startandover for a new scan: cleanup previous scan
-            If ((test1 > 0) And (test1 <> CommonFunctions.maxCampioniFreq)) Then
-                Log.logMsg(Log.MessageType.Warning, System.Reflection.MethodBase.GetCurrentMethod().Name & " unaspected clear table [" & test1.ToString & "].")
+            If ((myLastRow > 0) And (myLastRow <> CommonFunctions.maxCampioniFreq)) Then
+                Log.logMsg(Log.MessageType.Warning, System.Reflection.MethodBase.GetCurrentMethod().Name & " unaspected clear table [" & myLastRow.ToString & "].")
             End If
             clearTable()
         End If
         ' Kept so the next row-0 frame can tell whether this scan reached maxCampioniFreq.
-        test1 = rowNumber
+        myLastRow = rowNumber
         sampleReadADC = CInt(comBuffer(6) + comBuffer(7) * 256)
         mySweepTable.Rows(rowNumber).Item("SampleADC") = sampleReadADC
         sampleStr = sampleToUnitStr(myTipoScala, sampleReadADC, rowNumber, 0)
@@ -240,9 +217,7 @@ Public Class scanData
     ''' changing scale needs no new sweep.
     ''' </summary>
     Public Sub convertScale(ByVal myTipoScala As Integer)
-#Region "Local variables"
         Dim yStr As yValueStr
-#End Region
         changeColumnName(myTipoScala)
         For Each myRow As DataRow In mySweepTable.Rows
             yStr = sampleToUnitStr(myTipoScala, CInt(myRow("SampleADC")), CInt(myRow("Row#")))
@@ -261,7 +236,6 @@ Public Class scanData
     ''' <param name="freq">scan frequency</param>
     '''<remarks></remarks>
     Public Function sampleToUnitStr(ByVal myTipo As Integer, ByVal sample As Integer, Optional ByVal calib As Integer = -1, Optional ByVal freq As Integer = 0) As yValueStr
-#Region "Local variables"
         Static db As Single = 0 'dB
         Static vDB0 As Single = 0 'Volt
         Static dB0 As Single = 0 'dB table check
@@ -272,12 +246,9 @@ Public Class scanData
         Dim myDbcalib As Double  'scale dB calibration
         Dim myV As Double  'scale volt
         Dim myValue As yValueStr
-        Dim retCalib As calibFigure
-#End Region
 
         If (vDB0 = 0) Then
-            retCalib.db0 = 0
-            dBCalib = retCalib.db0
+            dBCalib = 0
         End If
 
         Select Case myTipo
@@ -295,7 +266,7 @@ Public Class scanData
                 End If
                 ' The calibration offset is subtracted from the measured dB. Example: 12.3
                 ' measured with dB0 0.3 gives 12.0.
-                myDb = Math.Round(CommonFunctions.sampleToDb(sample, 0.025F, 2.0F) - dBCalib, 8)
+                myDb = Math.Round(CommonFunctions.sampleToDb(sample, CommonFunctions.AD8307slope, CommonFunctions.AD8307offset) - dBCalib, 8)
                 If (myDb > myFondoScalaDb) Then
                     myValue.yStr2 = Format$(CommonFunctions.dBSign * myDb, "#0.0")
                 Else
@@ -326,7 +297,7 @@ Public Class scanData
                 Else
                     dBCalib = CType(mySweepTable.Rows(calib).Item("dB0"), Single)
                 End If
-                myDb0 = Math.Round(CommonFunctions.sampleToDb(sample, 0.025F, 2.0F) - dBCalib, 8)
+                myDb0 = Math.Round(CommonFunctions.sampleToDb(sample, CommonFunctions.AD8307slope, CommonFunctions.AD8307offset) - dBCalib, 8)
                 ' Unlike scale 1, the limit here is multiplied by dBSign before the comparison.
                 If (myDb0 > (CommonFunctions.dBSign * myFondoScalaDb)) Then
                     myValue.yStr2 = Format$(CommonFunctions.dBSign * myDb0, "#0.0")
@@ -357,10 +328,8 @@ Public Class scanData
     ''' row it returns row 0; above the last row it returns the last row.
     ''' </summary>
     Public Function findFrequency(ByVal frequency As Integer) As DataRow
-#Region "Local variables"
         Dim firstRow As DataRow
         Dim currentRow As DataRow
-#End Region
         firstRow = mySweepTable.Rows(0)
         currentRow = firstRow
         Try
@@ -393,18 +362,14 @@ Public Class scanData
     ''' fails.
     ''' </summary>
     Public Function findMax() As Integer
-#Region "Local variables"
         Dim tempView As DataView = New DataView(mySweepTable)
-#End Region
         tempView.Sort = "YValue DESC"
         findMax = CInt(tempView.Table.Select("", tempView.Sort)(0).Item("Row#"))
         tempView.Dispose()
     End Function
 
     Public Function getStartFrequency() As Integer
-#Region "Local variables"
         Dim row As DataRow
-#End Region
         row = mySweepTable.Rows(0)
         Return CInt(row.Item("XValue"))
     End Function
@@ -413,9 +378,7 @@ Public Class scanData
     ''' Returns the Row# of the lowest YValue. The table must hold at least one row.
     ''' </summary>
     Public Function findMin() As Integer
-#Region "Local variables"
         Dim tempView As DataView = New DataView(mySweepTable)
-#End Region
         tempView.Sort = "YValue ASC"
         findMin = CInt(tempView.Table.Select("", tempView.Sort)(0).Item("Row#"))
         tempView.Dispose()
@@ -428,7 +391,6 @@ Public Class scanData
     ''' dip found, an empty array is returned.
     ''' </summary>
     Public Function findDips() As System.Array
-#Region "Local variables"
         Dim newDip As Boolean = True
         Dim dips() As PointF = New PointF(-1) {}
         Dim indexDip As Integer = 0
@@ -436,7 +398,6 @@ Public Class scanData
         Dim stepUp As Integer
         Dim sampleADC As Integer
         Dim previousADC As Integer
-#End Region
         previousADC = CInt(sweepTable.Rows(0)("SampleADC"))
         For rowCount As Integer = 1 To CommonFunctions.maxCampioniFreq - 1
             sampleADC = CInt(sweepTable.Rows(rowCount)("SampleADC"))
@@ -480,11 +441,9 @@ Public Class scanData
     ''' <param name="StepNumber"></param>
     ''' <remarks></remarks>
     Private Sub createTable(ByVal StartFrequency As Integer, ByVal StepFrequency As Integer, ByVal StepNumber As Integer, ByVal TipoScala As Integer)
-#Region "Local variables"
         Dim frequenza As Integer
         Dim yStr As yValueStr
         Dim strCalibration As calibFigure
-#End Region
 
         ' Computed with sample 0 and freq 0, so the placeholder text carries no calibration.
         yStr = sampleToUnitStr(TipoScala, 0)
@@ -509,7 +468,7 @@ Public Class scanData
                                   yStr.yStr2, 0, myRow, strCalibration.db0)
         Next
         frmTable.lblStepFreq.Text = "Step:" & Format$(StepFrequency, "###,###,##0") & " Hz"
-        Log.logMsg(0, "Created Table & Calibration values.")
+        Log.logMsg(Log.MessageType.Normal, "Created Table & Calibration values.")
     End Sub
     ''' <summary>
     ''' change column name depend on scale used
@@ -548,13 +507,11 @@ Public Class scanData
     ''' <remarks></remarks>
     Private Sub readCalibPoint()
         Dim mString As Object
-#Region "Local variables"
         Dim doCalibration As Boolean
         Dim myFreq() As String
         Dim myDb0() As String
         Dim myIndex As Integer
 
-#End Region
         'verifica lettura da registry
         doCalibration = CType(reg.registryRead("ReturnLoss", "Calibrate", False), Boolean)
         If (doCalibration) Then
@@ -567,11 +524,11 @@ Public Class scanData
             ReDim calibPoint(myFreq.GetLength(0) - 1)
             For myIndex = 0 To calibPoint.GetLength(0) - 1
                 Try
-                    calibPoint(myIndex).db0 = CType(Single.Parse(myDb0(myIndex)), Single)
+                    calibPoint(myIndex).db0 = Single.Parse(myDb0(myIndex))
                 Catch ex As Exception
 
                 End Try
-                calibPoint(myIndex).freq = CType(Single.Parse(myFreq(myIndex)), Single)
+                calibPoint(myIndex).freq = Single.Parse(myFreq(myIndex))
 
             Next
         Else
@@ -586,14 +543,12 @@ Public Class scanData
     ''' </summary>
     ''' <param name="freq">frequenza campione</param>
     Private Function findCalib(ByVal freq As Single) As calibFigure
-#Region "Local variables"
         Dim myM As Double
         Dim myQ As Double
         Dim m_myFreq1 As Single
         Dim m_myCalib1 As Single
         Dim m_myFreq2 As Single
         Dim m_myCalib2 As Single
-#End Region
         If (freq = 0) Then
             findCalib.db0 = 0
             findCalib.freq = 0
