@@ -94,25 +94,25 @@ Public Class SerialBT
 
     Public Overrides Function comSendAck(ByVal msg As String) As Boolean
 
-        Log.logMsg(2, "CON: SendACK [" & msg & "].")
+        Log.logMsg(Log.MessageType.Outgoing, "CON: SendACK [" & msg & "].")
         For i As Integer = 1 To 3
             If writeData(msg) Then
                 Dim rxMsg As String = readLine()
                 ' ReadLine strips the CR, so the reply must be exactly ":ACK " including the
                 ' trailing space.
                 If (rxMsg = ":ACK ") Then
-                    Log.logMsg(1, "BT0: SendACK received [" & rxMsg & "].")
+                    Log.logMsg(Log.MessageType.Incoming, "BT0: SendACK received [" & rxMsg & "].")
                     Return TRUE
                 End If
             End If
-            Log.logMsg(3, "BT0: SendACK retry [" & i.ToString & "].")
+            Log.logMsg(Log.MessageType.Warning, "BT0: SendACK retry [" & i.ToString & "].")
             ' Discarding both buffers keeps a late reply from being read as the answer to the next
             ' attempt.
             purgeBuffer(FT_PURGE_RX)
             purgeBuffer(FT_PURGE_TX)
         Next i
 
-        Log.logMsg(3, "BT0: SendACK missed ACK.")
+        Log.logMsg(Log.MessageType.Warning, "BT0: SendACK missed ACK.")
         Return FALSE
 
     End Function
@@ -120,7 +120,7 @@ Public Class SerialBT
     Public Overrides Function comSendAndReceive(ByVal msg As String) As String
         Dim rxMsg As String = ""
         If noLogMsg = FALSE Then
-            Log.logMsg(2, "BT0: Send&Receive [" & msg & "].")
+            Log.logMsg(Log.MessageType.Outgoing, "BT0: Send&Receive [" & msg & "].")
         End If
 
         For i As Integer = 1 To 3
@@ -131,21 +131,21 @@ Public Class SerialBT
                 ' three times the 3000 ms read timeout plus the delays.
                 If rxMsg <> "" Then
                     If noLogMsg = FALSE Then
-                        Log.logMsg(1, "BT0: Send&Receive received [" & rxMsg & "].")
+                        Log.logMsg(Log.MessageType.Incoming, "BT0: Send&Receive received [" & rxMsg & "].")
                     End If
                     Return rxMsg
                 Else
-                    Log.logMsg(3, "BT0: Send&Receive read error [" & rxMsg & "].")
+                    Log.logMsg(Log.MessageType.Warning, "BT0: Send&Receive read error [" & rxMsg & "].")
                 End If
             Else
-                Log.logMsg(3, "BT0: Send&Receive write error [" & msg & "].")
+                Log.logMsg(Log.MessageType.Warning, "BT0: Send&Receive write error [" & msg & "].")
             End If
-            Log.logMsg(3, "BT0: Send&Receive retry [" & i.ToString & "].")
+            Log.logMsg(Log.MessageType.Warning, "BT0: Send&Receive retry [" & i.ToString & "].")
             purgeBuffer(FT_PURGE_RX)
             purgeBuffer(FT_PURGE_TX)
         Next i
 
-        Log.logMsg(1, "BT0: [" & PortName & "] Send&Receive timeout, no msg received.")
+        Log.logMsg(Log.MessageType.Incoming, "BT0: [" & PortName & "] Send&Receive timeout, no msg received.")
         Return ""
 
     End Function
@@ -153,7 +153,7 @@ Public Class SerialBT
     Public Overrides Function comSendCMD(ByVal msg As String) As Boolean
         ' The bare ":" command is sent without logging.
         If (msg <> ":" & vbCr) Then
-            Log.logMsg(2, "BT0: comSendCMD [" & msg & "].")
+            Log.logMsg(Log.MessageType.Outgoing, "BT0: comSendCMD [" & msg & "].")
         End If
         Return writeData(msg)
     End Function
@@ -172,12 +172,12 @@ Public Class SerialBT
                 End If
 
             End If
-            Log.logMsg(3, "BT0: comSendAndReceiveBuffer retry [" & i.ToString & "].")
+            Log.logMsg(Log.MessageType.Warning, "BT0: comSendAndReceiveBuffer retry [" & i.ToString & "].")
             purgeBuffer(FT_PURGE_RX)
             purgeBuffer(FT_PURGE_TX)
 
         Next i
-        Log.logMsg(4, "BT0: error comSendAndReceiveBuffer.")
+        Log.logMsg(Log.MessageType.Error, "BT0: error comSendAndReceiveBuffer.")
         ' After all attempts fail, this is Nothing if a read failed, or a zero-filled array if
         ' every write failed.
         Return rxMsg
@@ -188,12 +188,12 @@ Public Class SerialBT
         Dim rxMsg As String = ""
 
         rxMsg = readLine()
-        Log.logMsg(1, "BT0: Receive [" & rxMsg & "].")
+        Log.logMsg(Log.MessageType.Incoming, "BT0: Receive [" & rxMsg & "].")
         Return rxMsg
     End Function
 
     Public Overrides Sub comStartContinuosRxData(ByVal stepTime As Integer)
-        Log.logMsg(0, "BT0: start scan cycle, step [" & Format(stepTime, "#0.0") & "]mS.")
+        Log.logMsg(Log.MessageType.Normal, "BT0: start scan cycle, step [" & Format(stepTime, "#0.0") & "]mS.")
         purgeBuffer(FT_PURGE_RX)
         purgeBuffer(FT_PURGE_TX)
         sampleNr = 0
@@ -208,7 +208,7 @@ Public Class SerialBT
     End Sub
 
     Public Overrides Sub comStopContinuosRxData()
-        Log.logMsg(1, "BT0: stop scan cycle 2.")
+        Log.logMsg(Log.MessageType.Incoming, "BT0: stop scan cycle 2.")
         ' Does not stop the timer; the next tick sees scanType 0 and sends the end frame.
         sampleNr = maxCampioniFreq
         scanType = 0
@@ -216,11 +216,11 @@ Public Class SerialBT
     End Sub
 
     Public Overrides Function comTestPort(ByVal portName As String) As Boolean
-        Log.logMsg(0, "BT0: Search for board ID on port [" & portName & "].")
+        Log.logMsg(Log.MessageType.Normal, "BT0: Search for board ID on port [" & portName & "].")
         Try
             ' The port stays open only when the ID reply is accepted; otherwise it is closed.
             If OpenPort(portName) Then
-                Log.logMsg(2, "BT0: Send CMD_ID.")
+                Log.logMsg(Log.MessageType.Outgoing, "BT0: Send CMD_ID.")
                 writeData(":99" & vbCr)
                 Dim rxID As String = readLine()
                 Dim response As Boolean = frmConnectAnalyzer.testSwraID(rxID)
@@ -231,7 +231,7 @@ Public Class SerialBT
             End If
         Catch e As Exception
             Me.comCloseCommunications()
-            Log.logMsg(4, "BT0: exception [" & e.Message & "].")
+            Log.logMsg(Log.MessageType.Error, "BT0: exception [" & e.Message & "].")
             Return FALSE
         End Try
 
@@ -239,21 +239,21 @@ Public Class SerialBT
     End Function
 
     Public Overrides Sub comCloseCommunications()
-        Log.logMsg(0, "BT0: start closing port [" & _portName & "].")
+        Log.logMsg(Log.MessageType.Normal, "BT0: start closing port [" & _portName & "].")
         tmrBP.Stop()
 
         Try
             If comPort.IsOpen Then
                 comPort.Close()
-                Log.logMsg(0, "BT0: port [" & _portName & "] closed.")
+                Log.logMsg(Log.MessageType.Normal, "BT0: port [" & _portName & "] closed.")
             End If
         Catch ex As Exception
-            Log.logMsg(3, "BT0: port [" & _portName & "] closing error: " & ex.Message & ".")
+            Log.logMsg(Log.MessageType.Warning, "BT0: port [" & _portName & "] closing error: " & ex.Message & ".")
         End Try
         Try
             comPort.Dispose()
         Catch ex As Exception
-            Log.logMsg(3, "BT0: port [" & _portName & "] dispose error: " & ex.Message & ".")
+            Log.logMsg(Log.MessageType.Warning, "BT0: port [" & _portName & "] dispose error: " & ex.Message & ".")
         End Try
 
     End Sub
@@ -288,11 +288,11 @@ Public Class SerialBT
             comPort.Open()
             ' With NewLine set to CR, ReadLine ends each reply at CR and drops it.
             comPort.NewLine = vbCr
-            Log.logMsg(0, "BT0: open port [" & _portName & "].")
+            Log.logMsg(Log.MessageType.Normal, "BT0: open port [" & _portName & "].")
             Return TRUE
 
         Catch e As Exception
-            Log.logMsg(4, "BT0: open port error [" & e.Message & "].")
+            Log.logMsg(Log.MessageType.Error, "BT0: open port error [" & e.Message & "].")
             Return FALSE
 
         End Try
@@ -301,7 +301,7 @@ Public Class SerialBT
     Private Function writeData(ByVal msg As String) As Boolean
 
         If comPort.IsOpen = FALSE Then
-            Log.logMsg(3, "BT0: WriteData Port is closed.")
+            Log.logMsg(Log.MessageType.Warning, "BT0: WriteData Port is closed.")
             Return FALSE
         End If
 
@@ -336,7 +336,7 @@ Public Class SerialBT
             Thread.Sleep(cmdDelayTime)
 
         Catch ex As Exception
-            Log.logMsg(3, "BT0: WriteData [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Warning, "BT0: WriteData [" & ex.Message & "].")
             Return FALSE
 
         End Try
@@ -352,7 +352,7 @@ Public Class SerialBT
             End If
 
         Catch ex As Exception
-            Log.logMsg(3, "BT0: readLine openPort error [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Warning, "BT0: readLine openPort error [" & ex.Message & "].")
             Return ""
 
         End Try
@@ -360,7 +360,7 @@ Public Class SerialBT
         Try
             rxMsg = comPort.ReadLine
         Catch ex As Exception
-            Log.logMsg(3, "BT0: readLine error [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Warning, "BT0: readLine error [" & ex.Message & "].")
             rxMsg = ""
         End Try
 
@@ -379,7 +379,7 @@ Public Class SerialBT
             Loop
 
         Catch ex As Exception
-            Log.logMsg(3, "BT0: readBuffer error [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Warning, "BT0: readBuffer error [" & ex.Message & "].")
             Return Nothing
         End Try
 
@@ -419,7 +419,7 @@ Public Class SerialBT
             Case 3
                 OnProcessingEventDataGenerator(Me, bufferRX)
             Case Else
-                Log.logMsg(3, "BT0: wrong record type [" & Bytes_To_String2(bufferRX) & "].")
+                Log.logMsg(Log.MessageType.Warning, "BT0: wrong record type [" & Bytes_To_String2(bufferRX) & "].")
                 Exit Sub
         End Select
 
@@ -483,7 +483,7 @@ Public Class SerialBT
                         myThreadCompleteHex(buffer)
 
                     Catch ex As Exception
-                        Log.logMsg(4, "BT0: scan timer, wrong rxMsg [" & Bytes_To_String2(StrToByteArray(rxMsg)) & "].")
+                        Log.logMsg(Log.MessageType.Error, "BT0: scan timer, wrong rxMsg [" & Bytes_To_String2(StrToByteArray(rxMsg)) & "].")
                     End Try
                     If scanMode = 0 Then
                         sampleNr = sampleNr + 1
@@ -496,12 +496,12 @@ Public Class SerialBT
                     If (scanType = 1) And (sampleNr > maxCampioniFreq) Then
                         sampleNr = 0
                         freq = freqStart
-                        Log.logMsg(1, "BT0: start new scan cycle.")
+                        Log.logMsg(Log.MessageType.Incoming, "BT0: start new scan cycle.")
                     End If
                     tmrBP.Start()
                     Exit Sub
                 Else
-                    Log.logMsg(3, "BT0: scan cycle retry[" & i.ToString & "].")
+                    Log.logMsg(Log.MessageType.Warning, "BT0: scan cycle retry[" & i.ToString & "].")
                 End If
             Next
 
@@ -520,7 +520,7 @@ Public Class SerialBT
             buffer(9) = &HFF
             buffer(10) = 13
             myThreadCompleteHex(buffer)
-            Log.logMsg(1, "BT0: stop scan cycle 1.")
+            Log.logMsg(Log.MessageType.Incoming, "BT0: stop scan cycle 1.")
 
         End If
 

@@ -114,8 +114,8 @@ Public Class SerialCDC
         _btAutoEvent2.Reset()
         _bt.Start()
         myP = myP + 1
-        Log.logMsg(0, "CDC: created RX [" & _bt.Name & "] thread.")
-        Log.logMsg(0, "CDC: RX interrupt mode [" & flagUseEvent.ToString & "].")
+        Log.logMsg(Log.MessageType.Normal, "CDC: created RX [" & _bt.Name & "] thread.")
+        Log.logMsg(Log.MessageType.Normal, "CDC: RX interrupt mode [" & flagUseEvent.ToString & "].")
         tmrBP = New System.Timers.Timer(5000)
         tmrBP.Interval = 5000
         retry = 0
@@ -132,7 +132,7 @@ Public Class SerialCDC
         Dim risp As String
 
         risp = ""
-        Log.logMsg(2, "CDC SendACK [" & msg & "].")
+        Log.logMsg(Log.MessageType.Outgoing, "CDC SendACK [" & msg & "].")
         For retry = 1 To 3
             If WriteData(msg) <> True Then
                 'connessione non aperta
@@ -141,17 +141,17 @@ Public Class SerialCDC
 
                 ' The reply must match exactly, including the trailing space.
                 If risp = ":ACK " Then
-                    Log.logMsg(1, "CDC SendACK received [" & risp & "].")
+                    Log.logMsg(Log.MessageType.Incoming, "CDC SendACK received [" & risp & "].")
                     Return True
                 End If
             End If
-            Log.logMsg(3, "CDC SendACK retry [" & retry.ToString & "].")
+            Log.logMsg(Log.MessageType.Warning, "CDC SendACK retry [" & retry.ToString & "].")
             ' Both buffers are discarded so that a late reply to one try is not read as the answer
             ' to the next.
             purgeBuffer(FT_PURGE_RX)
             purgeBuffer(FT_PURGE_TX)
         Next
-        Log.logMsg(3, "CDC SendACK missed ACK.")
+        Log.logMsg(Log.MessageType.Warning, "CDC SendACK missed ACK.")
 
         Return False
     End Function
@@ -161,24 +161,24 @@ Public Class SerialCDC
         Dim risp As String
 
         risp = ""
-        Log.logMsg(2, "CDC Send&Receive [" & msg & "].")
+        Log.logMsg(Log.MessageType.Outgoing, "CDC Send&Receive [" & msg & "].")
         For retry = 1 To 3
             WriteData(msg)
             risp = readLine()
             If risp <> "" Then
-                Log.logMsg(1, "CDC Send&Receive received [" & risp & "].")
+                Log.logMsg(Log.MessageType.Incoming, "CDC Send&Receive received [" & risp & "].")
                 Return risp
             End If
-            Log.logMsg(3, "CDC Send&Receive retry [" & retry.ToString & "].")
+            Log.logMsg(Log.MessageType.Warning, "CDC Send&Receive retry [" & retry.ToString & "].")
             purgeBuffer(FT_PURGE_RX)
             purgeBuffer(FT_PURGE_TX)
         Next
-        Log.logMsg(1, "CDC [" & PortName & "] Send&Receive timeout, no msg received.")
+        Log.logMsg(Log.MessageType.Incoming, "CDC [" & PortName & "] Send&Receive timeout, no msg received.")
         Return ""
     End Function
 
     Public Overrides Function comSendCMD(ByVal msg As String) As Boolean
-        Log.logMsg(2, "CDC: SendCMD [" & msg & "].")
+        Log.logMsg(Log.MessageType.Outgoing, "CDC: SendCMD [" & msg & "].")
         Return WriteData(msg)
     End Function
 
@@ -194,51 +194,51 @@ Public Class SerialCDC
         Dim risp As String = ""
         risp = readLine()
 
-        Log.logMsg(1, "CDC Receive [" & risp & "].")
+        Log.logMsg(Log.MessageType.Incoming, "CDC Receive [" & risp & "].")
         Return risp
     End Function
 
     Public Overrides Sub comStartContinuosRxData(ByVal stepTime As Integer)
-        Log.logMsg(0, "CDC disable alive timer.")
+        Log.logMsg(Log.MessageType.Normal, "CDC disable alive timer.")
 
 
         tmrBP.Stop()
         retry = 0
         flagRx = True
 
-        Log.logMsg(0, "CDC: set Read/Write Timeout to: " & 5000.ToString & ".")
+        Log.logMsg(Log.MessageType.Normal, "CDC: set Read/Write Timeout to: " & 5000.ToString & ".")
 
         If flagUseEvent = True Then
-            Log.logMsg(1, "CDC: start RX events.")
+            Log.logMsg(Log.MessageType.Incoming, "CDC: start RX events.")
 
             ' Removing first keeps a repeated start from attaching RxData twice. Removing a
             ' handler that is not attached does nothing.
             RemoveHandler comPort.DataReceived, AddressOf RxData
             AddHandler comPort.DataReceived, AddressOf RxData
         Else
-            Log.logMsg(1, "CDC: start RX Background Process.")
+            Log.logMsg(Log.MessageType.Incoming, "CDC: start RX Background Process.")
             _btAutoEvent.Set()
         End If
     End Sub
 
     Public Overrides Sub comStopContinuosRxData()
-        Log.logMsg(1, "CDC: stop RX events")
+        Log.logMsg(Log.MessageType.Incoming, "CDC: stop RX events")
 
         If tmrRX IsNot Nothing Then tmrRX.Stop()
         pauseRX()
 
-        Log.logMsg(1, "CDC: disabled RX events.")
-        Log.logMsg(0, "CDC: enable alive timer.")
+        Log.logMsg(Log.MessageType.Incoming, "CDC: disabled RX events.")
+        Log.logMsg(Log.MessageType.Normal, "CDC: enable alive timer.")
     End Sub
 
     Public Overrides Function comTestPort(ByVal portName As String) As Boolean
         Dim ret As Boolean
 
-        Log.logMsg(0, "CDC Search for board ID on port [" & portName & "].")
+        Log.logMsg(Log.MessageType.Normal, "CDC Search for board ID on port [" & portName & "].")
 
         Try
             If OpenPort(portName) Then
-                Log.logMsg(2, "CDC Send CMD_ID.")
+                Log.logMsg(Log.MessageType.Outgoing, "CDC Send CMD_ID.")
                 WriteData(":99" & vbCr)
 
                 Dim risp As String = readLine()
@@ -254,14 +254,14 @@ Public Class SerialCDC
             End If
         Catch ex As Exception
             comCloseCommunications()
-            Log.logMsg(4, "CDC exception [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Error, "CDC exception [" & ex.Message & "].")
             Return False
         End Try
         Return False
     End Function
 
     Public Overrides Sub comCloseCommunications()
-        Log.logMsg(0, "CDC: start closing port [" & _portName & "].")
+        Log.logMsg(Log.MessageType.Normal, "CDC: start closing port [" & _portName & "].")
 
         tmrBP.Stop()
 
@@ -274,7 +274,7 @@ Public Class SerialCDC
 
             RemoveHandler comPort.DataReceived, AddressOf RxData
 
-            Log.logMsg(0, "CDC: port [" & _portName & "] RX handler removed.")
+            Log.logMsg(Log.MessageType.Normal, "CDC: port [" & _portName & "] RX handler removed.")
         End If
         ' The thread is aborted in both modes (in event mode it waits at its gates). This is the
         ' only exit from its loop.
@@ -284,16 +284,16 @@ Public Class SerialCDC
             ' close port      
             If comPort.IsOpen Then
                 comPort.Close()
-                Log.logMsg(0, "CDC: port [" & _portName & "] closed.")
+                Log.logMsg(Log.MessageType.Normal, "CDC: port [" & _portName & "] closed.")
             End If
         Catch ex As Exception
-            Log.logMsg(3, "CDC: port [" & _portName & "] closing error: " & ex.Message & ".")
+            Log.logMsg(Log.MessageType.Warning, "CDC: port [" & _portName & "] closing error: " & ex.Message & ".")
         End Try
 
         Try
             comPort.Dispose()
         Catch ex As Exception
-            Log.logMsg(3, "CDC: port [" & _portName & "] dispose error: " & ex.Message & ".")
+            Log.logMsg(Log.MessageType.Warning, "CDC: port [" & _portName & "] dispose error: " & ex.Message & ".")
         End Try
 
     End Sub
@@ -305,7 +305,7 @@ Public Class SerialCDC
     Private Function WriteData(ByVal msg As String) As Boolean
 
         If Not (comPort.IsOpen = True) Then
-            Log.logMsg(3, "CDC WriteData: Port is closed.")
+            Log.logMsg(Log.MessageType.Warning, "CDC WriteData: Port is closed.")
             Return False
         End If
 
@@ -324,8 +324,8 @@ Public Class SerialCDC
                         Thread.Sleep(250)
 
                     Catch ex As Exception
-                        Log.logMsg(3, "CDC WriteData txt: " & ex.Message)
-                        Log.logMsg(3, "CDC WriteData timeout: " & comPort.WriteTimeout.ToString)
+                        Log.logMsg(Log.MessageType.Warning, "CDC WriteData txt: " & ex.Message)
+                        Log.logMsg(Log.MessageType.Warning, "CDC WriteData timeout: " & comPort.WriteTimeout.ToString)
                         Application.DoEvents()
 
                         Return False
@@ -342,7 +342,7 @@ Public Class SerialCDC
                         comPort.Write(newMsg, 0, newMsg.Length)
                     Catch ex As FormatException
 
-                        Log.logMsg(3, "CDC WriteData hex: " & ex.Message)
+                        Log.logMsg(Log.MessageType.Warning, "CDC WriteData hex: " & ex.Message)
 
                         Return False
 
@@ -352,7 +352,7 @@ Public Class SerialCDC
             End Select
 
         Catch ex As Exception
-            Log.logMsg(3, "CDC WriteData: " & ex.Message)
+            Log.logMsg(Log.MessageType.Warning, "CDC WriteData: " & ex.Message)
 
             Return False
         End Try
@@ -378,11 +378,11 @@ Public Class SerialCDC
             comPort.Open()
             ' readLine depends on the CR line ending.
             comPort.NewLine = vbCr
-            Log.logMsg(0, "CDC: open port [" & _portName & "].")
+            Log.logMsg(Log.MessageType.Normal, "CDC: open port [" & _portName & "].")
 
             Return True
         Catch ex As Exception
-            Log.logMsg(4, System.Reflection.MethodInfo.GetCurrentMethod.Name & " CDC: open port error [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Error, System.Reflection.MethodInfo.GetCurrentMethod.Name & " CDC: open port error [" & ex.Message & "].")
             Return False
         End Try
     End Function
@@ -397,7 +397,7 @@ Public Class SerialCDC
         Try
             If Not (comPort.IsOpen = True) Then comPort.Open()
         Catch ex As Exception
-            Log.logMsg(3, "CDC: readLine openPort error [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Warning, "CDC: readLine openPort error [" & ex.Message & "].")
             Return ""
         End Try
 
@@ -406,7 +406,7 @@ Public Class SerialCDC
             ' returns "".
             readLine = comPort.ReadLine()
         Catch ex As Exception
-            Log.logMsg(3, "CDC: readLine error [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Warning, "CDC: readLine error [" & ex.Message & "].")
 
             readLine = ""
         End Try
@@ -443,7 +443,7 @@ Public Class SerialCDC
             Return newMsg
 
         Else
-            Log.logMsg(3, "CDC: invalid Hex format.")
+            Log.logMsg(Log.MessageType.Warning, "CDC: invalid Hex format.")
 
             write = False
             Return Nothing
@@ -456,7 +456,7 @@ Public Class SerialCDC
             Try
                 If Not (comPort.IsOpen = True) Then Exit Sub
             Catch ex As Exception
-                Log.logMsg(4, System.Reflection.MethodInfo.GetCurrentMethod.Name & " CDC: receive event error 1 [" & ex.Message & "].")
+                Log.logMsg(Log.MessageType.Error, System.Reflection.MethodInfo.GetCurrentMethod.Name & " CDC: receive event error 1 [" & ex.Message & "].")
 
                 Exit Sub
             End Try
@@ -478,7 +478,7 @@ Public Class SerialCDC
                         Exit Do
                     End If
                 Catch ex As Exception
-                    Log.logMsg(4, System.Reflection.MethodInfo.GetCurrentMethod.Name & " CDC: receive event error 2 [" & ex.Message & "].")
+                    Log.logMsg(Log.MessageType.Error, System.Reflection.MethodInfo.GetCurrentMethod.Name & " CDC: receive event error 2 [" & ex.Message & "].")
 
                     Exit Do
                 End Try
@@ -511,22 +511,22 @@ Public Class SerialCDC
             'checko se il buffer inizia col carattere corretto 
 
         Catch ex As Exception
-            Log.logMsg(4, System.Reflection.MethodInfo.GetCurrentMethod.Name & "CDC: bpI background RX buffer error [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Error, System.Reflection.MethodInfo.GetCurrentMethod.Name & "CDC: bpI background RX buffer error [" & ex.Message & "].")
         End Try
 
         ' The checks in order: ':' start, record type 0 to 7, a zero length meaning a forced stop,
         ' and CR at index 10.
         If bufferRX(0) <> &H3A Then
-            Log.logMsg(3, "CDC: collect data ERROR ':' not found received [" & CommonFunctions.Bytes_To_String2(bufferRX) & "].")
+            Log.logMsg(Log.MessageType.Warning, "CDC: collect data ERROR ':' not found received [" & CommonFunctions.Bytes_To_String2(bufferRX) & "].")
 
             resync()
 
 
         ElseIf bufferRX(1) > 7 Then
-            Log.logMsg(3, "CDC: collect data ERROR wrong record type [" & CommonFunctions.Bytes_To_String2(bufferRX) & "].")
+            Log.logMsg(Log.MessageType.Warning, "CDC: collect data ERROR wrong record type [" & CommonFunctions.Bytes_To_String2(bufferRX) & "].")
         ElseIf bufferRX(2) = 0 And bufferRX(3) = 0 Then
 
-            Log.logMsg(0, "CDC: forced stop")
+            Log.logMsg(Log.MessageType.Normal, "CDC: forced stop")
 
         ElseIf bufferRX(10) = &HD Then
             myThreadCompleteHex(bufferRX)
@@ -541,11 +541,11 @@ Public Class SerialCDC
                     cont = cont + 1
                 Loop Until cont > 3
             Catch ex As Exception
-                Log.logMsg(4, "CDC: bpI sync write error [" & ex.Message & "].")
+                Log.logMsg(Log.MessageType.Error, "CDC: bpI sync write error [" & ex.Message & "].")
             End Try
 
         Else
-            Log.logMsg(4, "CDC: bpI ERROR CR not found bytes recived:" & (bytesNr).ToString)
+            Log.logMsg(Log.MessageType.Error, "CDC: bpI ERROR CR not found bytes recived:" & (bytesNr).ToString)
         End If
 
         flagRunning = False
@@ -560,7 +560,7 @@ Public Class SerialCDC
         flagRx = True
         comPort.WriteTimeout = 5000
         comPort.ReadTimeout = 5000
-        Log.logMsg(0, "CDC: set Read/Write Timeout to: " & (5000).ToString & ".")
+        Log.logMsg(Log.MessageType.Normal, "CDC: set Read/Write Timeout to: " & (5000).ToString & ".")
         If flagUseEvent = True Then
 
 
@@ -569,7 +569,7 @@ Public Class SerialCDC
         Else
             _btAutoEvent.Set()
         End If
-        Log.logMsg(0, "CDC: resume background RX, [useEvent= " & flagUseEvent.ToString & "].")
+        Log.logMsg(Log.MessageType.Normal, "CDC: resume background RX, [useEvent= " & flagUseEvent.ToString & "].")
 
     End Sub
 
@@ -584,13 +584,13 @@ Public Class SerialCDC
         End If
 
 
-        Log.logMsg(0, "CDC: pause background RX [" & _bt.Name & "].")
+        Log.logMsg(Log.MessageType.Normal, "CDC: pause background RX [" & _bt.Name & "].")
 
 
         ' Command mode uses 1500 ms timeouts, and streaming (resumeRX) uses 5000 ms.
         comPort.WriteTimeout = 1500
         comPort.ReadTimeout = 1500
-        Log.logMsg(0, "CDC: set Read/Write Timeout to: " & (1500).ToString & ".")
+        Log.logMsg(Log.MessageType.Normal, "CDC: set Read/Write Timeout to: " & (1500).ToString & ".")
     End Sub
 
     Private Function BackgroundProcess() As Boolean
@@ -634,7 +634,7 @@ Public Class SerialCDC
                         comPort.Read(risp, 0, 5)
 
                     Catch ex As Exception
-                        Log.logMsg(4, "CDC: bpS background RX buffer error [" & ex.Message & "].")
+                        Log.logMsg(Log.MessageType.Error, "CDC: bpS background RX buffer error [" & ex.Message & "].")
                     End Try
                     ' read first 5 byte
                     If risp(0) = &H3A Then
@@ -650,16 +650,16 @@ Public Class SerialCDC
                         ' parks this thread at WaitOne until reception is started again.
                         If bufferdim = 1 And risp(4) = &HD Then 'Sweep off sequence 
 
-                            Log.logMsg(1, "CDC: bpS Sweep OFF sequence received.")
+                            Log.logMsg(Log.MessageType.Incoming, "CDC: bpS Sweep OFF sequence received.")
                             myThreadCompleteHex(risp)
                             _btAutoEvent.Reset()
                         ElseIf bufferdim > maxBufferSize Then
-                            Log.logMsg(4, "CDC: bpS ERROR buffer size: [" & bufferdim.ToString & "].")
+                            Log.logMsg(Log.MessageType.Error, "CDC: bpS ERROR buffer size: [" & bufferdim.ToString & "].")
 
                             'check if ACK or NAK arrived 
                             rispS = System.Text.Encoding.ASCII.GetString(risp)
                             If InStr(rispS, "ACK") Or InStr(rispS, "NAK") Then
-                                Log.logMsg(4, "CDC: bpS ERROR buffer size ignored [" & rispS & "].")
+                                Log.logMsg(Log.MessageType.Error, "CDC: bpS ERROR buffer size ignored [" & rispS & "].")
 
                             Else
                                 resync()
@@ -687,13 +687,13 @@ Public Class SerialCDC
                                 myThreadCompleteHex(risp)
 
                             Else
-                                Log.logMsg(4, "CDC: bpS ERROR CR not found, bytes received [" & bufferdim.ToString & "].")
+                                Log.logMsg(Log.MessageType.Error, "CDC: bpS ERROR CR not found, bytes received [" & bufferdim.ToString & "].")
                                 bufferdim = 1
                             End If
                         End If
 
                     Else
-                        Log.logMsg(4, "CDC: bpS ERROR ':' not found, bytes received [" & bufferdim.ToString & "].")
+                        Log.logMsg(Log.MessageType.Error, "CDC: bpS ERROR ':' not found, bytes received [" & bufferdim.ToString & "].")
                         resync()
                         bufferdim = 1
                     End If
@@ -702,20 +702,20 @@ Public Class SerialCDC
 
             Catch ex As Exception When Not TypeOf ex Is ThreadAbortException
                 ' The abort of comCloseCommunications passes by, so the keep-alive stays stopped.
-                Log.logMsg(4, "CDC: bpS RX exception [" & ex.Message & "].")
+                Log.logMsg(Log.MessageType.Error, "CDC: bpS RX exception [" & ex.Message & "].")
 
                 tmrBP.Start()
                 bufferdim = 1
             End Try
         Loop While bufferdim <> 0
         tmrBP.Stop()
-        Log.logMsg(4, "CDC: bpS unexpected ERROR RX terminated.")
+        Log.logMsg(Log.MessageType.Error, "CDC: bpS unexpected ERROR RX terminated.")
         Return True
     End Function
 
     Private Sub resync()
         If comPort.IsOpen Then
-            Log.logMsg(0, "CDC: resync, clear RX/TX buffer & send CMD_SYNC.")
+            Log.logMsg(Log.MessageType.Normal, "CDC: resync, clear RX/TX buffer & send CMD_SYNC.")
 
             comPort.DiscardOutBuffer()
             comPort.DiscardInBuffer()
@@ -741,7 +741,7 @@ Public Class SerialCDC
             Case 3
                 OnProcessingEventDataGenerator(Me, bufferRX)
             Case Else
-                Log.logMsg(4, "HID: Wrong record type [" & bufferRX(1).ToString & "].")
+                Log.logMsg(Log.MessageType.Error, "HID: Wrong record type [" & bufferRX(1).ToString & "].")
         End Select
     End Sub
 
@@ -755,7 +755,7 @@ Public Class SerialCDC
         Try
             comPort.Write(":" & vbCr)
         Catch ex As Exception
-            Log.logMsg(4, "CDC: background RX timer, error [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Error, "CDC: background RX timer, error [" & ex.Message & "].")
 
             ' A failed write closes at once, without the retries.
             pauseRX()
@@ -771,14 +771,14 @@ Public Class SerialCDC
         ' retry is reset by resync, enableEvent, pauseRX and resumeRX, so it only counts elapses
         ' in a row. The fourth unanswered sync, about 20 s at 5000 ms each, closes the port.
         If retry > 3 Then
-            Log.logMsg(3, "CDC: background RX timer retry ERROR, STOP timer.")
+            Log.logMsg(Log.MessageType.Warning, "CDC: background RX timer retry ERROR, STOP timer.")
 
             pauseRX()
             comCloseCommunications()
             ProcessingConnectionLost(Me, "1b")
 
         Else
-            Log.logMsg(3, "CDC: background RX timer retry [" & retry.ToString & "], sent CMD_SYNC.")
+            Log.logMsg(Log.MessageType.Warning, "CDC: background RX timer retry [" & retry.ToString & "], sent CMD_SYNC.")
             tmrBP.Start()
         End If
     End Sub

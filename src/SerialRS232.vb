@@ -66,15 +66,15 @@ Public Class SerialRS232
         If comPort.IsOpen Then
             Try
                 comPort.Close()
-                logMsg(1, "RS232: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " port already open try to close.")
+                logMsg(Log.MessageType.Incoming, "RS232: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " port already open try to close.")
             Catch ex As Exception
-                logMsg(3, "RS232: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " closing [" & ex.Message & "].")
+                logMsg(Log.MessageType.Warning, "RS232: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " closing [" & ex.Message & "].")
             End Try
         End If
         Try
             comPort.Open()
         Catch ex As Exception
-            logMsg(3, "RS232: (SerialRS232.New) [" & ex.Message & "].")
+            logMsg(Log.MessageType.Warning, "RS232: (SerialRS232.New) [" & ex.Message & "].")
         End Try
         comPort.ReadTimeout = 5000
         comPort.WriteTimeout = 5000
@@ -158,20 +158,20 @@ Public Class SerialRS232
         ' --- so I look for an acknowledge 
         Dim interCycle As Int32
         Dim rxMsg As String = ""
-        logMsg(2, "RS232: SendACK [" & msg & "].")
+        logMsg(Log.MessageType.Outgoing, "RS232: SendACK [" & msg & "].")
         For interCycle = 1 To 3
             If Me.WriteData(msg) Then
                 rxMsg = readLine()
                 If rxMsg = ":ACK " Then
-                    logMsg(1, "RS232: SendACK received [" & rxMsg & "].")
+                    logMsg(Log.MessageType.Incoming, "RS232: SendACK received [" & rxMsg & "].")
                     Return True
                 End If
             End If
-            logMsg(3, "RS232: SendACK retry [" & interCycle.ToString & "].")
+            logMsg(Log.MessageType.Warning, "RS232: SendACK retry [" & interCycle.ToString & "].")
             Me.purgeBuffer(FT_PURGE_RX)
             Me.purgeBuffer(FT_PURGE_TX)
         Next
-        logMsg(3, "RS232: SendACK missed ACK.")
+        logMsg(Log.MessageType.Warning, "RS232: SendACK missed ACK.")
         Return False
     End Function
 
@@ -182,29 +182,29 @@ Public Class SerialRS232
     Public Overrides Function comSendAndReceive(ByVal msg As String) As String
         Dim interCycle As Int32
         Dim rxMsg As String = ""
-        Log.logMsg(2, "RS232: Send&Receive [" & msg & "].")
+        Log.logMsg(Log.MessageType.Outgoing, "RS232: Send&Receive [" & msg & "].")
         For interCycle = 1 To 3
             Me.WriteData(msg)
             rxMsg = readLine()
             If rxMsg <> "" Then
-                Log.logMsg(1, "RS232: Send&Receive received [" & rxMsg & "].")
+                Log.logMsg(Log.MessageType.Incoming, "RS232: Send&Receive received [" & rxMsg & "].")
                 Return rxMsg
             End If
-            logMsg(3, "RS232: Send&Receive retry [" & interCycle.ToString & "].")
+            logMsg(Log.MessageType.Warning, "RS232: Send&Receive retry [" & interCycle.ToString & "].")
             Me.purgeBuffer(FT_PURGE_RX)
             Me.purgeBuffer(FT_PURGE_TX)
         Next
-        Log.logMsg(1, "RS232: [" & PortName & "] Send&Receive timeout, no msg received.")
+        Log.logMsg(Log.MessageType.Incoming, "RS232: [" & PortName & "] Send&Receive timeout, no msg received.")
         Return ""
     End Function
 
     Public Overrides Function comSendCMD(ByVal msg As String) As Boolean
-        Log.logMsg(2, "RS232: SendCMD [" & msg & "].")
+        Log.logMsg(Log.MessageType.Outgoing, "RS232: SendCMD [" & msg & "].")
         Return Me.WriteData(msg)
     End Function
 
     Public Overrides Function comSendAndReceiveBuffer(ByVal msg As String, ByVal bytesNr As Integer) As Array
-        Log.logMsg(3, "RS232: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " NOT AVAILABLE")
+        Log.logMsg(Log.MessageType.Warning, "RS232: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " NOT AVAILABLE")
         Dim rxData(65) As Byte
         ' Visual Basic array bounds are inclusive, so the result holds bytesNr + 1 zero bytes,
         ' e.g. 65 for 64.
@@ -215,21 +215,21 @@ Public Class SerialRS232
     Public Overrides Function comReceive() As String
         Dim rxMsg As String = ""
         rxMsg = readLine()
-        Log.logMsg(1, "RS232: Receive [" & rxMsg & "].")
+        Log.logMsg(Log.MessageType.Incoming, "RS232: Receive [" & rxMsg & "].")
         Return rxMsg
     End Function
 
     Public Overrides Sub comStartContinuosRxData(ByVal stepTime As Integer)
         If Not comPort.IsOpen Then comPort.Open()
-        Log.logMsg(3, "RS232: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " NOT AVAILABLE")
+        Log.logMsg(Log.MessageType.Warning, "RS232: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " NOT AVAILABLE")
     End Sub
 
     Public Overrides Sub comStopContinuosRxData()
-        Log.logMsg(3, "RS232: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " NOT AVAILABLE")
+        Log.logMsg(Log.MessageType.Warning, "RS232: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " NOT AVAILABLE")
     End Sub
 
     Public Overrides Sub SetPortNameValues(ByVal obj As System.Collections.ArrayList)
-        Log.logMsg(3, "RS232: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " NOT AVAILABLE")
+        Log.logMsg(Log.MessageType.Warning, "RS232: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " NOT AVAILABLE")
     End Sub
 
     ''' <summary>
@@ -238,10 +238,10 @@ Public Class SerialRS232
     ''' </summary>
     Public Overrides Function comTestPort(ByVal portName As String) As Boolean
         Dim rxMsg As String
-        Log.logMsg(0, "RS232: Search for board ID on port [" & portName & "].")
+        Log.logMsg(Log.MessageType.Normal, "RS232: Search for board ID on port [" & portName & "].")
         Try
             If comOpenPort(portName) Then
-                Log.logMsg(2, "RS232: Send CMD_ID.")
+                Log.logMsg(Log.MessageType.Outgoing, "RS232: Send CMD_ID.")
                 WriteData(":99" & vbCr)
                 rxMsg = readLine()
                 Dim retCode As Boolean = frmConnectAnalyzer.testSwraID(rxMsg)
@@ -252,7 +252,7 @@ Public Class SerialRS232
             End If
         Catch ex As Exception
             comCloseCommunications()
-            Log.logMsg(4, "RS232: exception [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Error, "RS232: exception [" & ex.Message & "].")
             Return False
         End Try
         Return False
@@ -279,34 +279,34 @@ Public Class SerialRS232
             ' ReadLine returns only once this terminator arrives, and strips it from the result.
             comPort.NewLine = _newLine
             comPort.Open()
-            logMsg(0, "RS232: succesfully open port [" & _portName & "].")
+            logMsg(Log.MessageType.Normal, "RS232: succesfully open port [" & _portName & "].")
             Return True
         Catch ex As Exception
-            logMsg(4, System.Reflection.MethodBase.GetCurrentMethod().Name & "RS232: open port error [" & ex.Message & "].")
+            logMsg(Log.MessageType.Error, System.Reflection.MethodBase.GetCurrentMethod().Name & "RS232: open port error [" & ex.Message & "].")
         End Try
         Return False
     End Function
 
     Public Overrides Sub comCloseCommunications()
-        Log.logMsg(0, "RS232: closing port [" & _portName & "].")
+        Log.logMsg(Log.MessageType.Normal, "RS232: closing port [" & _portName & "].")
         Try
             If comPort.IsOpen Then
                 comPort.Close()
-                Log.logMsg(0, "RS232: port [" & _portName & "] closed.")
+                Log.logMsg(Log.MessageType.Normal, "RS232: port [" & _portName & "] closed.")
             End If
         Catch ex As Exception
-            Log.logMsg(3, "RS232: port closing error: [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Warning, "RS232: port closing error: [" & ex.Message & "].")
         End Try
         ' Dispose runs even when Close failed.
         Try
             comPort.Dispose()
         Catch ex As Exception
-            Log.logMsg(3, "RS232: port dispose error: " & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Warning, "RS232: port dispose error: " & ex.Message & "].")
         End Try
     End Sub
 
     Public Overrides Function comFindTheHid() As Boolean
-        Log.logMsg(3, "RS232: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " NOT AVAILABLE")
+        Log.logMsg(Log.MessageType.Warning, "RS232: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " NOT AVAILABLE")
         Return False
     End Function
 
@@ -317,7 +317,7 @@ Public Class SerialRS232
 
     Private Function WriteData(ByVal msg As String) As Boolean
         If Not comPort.IsOpen Then
-            Log.logMsg(3, "RS232: WriteData: Port is closed.")
+            Log.logMsg(Log.MessageType.Warning, "RS232: WriteData: Port is closed.")
             Return False
         End If
         Try
@@ -329,8 +329,8 @@ Public Class SerialRS232
                         comPort.Write(msg)
                         Thread.Sleep(250)
                     Catch ex As Exception
-                        Log.logMsg(3, "RS232: WriteData txt: " & ex.Message)
-                        Log.logMsg(3, "RS232: WriteData timeout: " & comPort.WriteTimeout.ToString)
+                        Log.logMsg(Log.MessageType.Warning, "RS232: WriteData txt: " & ex.Message)
+                        Log.logMsg(Log.MessageType.Warning, "RS232: WriteData timeout: " & comPort.WriteTimeout.ToString)
                         Application.DoEvents()
                         Return False
                     End Try
@@ -347,7 +347,7 @@ Public Class SerialRS232
                             Return False
                         End If
                     Catch ex As FormatException
-                        Log.logMsg(3, "RS232: WriteData hex: " & ex.Message)
+                        Log.logMsg(Log.MessageType.Warning, "RS232: WriteData hex: " & ex.Message)
                         Return False
                     End Try
 
@@ -356,7 +356,7 @@ Public Class SerialRS232
             End Select
             Return True
         Catch ex As Exception
-            Log.logMsg(3, "RS232: WriteData: " & ex.Message)
+            Log.logMsg(Log.MessageType.Warning, "RS232: WriteData: " & ex.Message)
             Return False
         End Try
     End Function
@@ -367,7 +367,7 @@ Public Class SerialRS232
         Try
             If Not comPort.IsOpen Then comPort.Open()
         Catch ex As Exception
-            Log.logMsg(3, "RS232: readLine openPort error [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Warning, "RS232: readLine openPort error [" & ex.Message & "].")
             Return ""
         End Try
 
@@ -376,7 +376,7 @@ Public Class SerialRS232
                 Try
                     rxStr = comPort.ReadLine()
                 Catch ex As Exception
-                    Log.logMsg(3, "RS232: readLine error [" & ex.Message & "].")
+                    Log.logMsg(Log.MessageType.Warning, "RS232: readLine error [" & ex.Message & "].")
                     Return ""
                 End Try
 
@@ -386,7 +386,7 @@ Public Class SerialRS232
                 ' buffered the array is empty and the result is "", which the send methods treat
                 ' as a miss.
                 Dim bytesNr As Integer = comPort.BytesToRead
-                Log.logMsg(3, "RS232: bytes to read [" & bytesNr.ToString & "].")
+                Log.logMsg(Log.MessageType.Warning, "RS232: bytes to read [" & bytesNr.ToString & "].")
                 ReDim receivedData(bytesNr - 1)
                 comPort.Read(receivedData, 0, bytesNr)
                 Return ByteToHex(receivedData)

@@ -116,8 +116,8 @@ Public Class SerialVCP
         _btAutoEvent2.Reset()
         _bt.Start()
         myP += 1
-        Log.logMsg(0, "VCP: created RX [" & _bt.Name & "] thread.")
-        Log.logMsg(0, "VCP: RX interrupt mode [" & flagUseEvent.ToString() & "].")
+        Log.logMsg(Log.MessageType.Normal, "VCP: created RX [" & _bt.Name & "] thread.")
+        Log.logMsg(Log.MessageType.Normal, "VCP: RX interrupt mode [" & flagUseEvent.ToString() & "].")
 
         'ENABLE THE EVENT DRIVEN/THREAD
         tmrBP = New Timer(5000) '5 seconds timeout
@@ -137,7 +137,7 @@ Public Class SerialVCP
         Try
             comPort.Write(":" & vbCr)
         Catch ex As Exception
-            Log.logMsg(4, "VCP: background RX timer, error: " + ex.Message)
+            Log.logMsg(Log.MessageType.Error, "VCP: background RX timer, error: " + ex.Message)
             pauseRX()
             comCloseCommunications()
             ProcessingConnectionLost(Me, "1")
@@ -146,13 +146,13 @@ Public Class SerialVCP
         End Try
         retry += 1
         If retry > 3 Then
-            Log.logMsg(3, "VCP: background RX timer retry ERROR, STOP timer.")
+            Log.logMsg(Log.MessageType.Warning, "VCP: background RX timer retry ERROR, STOP timer.")
             pauseRX()
             comCloseCommunications()
             ProcessingConnectionLost(Me, "1b")
             Log.logTitle("VCP: connection lost.")
         Else
-            Log.logMsg(3, "VCP: background RX timer #" & retry.ToString() & ", sent CMD_SYNC.")
+            Log.logMsg(Log.MessageType.Warning, "VCP: background RX timer #" & retry.ToString() & ", sent CMD_SYNC.")
             tmrBP.Start()
         End If
 
@@ -167,7 +167,7 @@ Public Class SerialVCP
         Dim retry As Integer
         Dim str As String = ""
 
-        Log.logMsg(2, "CON: SendACK [" & msg & "].")
+        Log.logMsg(Log.MessageType.Outgoing, "CON: SendACK [" & msg & "].")
         For retry = 1 To 3
             If Not WriteData(msg) Then
             Else
@@ -175,16 +175,16 @@ Public Class SerialVCP
                 'wait for answer
                 str = readLine()
                 If str = ":ACK " Then
-                    Log.logMsg(1, "CON: SendACK received [" & str & "].")
+                    Log.logMsg(Log.MessageType.Incoming, "CON: SendACK received [" & str & "].")
                     Return True
                 End If
             End If
-            Log.logMsg(3, "CON: SendACK retry [" & retry.ToString & "].")
+            Log.logMsg(Log.MessageType.Warning, "CON: SendACK retry [" & retry.ToString & "].")
             purgeBuffer(FT_PURGE_RX)
             purgeBuffer(FT_PURGE_TX)
         Next
 
-        Log.logMsg(3, "CON: SendACK missed ACK.")
+        Log.logMsg(Log.MessageType.Warning, "CON: SendACK missed ACK.")
         Return False
     End Function
 
@@ -196,26 +196,26 @@ Public Class SerialVCP
         Dim retry As Integer
         Dim str As String = ""
 
-        Log.logMsg(2, "CON: Send&Receive [" & msg & "].")
+        Log.logMsg(Log.MessageType.Outgoing, "CON: Send&Receive [" & msg & "].")
         For retry = 1 To 3
             WriteData(msg)
             'wait for answer
             str = readLine()
             If str <> "" Then
-                Log.logMsg(1, "CON: Send&Receive received [" & str & "].")
+                Log.logMsg(Log.MessageType.Incoming, "CON: Send&Receive received [" & str & "].")
                 Return str
             End If
-            Log.logMsg(3, "CON: Send&Receive retry [" & retry.ToString & "].")
+            Log.logMsg(Log.MessageType.Warning, "CON: Send&Receive retry [" & retry.ToString & "].")
             purgeBuffer(FT_PURGE_RX)
             purgeBuffer(FT_PURGE_TX)
         Next
 
-        Log.logMsg(1, "CON: [" + PortName + "] Send&Receive timeout, no msg received.")
+        Log.logMsg(Log.MessageType.Incoming, "CON: [" + PortName + "] Send&Receive timeout, no msg received.")
         Return ""
     End Function
 
     Public Overrides Function comSendCMD(ByVal msg As String) As Boolean
-        Log.logMsg(2, "CON: SendCMD [" & msg & "].")
+        Log.logMsg(Log.MessageType.Outgoing, "CON: SendCMD [" & msg & "].")
         Return WriteData(msg)
     End Function
 
@@ -229,29 +229,29 @@ Public Class SerialVCP
     Public Overrides Function comReceive() As String
         Dim str As String = ""
         str = readLine()
-        Log.logMsg(1, "CON: Receive [" & str & "].")
+        Log.logMsg(Log.MessageType.Incoming, "CON: Receive [" & str & "].")
         Return str
     End Function
 
     Public Overrides Sub comStartContinuosRxData(ByVal stepTime As Integer)
-        Log.logMsg(0, "CON: disable alive timer.")
+        Log.logMsg(Log.MessageType.Normal, "CON: disable alive timer.")
 
-        Log.logMsg(1, "CON: start RX events.")
+        Log.logMsg(Log.MessageType.Incoming, "CON: start RX events.")
         resumeRX(stepTime)
 
         WriteData(":01" + vbCr)
 
-        Log.logMsg(1, "CON: enabled RX events.")
+        Log.logMsg(Log.MessageType.Incoming, "CON: enabled RX events.")
     End Sub
 
     Public Overrides Sub comStopContinuosRxData()
-        Log.logMsg(1, "CON: stop RX events")
+        Log.logMsg(Log.MessageType.Incoming, "CON: stop RX events")
         WriteData(":02" + vbCr)
 
         pauseRX()
-        Log.logMsg(1, "CON: disabled RX events.")
+        Log.logMsg(Log.MessageType.Incoming, "CON: disabled RX events.")
 
-        Log.logMsg(0, "CON: enable alive timer.")
+        Log.logMsg(Log.MessageType.Normal, "CON: enable alive timer.")
     End Sub
 
     ''' <summary>
@@ -259,17 +259,17 @@ Public Class SerialVCP
     ''' and returns False.
     ''' </summary>
     Public Overrides Function comTestPort(ByVal portName As String) As Boolean
-        Log.logMsg(0, "CON: Search for board ID on port [" & portName & "].")
+        Log.logMsg(Log.MessageType.Normal, "CON: Search for board ID on port [" & portName & "].")
         Try
             If OpenPort(portName) Then
-                Log.logMsg(2, "CON: Send CMD_ID.")
+                Log.logMsg(Log.MessageType.Outgoing, "CON: Send CMD_ID.")
                 WriteData(":99" + vbCr)
                 Return (frmConnectAnalyzer.testSwraID(readLine()))
             End If
 
         Catch ex As Exception
             comCloseCommunications()
-            Log.logMsg(4, "CON: exception [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Error, "CON: exception [" & ex.Message & "].")
             Return False
         End Try
         Return False
@@ -287,7 +287,7 @@ Public Class SerialVCP
             Loop While flagRunning
 
             RemoveHandler comPort.DataReceived, AddressOf DataReceived
-            Log.logMsg(0, "VCP: port [" & _portName & "] RX handler removed.")
+            Log.logMsg(Log.MessageType.Normal, "VCP: port [" & _portName & "] RX handler removed.")
         End If
         'abort the thread, in both modes (in event mode it waits on its wait handles)
         _bt.Abort()
@@ -295,10 +295,10 @@ Public Class SerialVCP
         Try
             If comPort.IsOpen Then
                 comPort.Close()
-                Log.logMsg(0, "VCP: close port [" & _portName & "].")
+                Log.logMsg(Log.MessageType.Normal, "VCP: close port [" & _portName & "].")
             End If
         Catch ex As Exception
-            Log.logMsg(4, "VCP: port [" & _portName & "] close error: " & ex.Message)
+            Log.logMsg(Log.MessageType.Error, "VCP: port [" & _portName & "] close error: " & ex.Message)
         End Try
         comPort.Dispose()
     End Sub
@@ -313,7 +313,7 @@ Public Class SerialVCP
     ''' </summary>
     Private Function WriteData(ByVal msg As String) As Boolean
         If comPort.IsOpen = False Then
-            Log.logMsg(3, "VCP WriteData: Port is closed.")
+            Log.logMsg(Log.MessageType.Warning, "VCP WriteData: Port is closed.")
             Return False
         End If
 
@@ -326,7 +326,7 @@ Public Class SerialVCP
                             comPort.Write(Mid(msg, i, 1))
                         Next
                     Catch ex As Exception
-                        Log.logMsg(3, "VCP WriteData txt: " & ex.Message)
+                        Log.logMsg(Log.MessageType.Warning, "VCP WriteData txt: " & ex.Message)
                         Application.DoEvents()
                         Return False
                     End Try
@@ -339,7 +339,7 @@ Public Class SerialVCP
                         End If
                         comPort.Write(newMsg, 0, newMsg.Length)
                     Catch ex As FormatException
-                        Log.logMsg(3, "VCP WriteData hex: " & ex.Message)
+                        Log.logMsg(Log.MessageType.Warning, "VCP WriteData hex: " & ex.Message)
                         Return False
                     End Try
                 Case Else
@@ -348,7 +348,7 @@ Public Class SerialVCP
             End Select
 
         Catch ex As Exception
-            Log.logMsg(3, "VCP WriteData: " & ex.Message)
+            Log.logMsg(Log.MessageType.Warning, "VCP WriteData: " & ex.Message)
         End Try
         Return True
     End Function
@@ -380,11 +380,11 @@ Public Class SerialVCP
             ' ReadLine ends on CR, which the device uses as its line terminator.
             comPort.NewLine = vbCr
 
-            Log.logMsg(0, "VCP: open port [" & _portName & "].")
+            Log.logMsg(Log.MessageType.Normal, "VCP: open port [" & _portName & "].")
             Return True
 
         Catch ex As Exception
-            Log.logMsg(4, "VCP: port [" & _portName & "] open error " & ex.Message & ".")
+            Log.logMsg(Log.MessageType.Error, "VCP: port [" & _portName & "] open error " & ex.Message & ".")
             Return False
         End Try
     End Function
@@ -406,7 +406,7 @@ Public Class SerialVCP
                 comPort.Open()
             End If
         Catch ex As Exception
-            Log.logMsg(3, "VCP: readLine openPort error [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Warning, "VCP: readLine openPort error [" & ex.Message & "].")
             Return ""
         End Try
 
@@ -415,7 +415,7 @@ Public Class SerialVCP
             ' then throws.
             str = comPort.ReadLine()
         Catch ex As Exception
-            Log.logMsg(3, "VCP: readLine error [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Warning, "VCP: readLine error [" & ex.Message & "].")
             _btAutoEvent2.Set()
             Return ""           'no data received
         End Try
@@ -447,7 +447,7 @@ Public Class SerialVCP
                 Exit Sub
             End If
         Catch ex As Exception
-            Log.logMsg(4, "VCP: receive event error 1 [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Error, "VCP: receive event error 1 [" & ex.Message & "].")
             Exit Sub
         End Try
 
@@ -462,7 +462,7 @@ Public Class SerialVCP
                     Exit Do
                 Loop
             Catch ex As Exception
-                Log.logMsg(4, "VCP: receive event error 2 [" & ex.Message & "].")
+                Log.logMsg(Log.MessageType.Error, "VCP: receive event error 2 [" & ex.Message & "].")
                 Exit Sub
             End Try
         End If
@@ -483,7 +483,7 @@ Public Class SerialVCP
             Try
                 comPort.Read(bufferRX, 0, 5)
             Catch ex As Exception
-                Log.logMsg(4, "VCP: bpI background RX comPort error [" & ex.Message & "].")
+                Log.logMsg(Log.MessageType.Error, "VCP: bpI background RX comPort error [" & ex.Message & "].")
                 flagRunning = False
                 Exit Sub
             End Try
@@ -493,15 +493,15 @@ Public Class SerialVCP
                 bytesNr = ((bufferRX(2) + (bufferRX(3) * 256)) * 2) + 1
                 ' A zero count with CR in byte 4 is the whole frame and is passed on unchanged.
                 If bytesNr = 1 And bufferRX(4) = 13 Then
-                    Log.logMsg(1, "VCP: bpI Sweep OFF sequence received.")
+                    Log.logMsg(Log.MessageType.Incoming, "VCP: bpI Sweep OFF sequence received.")
                     myThreadCompleteHex(bufferRX)
                 ElseIf (bytesNr > maxBufferSize) Then
-                    Log.logMsg(4, "VCP: bpI ERROR buffer size: [" & bytesNr.ToString() & "].")
+                    Log.logMsg(Log.MessageType.Error, "VCP: bpI ERROR buffer size: [" & bytesNr.ToString() & "].")
                     Dim strError As String = System.Text.Encoding.ASCII.GetString(bufferRX)
                     ' A text reply such as ":ACK " read as a header gives a huge count. It is
                     ' logged without resync so the command channel is not disturbed.
                     If InStr(strError, "ACK") Or InStr(strError, "NAK") Then
-                        Log.logMsg(4, "VCP: bpI ERROR buffer size: ignored [" & strError & "].")
+                        Log.logMsg(Log.MessageType.Error, "VCP: bpI ERROR buffer size: ignored [" & strError & "].")
                     Else
                         resync()
                     End If
@@ -515,7 +515,7 @@ Public Class SerialVCP
                             bufferRX(i + 3) = comPort.ReadByte()
                         Next i
                     Catch ex As Exception
-                        Log.logMsg(4, "VCP: bpI background RX comPort error [" & ex.Message & "].")
+                        Log.logMsg(Log.MessageType.Error, "VCP: bpI background RX comPort error [" & ex.Message & "].")
                         flagRunning = False
                         Exit Sub
                     End Try
@@ -523,11 +523,11 @@ Public Class SerialVCP
                     If bufferRX(bytesNr + 3) = 13 Then
                         myThreadCompleteHex(bufferRX)
                     Else
-                        Log.logMsg(4, "VCP: bpI ERROR CR not found bytes recived:" & bytesNr.ToString)
+                        Log.logMsg(Log.MessageType.Error, "VCP: bpI ERROR CR not found bytes recived:" & bytesNr.ToString)
                     End If
                 End If
             Else
-                Log.logMsg(4, "VCP: bpI ERROR ':' not found bytes recived:" & bytesNr.ToString)
+                Log.logMsg(Log.MessageType.Error, "VCP: bpI ERROR ':' not found bytes recived:" & bytesNr.ToString)
                 resync()
             End If
 
@@ -547,7 +547,7 @@ Public Class SerialVCP
     Private Sub resumeRX(ByVal interval As Integer)
         retry = 0
         flagRx = True
-        Log.logMsg(0, "VCP: set Read/Write Timeout to: " & 5000 & ".")
+        Log.logMsg(Log.MessageType.Normal, "VCP: set Read/Write Timeout to: " & 5000 & ".")
         comPort.WriteTimeout = 5000
         comPort.ReadTimeout = 5000
 
@@ -560,7 +560,7 @@ Public Class SerialVCP
             _btAutoEvent.Set()
         End If
 
-        Log.logMsg(0, "VCP: resume background RX, [useEvent= " & flagUseEvent.ToString() & "].")
+        Log.logMsg(Log.MessageType.Normal, "VCP: resume background RX, [useEvent= " & flagUseEvent.ToString() & "].")
     End Sub
 
     Private Sub pauseRX()
@@ -574,11 +574,11 @@ Public Class SerialVCP
             _btAutoEvent.Reset()
         End If
 
-        Log.logMsg(0, "VCP: pause background RX [" & _bt.Name & "].")
+        Log.logMsg(Log.MessageType.Normal, "VCP: pause background RX [" & _bt.Name & "].")
 
         comPort.WriteTimeout = 1500
         comPort.ReadTimeout = 1500
-        Log.logMsg(0, "VCP: set Read/Write Timeout to: " & 1500 & ".")
+        Log.logMsg(Log.MessageType.Normal, "VCP: set Read/Write Timeout to: " & 1500 & ".")
     End Sub
 
     ''' <summary>
@@ -626,10 +626,10 @@ Public Class SerialVCP
                             ' again.
                             _btAutoEvent.Reset()
                         ElseIf (bytesNr > maxBufferSize) Then
-                            Log.logMsg(4, "VCP: bpS ERROR buffer size:" & bytesNr.ToString & ".")
+                            Log.logMsg(Log.MessageType.Error, "VCP: bpS ERROR buffer size:" & bytesNr.ToString & ".")
                             strError = System.Text.Encoding.ASCII.GetString(bufferRX)
                             If InStr(strError, "ACK") Or InStr(strError, "NAK") Then
-                                Log.logMsg(4, "VCP: bpS ERROR buffer size: ignored [" & strError & "].")
+                                Log.logMsg(Log.MessageType.Error, "VCP: bpS ERROR buffer size: ignored [" & strError & "].")
                             Else
                                 resync()
                             End If
@@ -653,40 +653,40 @@ Public Class SerialVCP
                                 'start the event from here 
                                 myThreadCompleteHex(bufferRX)
                             Else
-                                Log.logMsg(4, "VCP: bpS ERROR CR not found bytes recived:" & bytesNr.ToString)
+                                Log.logMsg(Log.MessageType.Error, "VCP: bpS ERROR CR not found bytes recived:" & bytesNr.ToString)
                                 bytesNr = 1
                             End If
                         End If
                     Else
-                        Log.logMsg(4, "VCP: bpS ERROR ':' not found bytes recived:" & bytesNr.ToString)
+                        Log.logMsg(Log.MessageType.Error, "VCP: bpS ERROR ':' not found bytes recived:" & bytesNr.ToString)
                         resync()
                         bytesNr = 1
                     End If
                 End If
             Catch ex As Exception When Not TypeOf ex Is Threading.ThreadAbortException
                 ' The abort of comCloseCommunications passes by, so the keep-alive stays stopped.
-                Log.logMsg(4, "VCP: bpS error [" & ex.Message & "].")
+                Log.logMsg(Log.MessageType.Error, "VCP: bpS error [" & ex.Message & "].")
                 tmrBP.Start()
                 bytesNr = 1
             End Try
 
         Loop While bytesNr <> 0
         tmrBP.Stop()
-        Log.logMsg(4, "VCP: bpS unexpected ERROR [" & _bt.Name & "] terminated.")
+        Log.logMsg(Log.MessageType.Error, "VCP: bpS unexpected ERROR [" & _bt.Name & "] terminated.")
         Return True
     End Function
 
     'function designed to recover from a serial lockup
     Private Sub resync()
         If comPort.IsOpen Then
-            Log.logMsg(0, "VCP: resync, clear RX/TX buffer & send CMD_SYNC.")
+            Log.logMsg(Log.MessageType.Normal, "VCP: resync, clear RX/TX buffer & send CMD_SYNC.")
             comPort.DiscardInBuffer()
             enableEvent()
             'send CMD_SYNC
             WriteData(":" & vbCr)
             retry = 0
         Else
-            Log.logMsg(0, "VCP: resync, port is closed.")
+            Log.logMsg(Log.MessageType.Normal, "VCP: resync, port is closed.")
         End If
     End Sub
 
@@ -700,7 +700,7 @@ Public Class SerialVCP
             Case 3
                 OnProcessingEventDataGenerator(Me, bufferRX)
             Case Else
-                Log.logMsg(4, "HID: Wrong record type [" + bufferRX(1).ToString() + "].")
+                Log.logMsg(Log.MessageType.Error, "HID: Wrong record type [" + bufferRX(1).ToString() + "].")
         End Select
     End Sub
 
@@ -730,7 +730,7 @@ Public Class SerialVCP
             write = True
             Return comBuffer
         Else
-            Log.logMsg(3, "Invalid Hex format.")
+            Log.logMsg(Log.MessageType.Warning, "Invalid Hex format.")
             write = False
             Return Nothing
         End If

@@ -55,10 +55,10 @@ Public Class UdpListener
             ' A failed bind on the receive port writes EnableUDP as False to the registry. The
             ' thread then ends once the message box is closed.
             Dim sport As Integer = CInt(reg.registryRead("Net", "UDPportSend", 65000))
-            Log.logMsg(4, "UDP: ERROR ports conflict read on[" & lport.ToString() & "] send to[" & sport.ToString() & "].")
-            Log.logMsg(3, "UDP: listener CANNOT start.")
+            Log.logMsg(Log.MessageType.Error, "UDP: ERROR ports conflict read on[" & lport.ToString() & "] send to[" & sport.ToString() & "].")
+            Log.logMsg(Log.MessageType.Warning, "UDP: listener CANNOT start.")
             reg.registryWrite("Net", "EnableUDP", False)
-            Log.logMsg(3, "UDP: disabled send/receive UDP data.")
+            Log.logMsg(Log.MessageType.Warning, "UDP: disabled send/receive UDP data.")
             MsgBox("UDP port conflict." & vbCr _
                    & "Cannot read on port [" _
                    & lport.ToString() & "] and send data to port [" _
@@ -68,7 +68,7 @@ Public Class UdpListener
         Dim ep As New System.Net.IPEndPoint(System.Net.IPAddress.Any, 0)
         Dim bytes As [Byte]()
         Dim data As String
-        Log.logMsg(0, "UDP: listener thread reading on port [" & lport.ToString & "].")
+        Log.logMsg(Log.MessageType.Normal, "UDP: listener thread reading on port [" & lport.ToString & "].")
 
         Try
             While True
@@ -90,7 +90,7 @@ Public Class UdpListener
             End While
         Catch ex As Exception
             ' A socket error or a handler's exception ends the thread; the port is still closed.
-            Log.logMsg(4, "UDP: listener thread ERROR [" & ex.Message & "].")
+            Log.logMsg(Log.MessageType.Error, "UDP: listener thread ERROR [" & ex.Message & "].")
         End Try
         Listener.Close()
         Listener = Nothing
@@ -106,7 +106,7 @@ Public Class UdpListener
         ' Cleared before the thread starts, so a StopUdpListener that comes at once is not lost.
         Stopped = False
         thListener.Start()
-        Log.logMsg(0, "UDP: listener thread started.")
+        Log.logMsg(Log.MessageType.Normal, "UDP: listener thread started.")
     End Sub
 
     Public Sub StopUdpListener()
@@ -116,7 +116,7 @@ Public Class UdpListener
             Stopped = True
             System.Threading.Thread.Sleep(500)
         End SyncLock
-        Log.logMsg(0, "UDP: listener thread stopped.")
+        Log.logMsg(Log.MessageType.Normal, "UDP: listener thread stopped.")
     End Sub
 End Class
 End Namespace

@@ -29,7 +29,7 @@ Public Class clientList
     '    Methods ******************************************************
     ' read IP list inside the registry and store inside a list
     Public Function readIpList() As List(Of RowIP)
-        Log.logMsg(0, "UDP: create client list.")
+        Log.logMsg(Log.MessageType.Normal, "UDP: create client list.")
         ' The row count is stored as "IPnr". A default of 1 lets a first run load the single
         ' default row below.
         Dim ipMax As Short = CShort(registryRead("Net", "IPnr", 1))
@@ -40,7 +40,7 @@ Public Class clientList
             ' Each row is stored as "{name}{address}{enabled}". A missing key yields an enabled
             ' localhost row.
             key = CStr(registryRead("Net", "IP" & i.ToString, "{localhost}{127.0.0.1}{True}"))
-            Log.logMsg(0, "UDP: IP" & i.ToString & " [" & key & "].")
+            Log.logMsg(Log.MessageType.Normal, "UDP: IP" & i.ToString & " [" & key & "].")
             myListIP.Add(New RowIP(key))
         Next i
         myIpFlag = False
@@ -60,7 +60,7 @@ Public Class clientList
         For I = 0 To myListIP.Count - 1
             key = myListIP.Item(I).toList
             registryWrite("Net", "IP" & I.ToString, key)
-            Log.logMsg(0, "UDP: IP" & I.ToString & " [" & key & "].")
+            Log.logMsg(Log.MessageType.Normal, "UDP: IP" & I.ToString & " [" & key & "].")
         Next I
         ' The count is written after the rows, so it never exceeds the number of keys present.
         registryWrite("Net", "IPnr", myListIP.Count)
@@ -72,11 +72,11 @@ Public Class clientList
         ' it.
         Dim key As String = "IP" & myListIP.Count.ToString
         myListIP.Add(New RowIP(key, "0.0.0.0", False))
-        Log.logMsg(0, "UDP: add new row [" & key & "].")
+        Log.logMsg(Log.MessageType.Normal, "UDP: add new row [" & key & "].")
     End Sub
 
     Public Sub deleteIpRow(ByVal index As Short)
-        Log.logMsg(0, "UDP: delete row IP" & index.ToString & " [" & myListIP.Item(index).Name & "].")
+        Log.logMsg(Log.MessageType.Normal, "UDP: delete row IP" & index.ToString & " [" & myListIP.Item(index).Name & "].")
         myListIP.Remove(myListIP.Item(index))
     End Sub
 
@@ -90,7 +90,7 @@ Public Class clientList
     ''' defaultUDPport. Disabled rows get Status, Port and Resolved cleared.
     ''' </summary>
     Public Sub refreshIpStatus(ByVal defaultUDPport As String)
-        Log.logMsg(0, "UDP: refresh DNS status, default sending port [" & defaultUDPport & "].")
+        Log.logMsg(Log.MessageType.Normal, "UDP: refresh DNS status, default sending port [" & defaultUDPport & "].")
         Dim resolvedName As String
         Dim arrayTmp() As String
         For Each row As RowIP In myListIP
@@ -115,9 +115,9 @@ Public Class clientList
                         resolvedName = addr(0).ToString
                         row.Resolved = resolvedName
                         row.Status = "ok"
-                        Log.logMsg(0, "UDP: DNS resolved [" & row.Name & "][" & row.IP & ":" & row.Port & "].")
+                        Log.logMsg(Log.MessageType.Normal, "UDP: DNS resolved [" & row.Name & "][" & row.IP & ":" & row.Port & "].")
                     Catch ex As Exception
-                        Log.logMsg(0, "UDP: NOT resolved [" & row.Name & "][" & row.IP & ":" & row.Port & "] [" & ex.Message & "].")
+                        Log.logMsg(Log.MessageType.Normal, "UDP: NOT resolved [" & row.Name & "][" & row.IP & ":" & row.Port & "] [" & ex.Message & "].")
                         row.Status = ex.Message
                         row.Port = ""
                         row.Resolved = ""

@@ -169,7 +169,7 @@ Namespace SwrAnalyzer
             Try
                 ' Don't attempt to write unless the handle indicates that the device is ready.
                 If hidHandle.IsInvalid Then
-                    Log.logMsg(4, "SerialHID.SendOutputReport Invalid handle. The device is a system (mouse or keyboard). No attempt to write an Output report was made.")
+                    Log.logMsg(Log.MessageType.Error, "SerialHID.SendOutputReport Invalid handle. The device is a system (mouse or keyboard). No attempt to write an Output report was made.")
                 Else
                     ' Don't attempt to send an Output report if the HID has no Output report.
                     If (MyHid.Capabilities.OutputReportByteLength > 0) Then
@@ -188,22 +188,22 @@ Namespace SwrAnalyzer
                                     writeTimeoutRetry = 0
 
                                 Catch ex As Exception
-                                    Log.logMsg(4, "SerialHID.SendOutputReport exception 1 [" + ex.Message + "].")
+                                    Log.logMsg(Log.MessageType.Error, "SerialHID.SendOutputReport exception 1 [" + ex.Message + "].")
                                 End Try
                                 tmrWriteTimeout.Stop()
                             Else
-                                Log.logMsg(4, "SerialHID.SendOutputReport fileStream.CanWrite = [False].")
+                                Log.logMsg(Log.MessageType.Error, "SerialHID.SendOutputReport fileStream.CanWrite = [False].")
                             End If
 
                         End If
 
                     Else
-                        Log.logMsg(4, "SerialHID.SendOutputReport doesn't have an Output report.")
+                        Log.logMsg(Log.MessageType.Error, "SerialHID.SendOutputReport doesn't have an Output report.")
                     End If
                 End If
 
             Catch ex As Exception
-                Log.logMsg(4, "SerialHID.SendOutputReport exception 2 [" + ex.Message + "].")
+                Log.logMsg(Log.MessageType.Error, "SerialHID.SendOutputReport exception 2 [" + ex.Message + "].")
                 OnProcessingConnectionLost(Me, "HID: writing device removed")
                 'report to GUI tread comunicaton is LOST
                 success = False
@@ -213,7 +213,7 @@ Namespace SwrAnalyzer
             ' stays open.
             If Not success Then
                 If fileStreamdevicedata Is reportStream Then comCloseCommunications()
-                Log.logMsg(4, "SerialHID.SendOutputReport failed to send command.")
+                Log.logMsg(Log.MessageType.Error, "SerialHID.SendOutputReport failed to send command.")
             End If
             SendOutputReports = success
             'returns success
@@ -284,7 +284,7 @@ Namespace SwrAnalyzer
 
                     If success Then
                     Else
-                        Log.logMsg(4, "SerialHID.ReadInputReports failed to read.")
+                        Log.logMsg(Log.MessageType.Error, "SerialHID.ReadInputReports failed to read.")
                     End If
                 Else
                     ' Exit Function will return Nothing because the InputReportBuffer is Nothing.
@@ -322,7 +322,7 @@ skip1:
             Dim rxMsg As String = ""
             Dim retry As Integer
 
-            Log.logMsg(2, "HID: SendACK [" + msg + "].")
+            Log.logMsg(Log.MessageType.Outgoing, "HID: SendACK [" + msg + "].")
 
             For retry = 1 To 3
                 If SendOutputReports(StrToByteArray(msg)) Then
@@ -331,13 +331,13 @@ skip1:
                     ' The match must be exact, including the trailing space, because BufferToMsg
                     ' keeps every byte before the CR.
                     If rxMsg = ":ACK " Then
-                        Log.logMsg(1, "HID: SendACK received [" + rxMsg + "].")
+                        Log.logMsg(Log.MessageType.Incoming, "HID: SendACK received [" + rxMsg + "].")
                         Return True
                     End If
                 End If
-                Log.logMsg(3, "HID: SendACK retry [" + retry.ToString + "].")
+                Log.logMsg(Log.MessageType.Warning, "HID: SendACK retry [" + retry.ToString + "].")
             Next
-            Log.logMsg(3, "HID: SendACK missed ACK.")
+            Log.logMsg(Log.MessageType.Warning, "HID: SendACK missed ACK.")
             Return False
 
         End Function
@@ -347,26 +347,26 @@ skip1:
             Dim rxMsg As String = ""
             Dim retry As Integer
 
-            Log.logMsg(2, "HID: Send&Receive [" + msg + "].")
+            Log.logMsg(Log.MessageType.Outgoing, "HID: Send&Receive [" + msg + "].")
 
             For retry = 1 To 3
                 ' A failed send closes communications but does not end the loop, so the remaining
                 ' attempts only read.
                 If Not SendOutputReports(StrToByteArray(msg)) Then
-                    Log.logMsg(3, "HID: Send&Receive connection LOST.")
+                    Log.logMsg(Log.MessageType.Warning, "HID: Send&Receive connection LOST.")
                 End If
                 Thread.Sleep(MY_DELAY)
                 rxMsg = BufferToMsg(ReadInputReports(False))
                 ' An empty reply is treated the same as no reply. After three attempts the empty
                 ' string is returned.
                 If rxMsg <> "" Then
-                    Log.logMsg(1, "HID: Send&Receive received [" + rxMsg + "].")
+                    Log.logMsg(Log.MessageType.Incoming, "HID: Send&Receive received [" + rxMsg + "].")
                     Return rxMsg
                 End If
-                Log.logMsg(3, "HID: Send&Receive retry [" + retry.ToString + "].")
+                Log.logMsg(Log.MessageType.Warning, "HID: Send&Receive retry [" + retry.ToString + "].")
             Next
 
-            Log.logMsg(4, "frmConnectAnalyzer.sendAndReceive timeout, no msg received.")
+            Log.logMsg(Log.MessageType.Error, "frmConnectAnalyzer.sendAndReceive timeout, no msg received.")
             Return ""
 
         End Function
@@ -377,7 +377,7 @@ skip1:
 
             ' The sync command is sent on every poll cycle, so it is left out of the log.
             If msg <> ":" + Chr(13) Then
-                Log.logMsg(2, "HID: SendCMD [" + msg + "].")
+                Log.logMsg(Log.MessageType.Outgoing, "HID: SendCMD [" + msg + "].")
             End If
 
             For retry = 1 To 3
@@ -385,7 +385,7 @@ skip1:
                     Thread.Sleep(MY_DELAY)
                     Return True
                 End If
-                Log.logMsg(3, "HID: SendCMD retry [" + retry.ToString + "].")
+                Log.logMsg(Log.MessageType.Warning, "HID: SendCMD retry [" + retry.ToString + "].")
             Next
             Return False
 
@@ -398,7 +398,7 @@ skip1:
             ' 0.
             Dim rxData() As Byte = New Byte(bytesNr) {}
 
-            Log.logMsg(2, "HID: Send&ReceiveBuffer [" + msg + "].")
+            Log.logMsg(Log.MessageType.Outgoing, "HID: Send&ReceiveBuffer [" + msg + "].")
 
             SendOutputReports(StrToByteArray(msg))
             Thread.Sleep(MY_DELAY)
@@ -417,7 +417,7 @@ skip1:
             Dim rxMsg As String = ""
 
             rxMsg = BufferToMsg(ReadInputReports(False))
-            Log.logMsg(1, "HID: Receive [" + rxMsg + "].")
+            Log.logMsg(Log.MessageType.Incoming, "HID: Receive [" + rxMsg + "].")
             Return rxMsg
 
         End Function
@@ -432,35 +432,35 @@ skip1:
             ' gives 12.5, which rounds to 12, and 5 gives 2.5, which rounds to 2.
             stepTime = CInt(Math.Round(stepTime / 2, 0))
 
-            Log.logMsg(1, "HID: start RX events, event time [" + stepTime.ToString + "] mSec.")
+            Log.logMsg(Log.MessageType.Incoming, "HID: start RX events, event time [" + stepTime.ToString + "] mSec.")
 
             ' Values of 1 and below round to 0, and a System.Timers.Timer interval must be greater
             ' than zero, so 2 ms is the floor.
             If stepTime < 2 Then
                 stepTime = 2
-                Log.logMsg(3, "HID: step time < 2mS, forced to [" + stepTime.ToString + "] mSec.")
+                Log.logMsg(Log.MessageType.Warning, "HID: step time < 2mS, forced to [" + stepTime.ToString + "] mSec.")
             End If
             ' eventNr is cleared so the wait loop at the end of OnDataCollect does not block on a
             ' count left over from an earlier run.
             eventNr = 0
 
             tmrContinuousDataCollect.Interval = stepTime
-            Log.logMsg(0, "HID: set data collection interval [" + tmrContinuousDataCollect.Interval.ToString + "] mSec.")
+            Log.logMsg(Log.MessageType.Normal, "HID: set data collection interval [" + tmrContinuousDataCollect.Interval.ToString + "] mSec.")
             ' A busy flag left set by an earlier stopped cycle would otherwise make every tick
             ' exit at once.
             busy = False
 
             tmrContinuousDataCollect.Start()
-            Log.logMsg(1, "HID: enabled RX events.")
+            Log.logMsg(Log.MessageType.Incoming, "HID: enabled RX events.")
 
         End Sub
 
         Public Overrides Sub comStopContinuosRxData()
 
-            Log.logMsg(1, "HID: stop RX events")
+            Log.logMsg(Log.MessageType.Incoming, "HID: stop RX events")
 
             pauseRX()
-            Log.logMsg(1, "HID: disabled RX events.")
+            Log.logMsg(Log.MessageType.Incoming, "HID: disabled RX events.")
 
         End Sub
 
@@ -492,7 +492,7 @@ skip1:
                 deviceNotificationHandle = IntPtr.Zero
             End If
             myDeviceDetected = False
-            Log.logMsg(0, "HID: communications closed.")
+            Log.logMsg(Log.MessageType.Normal, "HID: communications closed.")
         End Sub
 
         Public Overrides Function comFindTheHid() As Boolean
@@ -556,7 +556,7 @@ skip1:
                                     ' Both the Vendor ID and Product ID match.
                                     myDeviceDetected = True
                                     myDevicePathName = Devicepath(i)
-                                    Log.logMsg(0, "HID: SWM unit board detected VID[" _
+                                    Log.logMsg(Log.MessageType.Normal, "HID: SWM unit board detected VID[" _
                                                    + Hex(&H4D8US).PadLeft(4, "0"c) + "] PID[" _
                                                    + Hex(&HFE00US).PadLeft(4, "0"c) + "][" _
                                                    + Hex(MyHid.DeviceAttributes.VersionNumber).PadLeft(4, "0"c) + "].")
@@ -568,7 +568,7 @@ skip1:
                                 End If
                             Else
                                 ' There was a problem in retrieving the information.
-                                Log.logMsg(4, "SerialHID.FindTheHid Error in filling HIDD_ATTRIBUTES structure.")
+                                Log.logMsg(Log.MessageType.Error, "SerialHID.FindTheHid Error in filling HIDD_ATTRIBUTES structure.")
                                 myDeviceDetected = False
                                 hidHandle.Close()
                             End If
@@ -622,8 +622,8 @@ skip1:
                             ' to access the device's Input and Output reports.
                             ' Applications can access a few Feature reports, however.
                             exclusiveAccess = True
-                            Log.logMsg(0, "HID: FindTheHid device is a system [" + hidUsage + "].")
-                            Log.logMsg(0, "HID: FindTheHid Applications can access Feature reports only.")
+                            Log.logMsg(Log.MessageType.Normal, "HID: FindTheHid device is a system [" + hidUsage + "].")
+                            Log.logMsg(Log.MessageType.Normal, "HID: FindTheHid Applications can access Feature reports only.")
                         Else
                             ' The device wasn't detected as a system or exclusive mouse, keyboard, or other HID.
                             If (MyHid.Capabilities.InputReportByteLength > 0) Then
@@ -643,11 +643,11 @@ skip1:
                         End If
                     End If
                 Else
-                    Log.logMsg(3, "HID: SWM unit board NOT FOUND.")
+                    Log.logMsg(Log.MessageType.Warning, "HID: SWM unit board NOT FOUND.")
                 End If
 
             Catch ex As Exception
-                Log.logMsg(4, "SerialHid.FindTheHid exception [" + ex.Message + "].")
+                Log.logMsg(Log.MessageType.Error, "SerialHid.FindTheHid exception [" + ex.Message + "].")
 
             End Try
 
@@ -679,22 +679,22 @@ skip1:
 
                     If success = False Then
                         'the board is not connected anymore
-                        Log.logMsg(4, "SerialHID.OnDataCollect ERROR [2] device not connected.")
+                        Log.logMsg(Log.MessageType.Error, "SerialHID.OnDataCollect ERROR [2] device not connected.")
                         GoTo onDataExit
                     End If
 
                     ' Report layout: index 0 is the report ID, index 1 must be ':', index 2 is the
                     ' record type (only 0 to 7 are accepted) and indexes 3 and 4 hold the count.
                     If comBuffer(1) <> Asc(":") Then
-                        Log.logMsg(3, "HID: collect data ERROR ':' not found received [" + Bytes_To_String2(comBuffer) + "].")
+                        Log.logMsg(Log.MessageType.Warning, "HID: collect data ERROR ':' not found received [" + Bytes_To_String2(comBuffer) + "].")
                     ElseIf comBuffer(2) > 7 Then
-                        Log.logMsg(3, "HID: collect data ERROR wrong record type [" + Bytes_To_String2(comBuffer) + "].")
+                        Log.logMsg(Log.MessageType.Warning, "HID: collect data ERROR wrong record type [" + Bytes_To_String2(comBuffer) + "].")
                     Else
                         ' A zero count stops polling. Its record holds no items, so its CR sits
                         ' at index 0 * 2 + 1 + 4 = 5.
                         If comBuffer(3) = 0 And comBuffer(4) = 0 Then 'all FS's
                             tmrContinuousDataCollect.Stop()
-                            Log.logMsg(0, "HID: forced stop.")
+                            Log.logMsg(Log.MessageType.Normal, "HID: forced stop.")
                             bytesNr = 1
                         Else
                             ' The record header gives a count in bytes 3 (low) and 4 (high), and
@@ -712,7 +712,7 @@ skip1:
                             Array.Copy(comBuffer, 1, comBufferRx, 0, bytesNr + 4)
                             myThreadCompleteHex(comBufferRx)
                         Else
-                            Log.logMsg(3, "HID: collect data ERROR CR not found [" + Bytes_To_String2(comBuffer) + "].")
+                            Log.logMsg(Log.MessageType.Warning, "HID: collect data ERROR CR not found [" + Bytes_To_String2(comBuffer) + "].")
                         End If
                     End If
 
@@ -721,13 +721,13 @@ skip1:
                     ' record does not stop the stream.
                     success = SendOutputReports(StrToByteArray(":" + Chr(13)))
                     If success = False Then
-                        Log.logMsg(4, "SerialHID.OnDataCollect ERROR [1] device not connected.")
+                        Log.logMsg(Log.MessageType.Error, "SerialHID.OnDataCollect ERROR [1] device not connected.")
                         GoTo onDataExit
                     End If
 
                 End If
             Catch ex As Exception
-                Log.logMsg(4, "SerialHID.OnDataCollect exception [" + ex.Message + "]")
+                Log.logMsg(Log.MessageType.Error, "SerialHID.OnDataCollect exception [" + ex.Message + "]")
             End Try
 
             'wait for GUI thread to process the event before setting new interrupt flags            
@@ -749,7 +749,7 @@ onDataExit:
             comBufferRx(2) = 0
             comBufferRx(3) = 0
             myThreadCompleteHex(comBufferRx)
-            Log.logMsg(4, "SerialHID.OnDataCollect [onDataExit] tmrContinousDataCollect stopped.")
+            Log.logMsg(Log.MessageType.Error, "SerialHID.OnDataCollect [onDataExit] tmrContinousDataCollect stopped.")
 
         End Sub
 
@@ -765,7 +765,7 @@ onDataExit:
                 Case 3
                     OnProcessingEventDataGenerator(Me, bufferRX)
                 Case Else
-                    Log.logMsg(3, "HID: wrong record type [" + Bytes_To_String2(bufferRX) + "].")
+                    Log.logMsg(Log.MessageType.Warning, "HID: wrong record type [" + Bytes_To_String2(bufferRX) + "].")
             End Select
 
         End Sub
@@ -811,7 +811,7 @@ onDataExit:
             ' The sync command is sent while a read is still blocked, so the board is
             ' resynchronized without closing the handle.
             success = SendOutputReports(StrToByteArray(":" + Chr(13)))
-            Log.logMsg(4, "SerialHID.OnReadTimeout CMD_SYNC sent")
+            Log.logMsg(Log.MessageType.Error, "SerialHID.OnReadTimeout CMD_SYNC sent")
 
         End Sub
 
@@ -832,31 +832,31 @@ onDataExit:
             ' Communications are closed before searching again, because comFindTheHid overwrites
             ' hidHandle and fileStreamdevicedata without closing the old ones.
             comCloseCommunications()
-            Log.logMsg(4, "SerialHID.OnWriteTimeout CloseCommunications")
+            Log.logMsg(Log.MessageType.Error, "SerialHID.OnWriteTimeout CloseCommunications")
 
             ' The search runs on the UI thread, which makes the connection window's handle for the
             ' device notifications there.
             uiContext.Send(Sub(state) success = comFindTheHid(), Nothing)
-            Log.logMsg(4, "SerialHID.OnWriteTimeout FindTheHid [" + success.ToString + "].")
+            Log.logMsg(Log.MessageType.Error, "SerialHID.OnWriteTimeout FindTheHid [" + success.ToString + "].")
 
             If success Then
                 ' The LED is set on the UI thread, where frmMain is the visible main window.
-                uiContext.Post(Sub(state) frmMain.setOnLineLed(2), Nothing)
+                uiContext.Post(Sub(state) frmMain.setOnLineLed(CommonFunctions.onLineStatus.onLine), Nothing)
                 ' Status 2 and LED value 2 mark the analyzer as online again after the reconnect.
-                connectForm.status = 2
-                Log.logMsg(4, "SerialHID.OnWriteTimeout set on line")
+                connectForm.status = CommonFunctions.onLineStatus.onLine
+                Log.logMsg(Log.MessageType.Error, "SerialHID.OnWriteTimeout set on line")
 
                 'if transfers are going on, we start trying to Poll stream
                 'this works even when we are connected and transmitting
                 SendOutputReports(StrToByteArray(":" + Chr(13)))
                 ' After a successful reopen, a sync command restarts any poll stream that was in
                 ' progress when the write stalled.
-                Log.logMsg(4, "SerialHID.OnWriteTimeout CMD_SYNC sent")
+                Log.logMsg(Log.MessageType.Error, "SerialHID.OnWriteTimeout CMD_SYNC sent")
 
             Else
                 'we have to communicate the connection is lost
                 OnProcessingConnectionLost(Me, "HID OnWriteTimeout")
-                Log.logMsg(4, "SerialHID.OnWriteTimeout connectionLost event issued")
+                Log.logMsg(Log.MessageType.Error, "SerialHID.OnWriteTimeout connectionLost event issued")
 
             End If
 
