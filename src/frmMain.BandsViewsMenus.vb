@@ -175,7 +175,7 @@ Partial Public Class frmMain
 
     Private Sub tcSweep_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tcSweep.SelectedIndexChanged
         logTitle("Select Tab")
-        logMsg(0, "MAIN: select view: " & tcSweep.SelectedTab.Text & ".")
+        logMsg(Log.MessageType.Normal, "MAIN: select view: " & tcSweep.SelectedTab.Text & ".")
 
         ' The tab Tag must be exactly "SWR", "MULTISCAN" or "GENCW". Any other tag leaves
         ' activePanel unchanged. The generator view is not refreshed as a sweep panel.
@@ -322,7 +322,7 @@ Partial Public Class frmMain
             ' Mono starts a file only when it is executable; the desktop's opener shows the PDF.
             If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & strPDFName & """") Else Process.Start(strPDFName)
         Else
-            logMsg(3, "User Manual not found." & vbNewLine & "[" & strPDFName & "]")
+            logMsg(Log.MessageType.Warning, "User Manual not found." & vbNewLine & "[" & strPDFName & "]")
             MsgBox("User Manual not found." & vbNewLine & "Please rename the User Manual to [SWR Analyzer Guide.pdf] and" & vbCr & "copy the file to [" & Application.StartupPath & "\].", MsgBoxStyle.Exclamation, "SWR Analyzer")
         End If
     End Sub
@@ -335,7 +335,7 @@ Partial Public Class frmMain
             ' Mono starts a file only when it is executable; the desktop's opener shows the PDF.
             If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & strPDFName & """") Else Process.Start(strPDFName)
         Else
-            logMsg(3, "What Is New not found." & vbNewLine & "[" & strPDFName & "]")
+            logMsg(Log.MessageType.Warning, "What Is New not found." & vbNewLine & "[" & strPDFName & "]")
             MsgBox("'What Is New' not found." & vbNewLine & "[" & strPDFName & "]", MsgBoxStyle.Exclamation, "SWR Analyzer")
         End If
     End Sub
@@ -422,7 +422,7 @@ Partial Public Class frmMain
                 ' so MyDocuments only applies to a relative name.
                 fullPath = System.IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.MyDocuments, SaveFileDialog1.FileName)
             Catch ex As Exception
-                logMsg(4, "frmMain.tsmExportGraph_Click exception 2: [" & ex.Message & "].")
+                logMsg(Log.MessageType.Error, "frmMain.tsmExportGraph_Click exception 2: [" & ex.Message & "].")
                 Exit Sub
             End Try
 
@@ -536,12 +536,12 @@ Partial Public Class frmMain
 
         ' All four tables, the SWR table 0 and the multi-scan tables 1 to 3, are converted, so
         ' every stored scan stays in the new scale.
-        For k = 0 To 3
+        For k = 0 To DATA_TABLE_NR
             dataTable(k).convertScale(myScale)
         Next k
 
         myCurrentScale = CShort(myScale)
-        logMsg(0, "Scale changed to: " & myScale.ToString)
+        logMsg(Log.MessageType.Normal, "Scale changed to: " & myScale.ToString)
     End Sub
 
 #End Region

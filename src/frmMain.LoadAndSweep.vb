@@ -46,8 +46,8 @@ Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventA
     Me.Enabled = True
 
     initGlobal()
-    Call logMsg(0, "MAIN: frequency steps: [" + maxCampioniFreq.ToString + "].")
-    Call logMsg(0, "MAIN: DDS power down [" + CBool(reg.registryRead("DDS", "PowerDown", True)).ToString + "].")
+    Call logMsg(Log.MessageType.Normal, "MAIN: frequency steps: [" + maxCampioniFreq.ToString + "].")
+    Call logMsg(Log.MessageType.Normal, "MAIN: DDS power down [" + CBool(reg.registryRead("DDS", "PowerDown", True)).ToString + "].")
 
     lblStepNumber.Text = CStr(myStepNumber)
     nudStepTime.Minimum = reg.registryRead("DDS", "StepTimeMin", 10)
@@ -148,7 +148,7 @@ Private Sub connectionOff(ByVal sender As Object, ByVal status As String)
     pbSwr1.Text = ""
     Call setOnLine(False)
     enableMenu(True)
-    Call logMsg(4, "frmMain.connectionOff [" + status + "] connection lost.")
+    Call logMsg(Log.MessageType.Error, "frmMain.connectionOff [" + status + "] connection lost.")
     ' Setting runStatus to 1 also ends the one-shot wait loop.
     runStatus = runningStatus.DoNothing
 
@@ -270,14 +270,14 @@ Private Sub updateVoltDb(ByVal sender As Object, ByVal bufferRX() As Byte)
     ' Bytes 2 and 3 are read before the length check, so every frame must hold at least 4 bytes. A
     ' zero in both bytes means the unit has stopped.
     If bufferRX(2) = 0 And bufferRX(3) = 0 Then
-        Call logMsg(0, "GEN: forced OFF.")
+        Call logMsg(Log.MessageType.Normal, "GEN: forced OFF.")
         sweepLedOn(False)
         runStatus = runningStatus.DoNothing
         Exit Sub
     End If
     runStatus = runningStatus.Sweeping
     If bufferRX.GetLength(0) <> 11 Then
-        Call logMsg(4, "frmMain.updateVoltDb ERROR 1 updating V/dB [" + sender.ToString + _
+        Call logMsg(Log.MessageType.Error, "frmMain.updateVoltDb ERROR 1 updating V/dB [" + sender.ToString + _
         "] wrong buffer lenght=" + bufferRX.GetLength(0).ToString + ".")
         frmConnectAnalyzer.sendCMD(":10000000001" & vbCr)
         Exit Sub
@@ -300,7 +300,7 @@ Private Sub updateVoltDb(ByVal sender As Object, ByVal bufferRX() As Byte)
         Try
             bandValue = Convert.ToDouble(readVal.yStr1) * 10
         Catch ex As Exception
-            Call logMsg(4, "frmMain.updateVoltDb ERROR 2 [" + ex.Message + "].")
+            Call logMsg(Log.MessageType.Error, "frmMain.updateVoltDb ERROR 2 [" + ex.Message + "].")
         End Try
     End If
     pbSwr1.Text = "SWR " + readVal.yStr1
@@ -320,7 +320,7 @@ End Sub
 
 Private Sub updateWobbler(ByVal sender As Object, ByVal bufferRX() As Byte)
     If bufferRX(2) = 0 And bufferRX(3) = 0 Then
-        Call logMsg(0, "WOB: forced Sweep OFF.")
+        Call logMsg(Log.MessageType.Normal, "WOB: forced Sweep OFF.")
         sweepLedOn(False)
         btnStartStop.Text = "Start"
         runStatus = runningStatus.DoNothing
@@ -332,13 +332,13 @@ Private Sub updateWobbler(ByVal sender As Object, ByVal bufferRX() As Byte)
     End If
     'Se non ricevo l'intero buffer
     If bufferRX.GetLength(0) <> (maxCampioniFreq * 2 + 5) Then
-        Call logMsg(4, "frmMain.updateWobbler wrong buffer lenght [" + bufferRX.GetLength(0).ToString + "].")
+        Call logMsg(Log.MessageType.Error, "frmMain.updateWobbler wrong buffer lenght [" + bufferRX.GetLength(0).ToString + "].")
         frmConnectAnalyzer.sendCMD(":10000000000" & vbCr)
         Exit Sub
     End If
     'sync tra Startfrequency e step
     If Not frmConnectAnalyzer.sendCMD(":" & vbCr) Then
-        Call logMsg(4, "frmMain.updateWobbler sendCMD(CMD_SYNC) NOT sent.")
+        Call logMsg(Log.MessageType.Error, "frmMain.updateWobbler sendCMD(CMD_SYNC) NOT sent.")
     End If
     Call dataTable(scanNumber).updateTable(myCurrentScale, myStartFrequency, myStepFrequency, bufferRX)
     ' Pending window messages run here, before the redraw. Other handlers can therefore run in the
@@ -357,7 +357,7 @@ Private Sub updateWobblerSingleRow(ByVal sender As Object, ByVal bufferRX() As B
         runStatus = runningStatus.DoNothing
         Call allVisible()
         setDDSFrequency(twsStart.value)
-        Call logMsg(0, "WOB: forced Sweep OFF.")
+        Call logMsg(Log.MessageType.Normal, "WOB: forced Sweep OFF.")
         ' eventNr is never lowered below 0 on this path.
         If eventNr > 0 Then eventNr -= 1
         dataTable(scanNumber).lastRow = 0
@@ -365,7 +365,7 @@ Private Sub updateWobblerSingleRow(ByVal sender As Object, ByVal bufferRX() As B
     End If
     'Se non ricevo l'intero buffer
     If bufferRX.GetLength(0) <> (2 * 5 + 1) Then
-        Call logMsg(4, "frmMain.updateWobblerSingleRow wrong buffer lenght [" + bufferRX.GetLength(0).ToString + "].")
+        Call logMsg(Log.MessageType.Error, "frmMain.updateWobblerSingleRow wrong buffer lenght [" + bufferRX.GetLength(0).ToString + "].")
         frmConnectAnalyzer.sendCMD(":10000000000" & vbCr)
         Exit Sub
     End If
@@ -389,7 +389,7 @@ Private Sub btnStartStop_Click(ByVal sender As System.Object, ByVal e As System.
         prepareToRun()
         Select Case myFlagView
             Case viewMode.Swr, viewMode.MultiSwr 'SWR
-                Call logMsg(0, "SWR: begin START sweeping.")
+                Call logMsg(Log.MessageType.Normal, "SWR: begin START sweeping.")
                 enableMenu(False)
                 runStatus = runningStatus.Sweeping
                 sweepLedOn(True)
@@ -406,11 +406,11 @@ Private Sub btnStartStop_Click(ByVal sender As System.Object, ByVal e As System.
                 frmConnectAnalyzer.sendCMD(":15" + Format(myStepTime, "000000000") + vbCr)
                 frmConnectAnalyzer.sendCMD(":01" & vbCr)
                 frmConnectAnalyzer.startContinuosRxData(myStepTime)
-                Call logMsg(0, "SWR: done START sweeping.")
+                Call logMsg(Log.MessageType.Normal, "SWR: done START sweeping.")
             Case viewMode.GenCw 'GENERATOR
-                Call logMsg(5, "SWR GENERATOR: START button is disabled.")
+                Call logMsg(Log.MessageType.FatalError, "SWR GENERATOR: START button is disabled.")
             Case Else
-                Call logMsg(5, "MAIN: START button wrong view: " + myFlagView.ToString + ".")
+                Call logMsg(Log.MessageType.FatalError, "MAIN: START button wrong view: " + myFlagView.ToString + ".")
         End Select
         Call logTitle("Start swepping executed")
     Else
@@ -420,7 +420,7 @@ Private Sub btnStartStop_Click(ByVal sender As System.Object, ByVal e As System.
         btnOneShot.Enabled = False
         Select Case myFlagView
             Case viewMode.Swr, viewMode.MultiSwr 'SWR
-                Call logMsg(0, "SWR: STOP sweeping.")
+                Call logMsg(Log.MessageType.Normal, "SWR: STOP sweeping.")
                 frmConnectAnalyzer.sendCMD(":02" & vbCr)
                 ' A one-shot run (runStatus 3) only receives ":02". Reception is neither
                 ' synchronised nor stopped here.
@@ -430,9 +430,9 @@ Private Sub btnStartStop_Click(ByVal sender As System.Object, ByVal e As System.
                 End If
                 runStatus = runningStatus.DoNothing
             Case viewMode.GenCw 'GENERATOR
-                Call logMsg(5, "SWR GENERATOR: STOP button is disabled.")
+                Call logMsg(Log.MessageType.FatalError, "SWR GENERATOR: STOP button is disabled.")
             Case Else
-                Call logMsg(5, "MAIN: STOP button wrong view: " + myFlagView.ToString + ".")
+                Call logMsg(Log.MessageType.FatalError, "MAIN: STOP button wrong view: " + myFlagView.ToString + ".")
         End Select
         btnStartStop.Text = "Start"
         Call allVisible()
@@ -467,7 +467,7 @@ Private Sub btnOneShot_Click(ByVal sender As System.Object, ByVal e As System.Ev
     prepareToRun()
     Select Case myFlagView
         Case viewMode.Swr, viewMode.MultiSwr 'SWR
-            Call logMsg(0, "SWR: begin START One Shot sweep.")
+            Call logMsg(Log.MessageType.Normal, "SWR: begin START One Shot sweep.")
             enableMenu(False)
             sweepLedOn(True)
             btnStartStop.Text = "Stop"
@@ -487,11 +487,11 @@ Private Sub btnOneShot_Click(ByVal sender As System.Object, ByVal e As System.Ev
             Do
                 Call Application.DoEvents()
             Loop While runStatus <> runningStatus.DoNothing
-            Call logMsg(0, "SWR: OneShot executed.")
+            Call logMsg(Log.MessageType.Normal, "SWR: OneShot executed.")
         Case viewMode.GenCw 'GENERATOR
-            Call logMsg(5, "SWR GENERATOR: ONE SHOT button is disabled.")
+            Call logMsg(Log.MessageType.FatalError, "SWR GENERATOR: ONE SHOT button is disabled.")
         Case Else
-            Call logMsg(5, "MAIN: ONE SHOT button wrong view: " + myFlagView.ToString + ".")
+            Call logMsg(Log.MessageType.FatalError, "MAIN: ONE SHOT button wrong view: " + myFlagView.ToString + ".")
     End Select
     enableFrequencyChange()
     enableScanParameters()
@@ -589,12 +589,12 @@ Private Sub btnNoiseFilter_Click(ByVal sender As System.Object, ByVal e As Syste
         ' With the filter off, 5 is sent, not 0.
         myNoiseFilter = 5
         btnNoiseFilter.Text = "NF off"
-        Call logMsg(0, "WOB: Noise filter OFF [" + myNoiseFilter.ToString + "].")
+        Call logMsg(Log.MessageType.Normal, "WOB: Noise filter OFF [" + myNoiseFilter.ToString + "].")
     Else
         btnNoiseFilter.FlatStyle = FlatStyle.Flat
         myNoiseFilter = reg.registryRead("ReturnLoss", "NoiseFilter", 100)
         btnNoiseFilter.Text = "NF ON"
-        Call logMsg(0, "WOB: Noise filter ON [" + myNoiseFilter.ToString + "].")
+        Call logMsg(Log.MessageType.Normal, "WOB: Noise filter ON [" + myNoiseFilter.ToString + "].")
     End If
     If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
         frmConnectAnalyzer.sendCMD(":32" + Format(myNoiseFilter, "000000000") + vbCr)

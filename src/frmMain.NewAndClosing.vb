@@ -45,12 +45,12 @@ Partial Public Class frmMain
         Dim i As Integer
         ' All four tables (indices 0 to 3) start with the same start frequency, step and step
         ' count.
-        For i = 0 To 3
-            CommonFunctions.dataTable(i) = New scanData(CInt(myStartFrequency), CInt(myStepFrequency), CInt(myStepNumber), 3)
+        For i = 0 To DATA_TABLE_NR
+            CommonFunctions.dataTable(i) = New scanData(CInt(myStartFrequency), CInt(myStepFrequency), CInt(myStepNumber), CommonFunctions.ScaleMode.Swr)
         Next
 
         Dim j As Integer
-        For j = 0 To 3
+        For j = 0 To DATA_TABLE_NR
             ' Every table gets the same scale, with 30 and -1 passed to registryRead as the
             ' defaults.
             CommonFunctions.dataTable(j).fondoScalaDb = CInt(reg.registryRead("Scale", "SWRScaleMax", 30))
@@ -70,8 +70,8 @@ Partial Public Class frmMain
 
         Log.logTitle("SWR Analyzer program exit.")
         ' Logged before any state changes, so the log shows what closing found.
-        Log.logMsg(0, "SWR: onLineStatus  :[" + frmConnectAnalyzer.status.ToString + "].")
-        Log.logMsg(0, "SWR: runningStatus :[" + runStatus.ToString + "].")
+        Log.logMsg(Log.MessageType.Normal, "SWR: onLineStatus  :[" + frmConnectAnalyzer.status.ToString + "].")
+        Log.logMsg(Log.MessageType.Normal, "SWR: runningStatus :[" + runStatus.ToString + "].")
 
 
         ' *** SE STATUS == 2 SI CHIUDE IL MODEM E L'ANALISI VIENE FERMATA
@@ -126,7 +126,7 @@ Partial Public Class frmMain
 
         If (Log.flagDebug) Then
 
-            Log.logMsg(0, "DELAY 2 sec.")
+            Log.logMsg(Log.MessageType.Normal, "DELAY 2 sec.")
             ' Runs only with debug logging on, before the log form is closed.
             Threading.Thread.Sleep(1000)
 

@@ -16,7 +16,7 @@ Partial Public Class frmMain
             ' scan speed - step time in mSec
             myStepTime = CSng(nudStepTime.Value)
             ' Expert step frequency is entered in kHz, so 2.5 becomes 2500 Hz.
-            Log.logMsg(0, "SWR: EXPERT mode.")
+            Log.logMsg(Log.MessageType.Normal, "SWR: EXPERT mode.")
         Else  ' STANDARD scan mode
             ' set step number to highest value for best resolution
             myStepNumber = maxCampioniFreq
@@ -27,7 +27,7 @@ Partial Public Class frmMain
             ' Step frequency is (stop - start) / maxCampioniFreq rounded to whole Hz; e.g.
             ' 1,000,000 to 30,000,000 Hz over 400 steps gives 72,500 Hz. StepTimeMin falls back to
             ' 10 ms when it is not in the registry.
-            Log.logMsg(0, "SWR: MIN single step time [" & Format(myStepTime, "#0.0") & "] mSec.")
+            Log.logMsg(Log.MessageType.Normal, "SWR: MIN single step time [" & Format(myStepTime, "#0.0") & "] mSec.")
             ' define the scan speed with step time
             Dim selSpeed As String = ""
             ' The speed multiplies the minimum step time by 1, 2, 8 or 16; with 10 ms that is 10,
@@ -47,13 +47,13 @@ Partial Public Class frmMain
             End If
             ' The value must lie within the control's Minimum..Maximum, or NumericUpDown throws.
             nudStepTime.Value = myStepTime
-            Log.logMsg(0, "SWR: STANDARD mode, selection: [" & selSpeed & "].")
+            Log.logMsg(Log.MessageType.Normal, "SWR: STANDARD mode, selection: [" & selSpeed & "].")
         End If
-        Log.logMsg(0, "SWR: frequency step: [" & myStepFrequency.ToString & "].")
-        Log.logMsg(0, "SWR: step number: [" & myStepNumber.ToString & "].")
-        Log.logMsg(0, "SWR: step time: [" & Format(myStepTime, "#0.0") & "] mSec.")
+        Log.logMsg(Log.MessageType.Normal, "SWR: frequency step: [" & myStepFrequency.ToString & "].")
+        Log.logMsg(Log.MessageType.Normal, "SWR: step number: [" & myStepNumber.ToString & "].")
+        Log.logMsg(Log.MessageType.Normal, "SWR: step time: [" & Format(myStepTime, "#0.0") & "] mSec.")
         myStepTime = myStepTime - 0
-        Log.logMsg(3, "SWR: step time adjusted to [" & Format(myStepTime, "#0.0") & "] mSec.")
+        Log.logMsg(Log.MessageType.Warning, "SWR: step time adjusted to [" & Format(myStepTime, "#0.0") & "] mSec.")
 
         Return 0
     End Function
@@ -95,7 +95,7 @@ Partial Public Class frmMain
     Private Sub pleaseCalibrate()
         Dim isCalibrated As Boolean = CBool(reg.registryRead("ReturnLoss", "Calibrate", False))
         If Not isCalibrated Then
-            Log.logMsg(3, "MAIN: Analyzer NOT calibrated.")
+            Log.logMsg(Log.MessageType.Warning, "MAIN: Analyzer NOT calibrated.")
             Beep()
             MsgBox("Please calibrate.", MsgBoxStyle.Critical)
         End If
@@ -165,19 +165,19 @@ Partial Public Class frmMain
         ' then PIC32 program defines the frequency evalutating step by step
         prepareToRun()
 
-        Log.logMsg(0, "TEST: Start frequency: [" & Format(myStartFrequency, "###,###,##0") & "] Hz.")
-        Log.logMsg(0, "TEST: Stop  frequency: [" & Format(myStopFrequency, "###,###,##0") & "] Hz.")
-        Log.logMsg(0, "TEST: STEP frequency: [" & Format(myStepFrequency, "###,###,##0") & "] Hz.")
-        Log.logMsg(0, "TEST: STEP number: [" & Format(myStepNumber, "###,###,##0") & "].")
+        Log.logMsg(Log.MessageType.Normal, "TEST: Start frequency: [" & Format(myStartFrequency, "###,###,##0") & "] Hz.")
+        Log.logMsg(Log.MessageType.Normal, "TEST: Stop  frequency: [" & Format(myStopFrequency, "###,###,##0") & "] Hz.")
+        Log.logMsg(Log.MessageType.Normal, "TEST: STEP frequency: [" & Format(myStepFrequency, "###,###,##0") & "] Hz.")
+        Log.logMsg(Log.MessageType.Normal, "TEST: STEP number: [" & Format(myStepNumber, "###,###,##0") & "].")
 
         Dim strMode As String
         ' This overwrites the form field myStepTime with 1 ms, so the speed radio buttons and
         ' expert settings are ignored for this run.
         If maxSpeed Then
             strMode = "Scan mode: Evaluate MIN step time."
-            Log.logMsg(3, "TEST: " & strMode)
+            Log.logMsg(Log.MessageType.Warning, "TEST: " & strMode)
             myStepTime = 1
-            Log.logMsg(3, "TEST: Single step time forced to: [" & Format(myStepTime, "#0.0") & "] mSec.")
+            Log.logMsg(Log.MessageType.Warning, "TEST: Single step time forced to: [" & Format(myStepTime, "#0.0") & "] mSec.")
         Else  'rilievo tempo effettivo impostato secondo i settaggi correnti
             If gbScanExpert.Visible Then
                 strMode = "Scan mode: EXPERT."
@@ -193,15 +193,15 @@ Partial Public Class frmMain
                     strMode &= "VERY SLOW."
                 End If
             End If
-            Log.logMsg(3, "TEST: " & strMode)
+            Log.logMsg(Log.MessageType.Warning, "TEST: " & strMode)
             ' Example: a 20 ms step over 401 steps gives 20 * 401 / 1000 = 8.0 s of expected cycle
             ' time, before GUI and USB overhead.
             strMode &= vbCrLf & "Scan cycle time: " & Format(myStepTime * myStepNumber / 1000, "#0.0") &
                     " Sec." & vbCrLf & "Step selected time: " & Format(myStepTime + 0, "#0.0") & " mSec."
-            Log.logMsg(0, "TEST: Scan cycle time: [" & lblScanTime.Text & "] Sec.")
-            Log.logMsg(3, "TEST: Single step selected time: [" & Format(myStepTime, "#0.0") & "] mSec.")
+            Log.logMsg(Log.MessageType.Normal, "TEST: Scan cycle time: [" & lblScanTime.Text & "] Sec.")
+            Log.logMsg(Log.MessageType.Warning, "TEST: Single step selected time: [" & Format(myStepTime, "#0.0") & "] mSec.")
         End If
-        Log.logMsg(0, "TEST: START test.")
+        Log.logMsg(Log.MessageType.Normal, "TEST: START test.")
         'SWEEP SETTINGS -- imposta la nuova frequenza da valutare ---------------
         'disabilita lo spegnimento automatico del rx
         frmConnectAnalyzer.sendCMD(":10000000000" & vbCr)
@@ -255,10 +255,10 @@ Partial Public Class frmMain
         btnStartStop.Focus()
 
         ' calcolo del tempo scan
-        Log.logMsg(0, "TEST: Scan cycle measured time: [" & Format((sw.ElapsedMilliseconds / 1000), "#0.0") & "] Sec.")
+        Log.logMsg(Log.MessageType.Normal, "TEST: Scan cycle measured time: [" & Format((sw.ElapsedMilliseconds / 1000), "#0.0") & "] Sec.")
         ' Floating-point division: a zero step count gives Infinity in the text instead of an
         ' exception.
-        Log.logMsg(3, "TEST: Single step measured time: [" & Format((sw.ElapsedMilliseconds / myStepNumber), "#0.0") & "] mSec.")
+        Log.logMsg(Log.MessageType.Warning, "TEST: Single step measured time: [" & Format((sw.ElapsedMilliseconds / myStepNumber), "#0.0") & "] mSec.")
 
         Log.logTitle("Scan Time TEST executed.")
         myMsg = "Start frequency: " & Format(myStartFrequency, "###,###,##0") & " Hz" & vbCrLf &
@@ -277,7 +277,7 @@ Partial Public Class frmMain
     ''' which bounds the wait by the timer interval.
     ''' </summary>
     Public Sub syncronize()
-        Log.logMsg(0, "MAIN: syncronize runningStatus.DoNothing.")
+        Log.logMsg(Log.MessageType.Normal, "MAIN: syncronize runningStatus.DoNothing.")
         tmrSync.Start()
         Do
             Application.DoEvents()
@@ -285,7 +285,7 @@ Partial Public Class frmMain
         tmrSync.Stop()
     End Sub
     Private Sub restoreView()
-        Log.logMsg(0, "MAIN: restart view.")
+        Log.logMsg(Log.MessageType.Normal, "MAIN: restart view.")
         ' set power down or delete it from options frmMain
         frmConnectAnalyzer.sendCMD(":11000000000" & vbCr)
         ' switch-off rf generator / restore frequency 
@@ -330,7 +330,7 @@ Partial Public Class frmMain
         ' release.
         tmrSync.Stop()
         runStatus = runningStatus.DoNothing
-        Log.logMsg(3, "MAIN: syncronize FORCED runningStatus.DoNothing.")
+        Log.logMsg(Log.MessageType.Warning, "MAIN: syncronize FORCED runningStatus.DoNothing.")
     End Sub
 
 
@@ -453,19 +453,19 @@ Partial Public Class frmMain
                     ' added to or removed from the system.
                     If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.offLine Then
                         ' not connected: try to connect the unit
-                        Log.logMsg(0, "MAIN: SWRA unit board searching...")
+                        Log.logMsg(Log.MessageType.Normal, "MAIN: SWRA unit board searching...")
                         ' Status 0 is treated as not connected and 2 as connected. A failed
                         ' attempt marks the form offline.
                         frmConnectAnalyzer.tryToConnect()
                         If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
                             setOnLine(True)
-                            Log.logMsg(0, "MAIN: force to restore view.")
+                            Log.logMsg(Log.MessageType.Normal, "MAIN: force to restore view.")
                             restoreView()
                             Log.logTitle("Restore Connection executed")
                             Exit Sub
                         End If
                         setOnLine(False)
-                        Log.logMsg(4, "frmMain.WndProc SWRA Connection failed")
+                        Log.logMsg(Log.MessageType.Error, "frmMain.WndProc SWRA Connection failed")
                         Exit Sub
                     End If
                     ' The attachment check runs only when the connected port is "BT0"; any other
@@ -480,10 +480,10 @@ Partial Public Class frmMain
                         Exit Sub
                     End If
                 Else
-                    Log.logMsg(4, "frmMain.WndProc unmanaged m.WParam: [" & m.WParam.ToInt32.ToString & "].")
+                    Log.logMsg(Log.MessageType.Error, "frmMain.WndProc unmanaged m.WParam: [" & m.WParam.ToInt32.ToString & "].")
                 End If
             Catch ex As Exception
-                Log.logMsg(4, "frmMain.WndProc exception: [" & ex.Message & "].")
+                Log.logMsg(Log.MessageType.Error, "frmMain.WndProc exception: [" & ex.Message & "].")
                 DisplayException(Me.Name, ex)
                 Throw
             End Try

@@ -19,7 +19,7 @@ Partial Public Class frmMain
         fondoScalaVolt = reg.registryRead("Scale", "VoltScaleMax", 2500) / 1000
         DDSminFreq = reg.registryRead("DDS", "FreqMin", 1000000)
         DDSMaxFreq = reg.registryRead("DDS", "FreqMax", 35000000)
-        myStepNumber = reg.registryRead("DDS", "SampleNr", 600)
+        myStepNumber = reg.registryRead("DDS", "SampleNr", MAXCAMPIONI_DEFAULT)
         maxCampioniFreq = myStepNumber
         '---------------------------------------------------
         '----- read old settings and apply limits
@@ -111,12 +111,12 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub initializeTables()
         dataTable(0).convertScale(PanelSWR1.scaleType)
-        Log.logMsg(0, "MAIN: SWR1 scale initialized to: [" & PanelSWR1.scaleType.ToString & "].")
+        Log.logMsg(Log.MessageType.Normal, "MAIN: SWR1 scale initialized to: [" & PanelSWR1.scaleType.ToString & "].")
         '--- initalize table 2,3,4
         For i As Integer = 1 To 3
             dataTable(i).convertScale(PanelSWR2.scaleType)
         Next i
-        Log.logMsg(0, "MAIN: SWR2 scale initialized to: [" & PanelSWR1.scaleType.ToString & "].")
+        Log.logMsg(Log.MessageType.Normal, "MAIN: SWR2 scale initialized to: [" & PanelSWR1.scaleType.ToString & "].")
     End Sub
     Private Sub configureTabs()
         '--- section to enable the last TAB selected
@@ -157,7 +157,7 @@ Partial Public Class frmMain
             ' at least one row.
             myrow = dataTable(scanNumber).sweepTable.Rows(frmMarker.nudX1.Value)
         Catch ex As Exception
-            Log.logMsg(3, "frmMain.inizialize marker X1, row[" & frmMarker.nudX1.Value.ToString & "] not found set to 0.")
+            Log.logMsg(Log.MessageType.Warning, "frmMain.inizialize marker X1, row[" & frmMarker.nudX1.Value.ToString & "] not found set to 0.")
             frmMarker.nudX1.Value = 0
             myrow = dataTable(scanNumber).sweepTable.Rows(0)
         End Try
@@ -178,7 +178,7 @@ Partial Public Class frmMain
         Try
             myrow = dataTable(scanNumber).sweepTable.Rows(frmMarker.nudX2.Value)
         Catch ex As Exception
-            Log.logMsg(3, "frmMain.inizialize marker X2, row[" & frmMarker.nudX2.Value.ToString & "] not found set to 0.")
+            Log.logMsg(Log.MessageType.Warning, "frmMain.inizialize marker X2, row[" & frmMarker.nudX2.Value.ToString & "] not found set to 0.")
             frmMarker.nudX2.Value = 0
             myrow = dataTable(scanNumber).sweepTable.Rows(0)
         End Try
@@ -359,7 +359,7 @@ Partial Public Class frmMain
 
         If reg.registryRead("DDS", "PowerDown", True) Then
             '----Turn OFF DDS
-            Log.logMsg(0, "SWR: set DDS power down ON.")
+            Log.logMsg(Log.MessageType.Normal, "SWR: set DDS power down ON.")
             frmConnectAnalyzer.sendCMD(":11000000000" & vbCr)
         Else
             '----Write new frequency to DDS
@@ -372,44 +372,44 @@ Partial Public Class frmMain
         gbSwrBands.Enabled = True
     End Sub
     Private Sub enableSwr()
-        Log.logMsg(0, "SWR: enable Swr")
+        Log.logMsg(Log.MessageType.Normal, "SWR: enable Swr")
         If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
             ' Leaving generator view stops the data stream and waits for sync before the mode
             ' command is sent. A running sweep or one-shot (runStatus 2 or 3) is stopped through
             ' the Start/Stop handler instead.
             If myFlagView = viewMode.GenCw Then
                 '--- this code is needed because a swrReverseMode select the generator
-                Log.logMsg(0, "SWR: stop receiving data from Generator.")
+                Log.logMsg(Log.MessageType.Normal, "SWR: stop receiving data from Generator.")
                 frmConnectAnalyzer.sendCMD(":02" & vbCr)
                 syncronize()
                 frmConnectAnalyzer.sendCMD(":10000000000" & vbCr)
             ElseIf (runStatus = runningStatus.Sweeping) Or (runStatus = runningStatus.SweepingOneShot) Then
                 '-- sweep in progress, simulate a click to button stop
-                Log.logMsg(0, "SWR: Simulate button STOP click.")
+                Log.logMsg(Log.MessageType.Normal, "SWR: Simulate button STOP click.")
                 btnStartStop_Click(Me, Nothing)
             End If
             '--- send the start frequency
             setDDSFrequency(twsStart.value)
         Else
-            Log.logMsg(0, "SWR: offline")
+            Log.logMsg(Log.MessageType.Normal, "SWR: offline")
         End If
     End Sub
     Private Sub enableSwrMulti()
-        Log.logMsg(0, "SCAN: enable MultiScan")
+        Log.logMsg(Log.MessageType.Normal, "SCAN: enable MultiScan")
         If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
             If myFlagView = viewMode.GenCw Then
                 frmConnectAnalyzer.sendCMD(":02" & vbCr)
-                Log.logMsg(0, "SCAN: stop receiving data from Generator.")
+                Log.logMsg(Log.MessageType.Normal, "SCAN: stop receiving data from Generator.")
                 syncronize()
                 frmConnectAnalyzer.sendCMD(":10000000000" & vbCr)
             ElseIf (runStatus = runningStatus.Sweeping) Or (runStatus = runningStatus.SweepingOneShot) Then
                 '-- sweep in progress, simulate a click to button stop
-                Log.logMsg(0, "SCAN: simulate button STOP click.")
+                Log.logMsg(Log.MessageType.Normal, "SCAN: simulate button STOP click.")
                 btnStartStop_Click(Me, Nothing)
             End If
             setDDSFrequency(twsStart.value)
         Else
-            Log.logMsg(0, "SCAN: offline")
+            Log.logMsg(Log.MessageType.Normal, "SCAN: offline")
         End If
     End Sub
 
@@ -418,14 +418,14 @@ Partial Public Class frmMain
     ''' and a one-shot waits once.
     ''' </summary>
     Private Sub enableRfGenerator()
-        Log.logMsg(0, "GEN: enable RF Generator")
+        Log.logMsg(Log.MessageType.Normal, "GEN: enable RF Generator")
         If frmConnectAnalyzer.status = CommonFunctions.onLineStatus.onLine Then
             If runStatus <> runningStatus.DoNothing Then
                 frmConnectAnalyzer.sendCMD(":02" & vbCr)
                 If runStatus = runningStatus.SweepingOneShot Then
-                    Log.logMsg(0, "GEN: STOP oneshot sweeping.")
+                    Log.logMsg(Log.MessageType.Normal, "GEN: STOP oneshot sweeping.")
                 Else
-                    Log.logMsg(0, "GEN: STOP sweeping.")
+                    Log.logMsg(Log.MessageType.Normal, "GEN: STOP sweeping.")
                     syncronize()
                 End If
                 syncronize()
@@ -438,9 +438,9 @@ Partial Public Class frmMain
             frmConnectAnalyzer.sendCMD(":13000000000" & vbCr)
             frmConnectAnalyzer.sendCMD(":01" & vbCr)
             frmConnectAnalyzer.startContinuosRxData(100)
-            Log.logMsg(0, "GEN: generator enabled, receiving data enabled.")
+            Log.logMsg(Log.MessageType.Normal, "GEN: generator enabled, receiving data enabled.")
         Else
-            Log.logMsg(3, "GEN: offline.")
+            Log.logMsg(Log.MessageType.Warning, "GEN: offline.")
         End If
     End Sub
 
@@ -482,8 +482,8 @@ Partial Public Class frmMain
             tbMultiScan31.Text = ""
 
             ' All four tables share one frequency grid so the traces stay comparable.
-            For i As Integer = 0 To 3
-                dataTable(i).regenerateTable(myStartFrequency, myStepFrequency, myStepNumber, 3)
+            For i As Integer = 0 To DATA_TABLE_NR
+                dataTable(i).regenerateTable(myStartFrequency, myStepFrequency, myStepNumber, CommonFunctions.ScaleMode.Swr)
             Next i
             PanelSWR1.refreshScale()
             PanelSWR2.refreshScale()
