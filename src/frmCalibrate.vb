@@ -43,9 +43,9 @@ Public Class frmCalibrate
 
         ' The application restarts even when the values were not saved.
         If Not saveSlopeOffset() Then
-            Log.logMsg(3, "CAL: calibration values not saved.")
+            Log.logMsg(Log.MessageType.Warning, "CAL: calibration values not saved.")
         Else
-            Log.logMsg(0, "CAL: calibration values UPDATED.")
+            Log.logMsg(Log.MessageType.Normal, "CAL: calibration values UPDATED.")
         End If
         Log.logTitle("Exit CALIBRATE and RESTART")
         restartApplication()
@@ -122,20 +122,20 @@ Public Class frmCalibrate
                 read0dB(openCalibPointsSample)
                 Try
                     lblOpen.BackColor = Color.LightGreen
-                    Log.logMsg(0, "0dB open circuit computed.")
+                    Log.logMsg(Log.MessageType.Normal, "0dB open circuit computed.")
                 Catch ex As Exception
                     MsgBox("The computed 0dB open circuit value is invalid.", MsgBoxStyle.Information, "SwrAnalyzer - Calibrate")
-                    Log.logMsg(0, "0dB open invalid value.")
+                    Log.logMsg(Log.MessageType.Normal, "0dB open invalid value.")
                 End Try
                 btnSetOpenRL.FlatStyle = FlatStyle.System
             Case 1
                 read0dB(closeCalibPointsSample)
                 Try
                     lblShort.BackColor = Color.LightGreen
-                    Log.logMsg(0, "0dB short circuit computed.")
+                    Log.logMsg(Log.MessageType.Normal, "0dB short circuit computed.")
                 Catch ex As Exception
                     MsgBox("The computed 0dB short circuit value is invalid.", MsgBoxStyle.Information, "SwrAnalyzer - Calibrate")
-                    Log.logMsg(0, "0dB short invalid value.")
+                    Log.logMsg(Log.MessageType.Normal, "0dB short invalid value.")
                 End Try
                 btnSetShortRL.FlatStyle = FlatStyle.System
         End Select
@@ -200,7 +200,7 @@ Public Class frmCalibrate
         ' The noise filter is set to 150 for the sweep and restored from the NoiseFilter setting
         ' at the end.
         frmConnectAnalyzer.sendCMD(":32" & Format(150, "000000000") & Chr(13))
-        Log.logMsg(0, "Set Noise Filter to [" & (150).ToString & "].")
+        Log.logMsg(Log.MessageType.Normal, "Set Noise Filter to [" & (150).ToString & "].")
 
         lblRLfrequency.Text = "*** W A I T ***"
         ' The sweep blocks the UI thread with Sleep, so labels repaint only through explicit
@@ -244,7 +244,7 @@ Public Class frmCalibrate
         frmConnectAnalyzer.sendCMD(":11" & Format(frmMain.twsGenerator.value, "000000000") & Chr(13))
         i = reg.registryRead("ReturnLoss", "NoiseFilter", 100)
         frmConnectAnalyzer.sendCMD(":32" & Format(i, "000000000") & Chr(13))
-        Log.logMsg(0, "Restore Noise Filter to [" & i.ToString & "].")
+        Log.logMsg(Log.MessageType.Normal, "Restore Noise Filter to [" & i.ToString & "].")
     End Function
 
     ''' <summary>
@@ -275,7 +275,7 @@ Public Class frmCalibrate
                 strError = "0"
                 Return sampleValue
             End If
-            Log.logMsg(3, "CAL: readSample error #" & strError & " [" & Bytes_To_String2(sample) & "] retry [" & count.ToString & "].")
+            Log.logMsg(Log.MessageType.Warning, "CAL: readSample error #" & strError & " [" & Bytes_To_String2(sample) & "] retry [" & count.ToString & "].")
 
             Threading.Thread.Sleep(100)
             count = count + 1
@@ -317,7 +317,7 @@ Public Class frmCalibrate
         Next
         ' After the loop this holds the dB of the last slot, which is the open-circuit average.
         reg.registryWrite("ReturnLoss", "0dBAvgDb", sampleValuesDb)
-        Log.logMsg(0, "CAL: RL Bridge 0dBAvgDb [" & Format(sampleValuesDb, "#0.00") & "].")
+        Log.logMsg(Log.MessageType.Normal, "CAL: RL Bridge 0dBAvgDb [" & Format(sampleValuesDb, "#0.00") & "].")
         ' Sent in tenths of dB: -1.23 becomes -12, sent as ":34-00000012" followed by "1". Zero
         ' takes the negative branch.
         sampleValuesDb = Math.Round(sampleValuesDb * 10, 0)
@@ -326,7 +326,7 @@ Public Class frmCalibrate
         Else
             frmConnectAnalyzer.sendCMD(":34-" & Format(System.Math.Abs(sampleValuesDb), "00000000") & "1" & Chr(13))
         End If
-        Log.logMsg(0, "CAL: sent to SWRA dB0_adj [" & sampleValuesDb.ToString & "].")
+        Log.logMsg(Log.MessageType.Normal, "CAL: sent to SWRA dB0_adj [" & sampleValuesDb.ToString & "].")
 
         Call upadteDbTable()
 
@@ -345,7 +345,7 @@ Public Class frmCalibrate
         reg.registryWrite("ReturnLoss", "0dBOffset", offset)
 
         reg.registryWrite("ReturnLoss", "Calibrate", True)
-        Log.logMsg(0, "CAL: RL Bridge calibration values UPDATED.")
+        Log.logMsg(Log.MessageType.Normal, "CAL: RL Bridge calibration values UPDATED.")
         Return True
     End Function
 
@@ -376,18 +376,18 @@ Public Class frmCalibrate
                 frequency = Format(closeCalibPointsSample(j).X / 100000, "000000000")
                 frmConnectAnalyzer.sendCMD(":35" & index.ToString & frequency & _
                                            ampiezS & Chr(13))
-                Log.logMsg(0, "CAL: sent to SWRA dB0_table [" & frequency & " " & ampiezS & "].")
+                Log.logMsg(Log.MessageType.Normal, "CAL: sent to SWRA dB0_table [" & frequency & " " & ampiezS & "].")
 
                 ' The index advances only after a successful send, so a failed point shifts the
                 ' later entries down.
                 index = index + 1
                 System.Threading.Thread.Sleep(100)
             Catch
-                Log.logMsg(4, "CAL: frmCalibrate.upadteDbTable index:[" & j.ToString & "].")
-                Log.logMsg(4, "CAL: frmCalibrate.upadteDbTable openCalibPointsSample:[" & openCalibPointsSample.GetLength(0).ToString & "].")
+                Log.logMsg(Log.MessageType.Error, "CAL: frmCalibrate.upadteDbTable index:[" & j.ToString & "].")
+                Log.logMsg(Log.MessageType.Error, "CAL: frmCalibrate.upadteDbTable openCalibPointsSample:[" & openCalibPointsSample.GetLength(0).ToString & "].")
             End Try
         Next
-        Log.logMsg(0, "CAL: SWRA dB0_table UPDATED.")
+        Log.logMsg(Log.MessageType.Normal, "CAL: SWRA dB0_table UPDATED.")
     End Sub
 
     ''' <summary>

@@ -86,7 +86,7 @@ Partial Public Class frmSetUp
         vRefPlus = Convert.ToSingle(nudVrefPlus.Value)
         nudNoiseFilter.Value = reg.registryRead("ReturnLoss", "NoiseFilter", 100)
 
-        nudStepNumber.Value = reg.registryRead("DDS", "SampleNr", 600)
+        nudStepNumber.Value = reg.registryRead("DDS", "SampleNr", MAXCAMPIONI_DEFAULT)
         cbPowerDown.Checked = reg.registryRead("DDS", "PowerDown", True)
 
         tbSwrC1.Text = reg.registryRead("DDS", "Button1Text", "1")

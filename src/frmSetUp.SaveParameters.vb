@@ -58,12 +58,12 @@ Partial Public Class frmSetUp
         '   Save ADC section.
         '
         reg.registryWrite("ADC", "VRefPlus", nudVrefPlus.Value)
-        Log.logMsg(0, "SET: Vref Plus [" & nudVrefPlus.Value.ToString & "] mV.")
+        Log.logMsg(Log.MessageType.Normal, "SET: Vref Plus [" & nudVrefPlus.Value.ToString & "] mV.")
         ' vRefPlus and calibStep are compared as the dialog's baseline, so they must hold the
         ' values that were in effect before editing. Any difference in either one counts as a
         ' change, including a fractional one.
         If Not (vRefPlus = nudVrefPlus.Value) Or Not (calibStep = nudCalibStep.Value) Then          'Check if VrefPlus or steps have changed.
-            Log.logMsg(3, "SET: Vref or Steps has been changed, reset calibration flag.")
+            Log.logMsg(Log.MessageType.Warning, "SET: Vref or Steps has been changed, reset calibration flag.")
             reg.registryWrite("ReturnLoss", "Calibrate", False)
             calibrated = False
         End If
@@ -156,7 +156,7 @@ Partial Public Class frmSetUp
         reg.registryWrite("Main", "CsvSeparator", tbCsvSeparator.Text)
         reg.registryWrite("PlaceHolder", "ShowPlaceHolder", cbPlaces.Checked)
 
-        Log.logMsg(0, "SET: parameters saved.")
+        Log.logMsg(Log.MessageType.Normal, "SET: parameters saved.")
     End Sub
 
     '
@@ -235,7 +235,7 @@ Partial Public Class frmSetUp
             ' example, ports COM1 and COM3 give "COM1 COM3 ".
             allPorts = allPorts & Sport & " "
         Next
-        Log.logMsg(0, "SET: Port list: " & allPorts)
+        Log.logMsg(Log.MessageType.Normal, "SET: Port list: " & allPorts)
     End Sub
 
     Private Sub btnPortList_Click(sender As System.Object, e As System.EventArgs)       'NOT USED.
@@ -269,14 +269,14 @@ Partial Public Class frmSetUp
         If res = MsgBoxResult.Cancel Then Exit Sub
 
         reg.registryDelete(Nothing, Nothing)                                            'Set default values refreshing old ones.
-        Log.logMsg(0, "SET: registry deleted.")
+        Log.logMsg(Log.MessageType.Normal, "SET: registry deleted.")
         ' These frmMain values are set directly on the form. Start 1000000 and stop 35000000 match
         ' the 1 MHz to 35 MHz range quoted in the step-count tooltip.
         frmMain.Size = New System.Drawing.Size(550, 372)                                'Restore frmMain default values.
         frmMain.Location = New System.Drawing.Point(0, 0)
         frmMain.twsStart.value = 1000000
         frmMain.twsStop.value = 35000000
-        Log.logMsg(0, "SET: restored frmMain values.")
+        Log.logMsg(Log.MessageType.Normal, "SET: restored frmMain values.")
 
         Log.logTitle("Exit SETUP and RESTART")
         restartApplication()        'Restart application.
