@@ -371,8 +371,8 @@ Module CommonFunctions
 
         vPlus = reg.registryRead("ADC", "VRefPlus", VREF_PLUS_DEFAULT) / 1000
 
-        If CommonAnalyzer.unitType = 1 Then
-            ' Unit type 1 divides by 1023: 2.5 / 1023 = 2.444 mV per count. Any other type divides
+        If CommonAnalyzer.unitType = CommonAnalyzer.ADC_Type.ADC10 Then
+            ' The 10-bit unit type divides by 1023: 2.5 / 1023 = 2.444 mV per count. Any other type divides
             ' by 4095: 2.5 / 4095 = 0.611 mV per count.
             Return (vPlus - 0) / 1023
         Else
