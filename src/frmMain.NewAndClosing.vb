@@ -80,8 +80,8 @@ Partial Public Class frmMain
             ' ** NEL CASO DI SOLO CURSORE CHIUDO LA VISUALIZZAZIONE CONTINUA SIA NELL'ARDUINO
             ' ** CHE NELLA FINESTRA DI CONNESSIONE
             If myFlagView = viewMode.GenCw Then
-                ' myFlagView 1 is the cursor-only continuous view, so it is stopped both on the
-                ' device and in the connection window.
+                ' The generator view streams continuously, so it is stopped both on the device and
+                ' in the connection window.
                 frmConnectAnalyzer.sendCMD(":02" + vbCr)
                 frmConnectAnalyzer.stopContinuosRxData()
 
